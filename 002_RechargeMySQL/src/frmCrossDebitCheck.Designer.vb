@@ -1,0 +1,391 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmCrossDebitCheck
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCrossDebitCheck))
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.markreadtool = New System.Windows.Forms.ToolStripButton()
+        Me.exporttool = New System.Windows.Forms.ToolStripButton()
+        Me.canceltool = New System.Windows.Forms.ToolStripButton()
+        Me.alltool = New System.Windows.Forms.ToolStripButton()
+        Me.serachtool = New System.Windows.Forms.ToolStripButton()
+        Me.counttool = New System.Windows.Forms.ToolStripButton()
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
+        Me.btnclose = New System.Windows.Forms.Button()
+        Me.chkall = New System.Windows.Forms.CheckBox()
+        Me.deletetool = New System.Windows.Forms.ToolStripButton()
+        Me.lsvinbox = New System.Windows.Forms.ListView()
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.txtdtto = New System.Windows.Forms.TextBox()
+        Me.txtdtfrom = New System.Windows.Forms.TextBox()
+        Me.dtpto = New System.Windows.Forms.DateTimePicker()
+        Me.dtpfrom = New System.Windows.Forms.DateTimePicker()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.cmdcancel = New System.Windows.Forms.Button()
+        Me.cmdsearch = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.lblAmnt = New System.Windows.Forms.Label()
+        Me.lblRecords = New System.Windows.Forms.Label()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.btnPnlCancel = New System.Windows.Forms.Button()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.ToolStrip1.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ImageList1
+        '
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageList1.Images.SetKeyName(0, "arrow-down.gif")
+        Me.ImageList1.Images.SetKeyName(1, "arrow-up.gif")
+        '
+        'markreadtool
+        '
+        Me.markreadtool.Image = My.Resources.Resources.MarkRead
+        Me.markreadtool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.markreadtool.Name = "markreadtool"
+        Me.markreadtool.Size = New System.Drawing.Size(97, 22)
+        Me.markreadtool.Text = "Mark as Read"
+        Me.markreadtool.Visible = False
+        '
+        'exporttool
+        '
+        Me.exporttool.Image = My.Resources.Resources.Export
+        Me.exporttool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.exporttool.Name = "exporttool"
+        Me.exporttool.Size = New System.Drawing.Size(60, 22)
+        Me.exporttool.Text = "Export"
+        Me.exporttool.Visible = False
+        '
+        'canceltool
+        '
+        Me.canceltool.Image = My.Resources.Resources.Document_Cancel
+        Me.canceltool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.canceltool.Name = "canceltool"
+        Me.canceltool.Size = New System.Drawing.Size(63, 22)
+        Me.canceltool.Text = "Cancel"
+        '
+        'alltool
+        '
+        Me.alltool.Image = CType(resources.GetObject("alltool.Image"), System.Drawing.Image)
+        Me.alltool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.alltool.Name = "alltool"
+        Me.alltool.Size = New System.Drawing.Size(52, 22)
+        Me.alltool.Text = "Help"
+        '
+        'serachtool
+        '
+        Me.serachtool.Image = CType(resources.GetObject("serachtool.Image"), System.Drawing.Image)
+        Me.serachtool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.serachtool.Name = "serachtool"
+        Me.serachtool.Size = New System.Drawing.Size(62, 22)
+        Me.serachtool.Text = "Search"
+        '
+        'counttool
+        '
+        Me.counttool.Image = CType(resources.GetObject("counttool.Image"), System.Drawing.Image)
+        Me.counttool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.counttool.Name = "counttool"
+        Me.counttool.Size = New System.Drawing.Size(105, 22)
+        Me.counttool.Text = "Adjust Balance"
+        '
+        'btnclose
+        '
+        Me.btnclose.Location = New System.Drawing.Point(415, 516)
+        Me.btnclose.Name = "btnclose"
+        Me.btnclose.Size = New System.Drawing.Size(75, 23)
+        Me.btnclose.TabIndex = 249
+        Me.btnclose.Text = "Close"
+        Me.btnclose.UseVisualStyleBackColor = True
+        '
+        'chkall
+        '
+        Me.chkall.AutoSize = True
+        Me.chkall.BackColor = System.Drawing.Color.Transparent
+        Me.chkall.Location = New System.Drawing.Point(22, 71)
+        Me.chkall.Name = "chkall"
+        Me.chkall.Size = New System.Drawing.Size(15, 14)
+        Me.chkall.TabIndex = 252
+        Me.chkall.UseVisualStyleBackColor = False
+        '
+        'deletetool
+        '
+        Me.deletetool.Image = My.Resources.Resources.Document_Delete
+        Me.deletetool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.deletetool.Name = "deletetool"
+        Me.deletetool.Size = New System.Drawing.Size(60, 22)
+        Me.deletetool.Text = "Delete"
+        Me.deletetool.Visible = False
+        '
+        'lsvinbox
+        '
+        Me.lsvinbox.CheckBoxes = True
+        Me.lsvinbox.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lsvinbox.Location = New System.Drawing.Point(12, 68)
+        Me.lsvinbox.Name = "lsvinbox"
+        Me.lsvinbox.Size = New System.Drawing.Size(911, 377)
+        Me.lsvinbox.SmallImageList = Me.ImageList1
+        Me.lsvinbox.TabIndex = 251
+        Me.lsvinbox.UseCompatibleStateImageBehavior = False
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.deletetool, Me.counttool, Me.serachtool, Me.markreadtool, Me.exporttool, Me.canceltool, Me.alltool})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(935, 25)
+        Me.ToolStrip1.TabIndex = 250
+        Me.ToolStrip1.Text = "ToolStrip1"
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.txtdtto)
+        Me.Panel1.Controls.Add(Me.txtdtfrom)
+        Me.Panel1.Controls.Add(Me.dtpto)
+        Me.Panel1.Controls.Add(Me.dtpfrom)
+        Me.Panel1.Controls.Add(Me.Label6)
+        Me.Panel1.Controls.Add(Me.Label7)
+        Me.Panel1.Controls.Add(Me.Label4)
+        Me.Panel1.Controls.Add(Me.cmdcancel)
+        Me.Panel1.Controls.Add(Me.cmdsearch)
+        Me.Panel1.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Panel1.Location = New System.Drawing.Point(247, 137)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(441, 145)
+        Me.Panel1.TabIndex = 253
+        '
+        'txtdtto
+        '
+        Me.txtdtto.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtdtto.Location = New System.Drawing.Point(276, 15)
+        Me.txtdtto.Name = "txtdtto"
+        Me.txtdtto.Size = New System.Drawing.Size(100, 21)
+        Me.txtdtto.TabIndex = 222
+        '
+        'txtdtfrom
+        '
+        Me.txtdtfrom.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtdtfrom.Location = New System.Drawing.Point(126, 14)
+        Me.txtdtfrom.Name = "txtdtfrom"
+        Me.txtdtfrom.Size = New System.Drawing.Size(97, 21)
+        Me.txtdtfrom.TabIndex = 221
+        '
+        'dtpto
+        '
+        Me.dtpto.CalendarFont = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpto.CustomFormat = ""
+        Me.dtpto.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpto.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpto.Location = New System.Drawing.Point(375, 15)
+        Me.dtpto.MinDate = New Date(2007, 1, 1, 0, 0, 0, 0)
+        Me.dtpto.Name = "dtpto"
+        Me.dtpto.Size = New System.Drawing.Size(22, 22)
+        Me.dtpto.TabIndex = 217
+        Me.dtpto.Value = New Date(2011, 6, 18, 0, 0, 0, 0)
+        '
+        'dtpfrom
+        '
+        Me.dtpfrom.CalendarFont = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpfrom.CustomFormat = ""
+        Me.dtpfrom.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpfrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpfrom.Location = New System.Drawing.Point(221, 14)
+        Me.dtpfrom.MinDate = New Date(2007, 1, 1, 0, 0, 0, 0)
+        Me.dtpfrom.Name = "dtpfrom"
+        Me.dtpfrom.Size = New System.Drawing.Size(22, 22)
+        Me.dtpfrom.TabIndex = 216
+        Me.dtpfrom.Value = New Date(2011, 6, 18, 0, 0, 0, 0)
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label6.Location = New System.Drawing.Point(252, 18)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(21, 13)
+        Me.Label6.TabIndex = 220
+        Me.Label6.Text = "To"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label7.Location = New System.Drawing.Point(88, 18)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(36, 13)
+        Me.Label7.TabIndex = 219
+        Me.Label7.Text = "From"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label4.Location = New System.Drawing.Point(46, 18)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(39, 13)
+        Me.Label4.TabIndex = 218
+        Me.Label4.Text = "Date:"
+        '
+        'cmdcancel
+        '
+        Me.cmdcancel.Location = New System.Drawing.Point(301, 85)
+        Me.cmdcancel.Name = "cmdcancel"
+        Me.cmdcancel.Size = New System.Drawing.Size(75, 23)
+        Me.cmdcancel.TabIndex = 3
+        Me.cmdcancel.Text = "Cancel"
+        Me.cmdcancel.UseVisualStyleBackColor = True
+        '
+        'cmdsearch
+        '
+        Me.cmdsearch.Location = New System.Drawing.Point(126, 85)
+        Me.cmdsearch.Name = "cmdsearch"
+        Me.cmdsearch.Size = New System.Drawing.Size(75, 23)
+        Me.cmdsearch.TabIndex = 2
+        Me.cmdsearch.Text = "Search"
+        Me.cmdsearch.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(19, 460)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(36, 13)
+        Me.Label1.TabIndex = 258
+        Me.Label1.Text = "Total"
+        '
+        'lblAmnt
+        '
+        Me.lblAmnt.AutoSize = True
+        Me.lblAmnt.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblAmnt.Location = New System.Drawing.Point(273, 460)
+        Me.lblAmnt.Name = "lblAmnt"
+        Me.lblAmnt.Size = New System.Drawing.Size(0, 13)
+        Me.lblAmnt.TabIndex = 257
+        '
+        'lblRecords
+        '
+        Me.lblRecords.AutoSize = True
+        Me.lblRecords.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblRecords.Location = New System.Drawing.Point(769, 460)
+        Me.lblRecords.Name = "lblRecords"
+        Me.lblRecords.Size = New System.Drawing.Size(0, 13)
+        Me.lblRecords.TabIndex = 259
+        Me.lblRecords.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel2
+        '
+        Me.Panel2.Controls.Add(Me.btnPnlCancel)
+        Me.Panel2.Controls.Add(Me.Label2)
+        Me.Panel2.Location = New System.Drawing.Point(12, 35)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(911, 28)
+        Me.Panel2.TabIndex = 260
+        Me.Panel2.Visible = False
+        '
+        'btnPnlCancel
+        '
+        Me.btnPnlCancel.Location = New System.Drawing.Point(464, 2)
+        Me.btnPnlCancel.Name = "btnPnlCancel"
+        Me.btnPnlCancel.Size = New System.Drawing.Size(75, 23)
+        Me.btnPnlCancel.TabIndex = 250
+        Me.btnPnlCancel.Text = "Cancel"
+        Me.btnPnlCancel.UseVisualStyleBackColor = True
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(7, 7)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(451, 13)
+        Me.Label2.TabIndex = 0
+        Me.Label2.Text = "It will show the records of which Recharge is failed but has not credited back."
+        '
+        'frmCrossDebitCheck
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.Beige
+        Me.ClientSize = New System.Drawing.Size(935, 551)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.lblRecords)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lblAmnt)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.btnclose)
+        Me.Controls.Add(Me.chkall)
+        Me.Controls.Add(Me.lsvinbox)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Name = "frmCrossDebitCheck"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Cross Failed Check"
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents markreadtool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents exporttool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents canceltool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents alltool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents serachtool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents counttool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents btnclose As System.Windows.Forms.Button
+    Friend WithEvents chkall As System.Windows.Forms.CheckBox
+    Friend WithEvents deletetool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lsvinbox As System.Windows.Forms.ListView
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents txtdtto As System.Windows.Forms.TextBox
+    Friend WithEvents txtdtfrom As System.Windows.Forms.TextBox
+    Friend WithEvents dtpto As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpfrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmdcancel As System.Windows.Forms.Button
+    Friend WithEvents cmdsearch As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblAmnt As System.Windows.Forms.Label
+    Friend WithEvents lblRecords As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents btnPnlCancel As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+End Class

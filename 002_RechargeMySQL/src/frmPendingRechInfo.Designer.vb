@@ -1,0 +1,171 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPendingRechInfo
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPendingRechInfo))
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
+        Me.deletetool = New System.Windows.Forms.ToolStripButton
+        Me.exporttool = New System.Windows.Forms.ToolStripButton
+        Me.canceltool = New System.Windows.Forms.ToolStripButton
+        Me.counttool = New System.Windows.Forms.ToolStripButton
+        Me.alltool = New System.Windows.Forms.ToolStripButton
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog
+        Me.cmdclose = New System.Windows.Forms.Button
+        Me.chkall = New System.Windows.Forms.CheckBox
+        Me.lsvinbox = New System.Windows.Forms.ListView
+        Me.btnPendingToFail = New System.Windows.Forms.Button
+        Me.ToolStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ImageList1
+        '
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageList1.Images.SetKeyName(0, "arrow-down.gif")
+        Me.ImageList1.Images.SetKeyName(1, "arrow-up.gif")
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.deletetool, Me.exporttool, Me.canceltool, Me.counttool, Me.alltool})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(935, 25)
+        Me.ToolStrip1.TabIndex = 16
+        Me.ToolStrip1.Text = "ToolStrip1"
+        '
+        'deletetool
+        '
+        Me.deletetool.Image = My.Resources.Resources.Document_Delete
+        Me.deletetool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.deletetool.Name = "deletetool"
+        Me.deletetool.Size = New System.Drawing.Size(60, 22)
+        Me.deletetool.Text = "Delete"
+        '
+        'exporttool
+        '
+        Me.exporttool.Image = My.Resources.Resources.Export
+        Me.exporttool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.exporttool.Name = "exporttool"
+        Me.exporttool.Size = New System.Drawing.Size(60, 22)
+        Me.exporttool.Text = "Export"
+        '
+        'canceltool
+        '
+        Me.canceltool.Image = My.Resources.Resources.Document_Cancel
+        Me.canceltool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.canceltool.Name = "canceltool"
+        Me.canceltool.Size = New System.Drawing.Size(63, 22)
+        Me.canceltool.Text = "Cancel"
+        '
+        'counttool
+        '
+        Me.counttool.Image = CType(resources.GetObject("counttool.Image"), System.Drawing.Image)
+        Me.counttool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.counttool.Name = "counttool"
+        Me.counttool.Size = New System.Drawing.Size(60, 22)
+        Me.counttool.Text = "Count"
+        Me.counttool.Visible = False
+        '
+        'alltool
+        '
+        Me.alltool.Image = CType(resources.GetObject("alltool.Image"), System.Drawing.Image)
+        Me.alltool.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.alltool.Name = "alltool"
+        Me.alltool.Size = New System.Drawing.Size(41, 22)
+        Me.alltool.Text = "All"
+        '
+        'cmdclose
+        '
+        Me.cmdclose.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.cmdclose.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdclose.Location = New System.Drawing.Point(440, 439)
+        Me.cmdclose.Name = "cmdclose"
+        Me.cmdclose.Size = New System.Drawing.Size(75, 23)
+        Me.cmdclose.TabIndex = 27
+        Me.cmdclose.Text = "Close"
+        '
+        'chkall
+        '
+        Me.chkall.AutoSize = True
+        Me.chkall.BackColor = System.Drawing.Color.Transparent
+        Me.chkall.Location = New System.Drawing.Point(22, 41)
+        Me.chkall.Name = "chkall"
+        Me.chkall.Size = New System.Drawing.Size(15, 14)
+        Me.chkall.TabIndex = 25
+        Me.chkall.UseVisualStyleBackColor = False
+        '
+        'lsvinbox
+        '
+        Me.lsvinbox.CheckBoxes = True
+        Me.lsvinbox.Font = New System.Drawing.Font("Arial Unicode MS", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lsvinbox.Location = New System.Drawing.Point(12, 38)
+        Me.lsvinbox.Name = "lsvinbox"
+        Me.lsvinbox.Size = New System.Drawing.Size(911, 377)
+        Me.lsvinbox.SmallImageList = Me.ImageList1
+        Me.lsvinbox.TabIndex = 24
+        Me.lsvinbox.UseCompatibleStateImageBehavior = False
+        '
+        'btnPendingToFail
+        '
+        Me.btnPendingToFail.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnPendingToFail.Location = New System.Drawing.Point(12, 439)
+        Me.btnPendingToFail.Name = "btnPendingToFail"
+        Me.btnPendingToFail.Size = New System.Drawing.Size(143, 23)
+        Me.btnPendingToFail.TabIndex = 249
+        Me.btnPendingToFail.Text = "Pending To Failed"
+        Me.btnPendingToFail.UseVisualStyleBackColor = True
+        '
+        'frmPendingRechInfo
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 14.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.Beige
+        Me.ClientSize = New System.Drawing.Size(935, 474)
+        Me.Controls.Add(Me.btnPendingToFail)
+        Me.Controls.Add(Me.cmdclose)
+        Me.Controls.Add(Me.chkall)
+        Me.Controls.Add(Me.lsvinbox)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
+        Me.Name = "frmPendingRechInfo"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Recharge Information"
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents deletetool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents exporttool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents canceltool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents counttool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents alltool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents cmdclose As System.Windows.Forms.Button
+    Friend WithEvents chkall As System.Windows.Forms.CheckBox
+    Friend WithEvents lsvinbox As System.Windows.Forms.ListView
+    Friend WithEvents btnPendingToFail As System.Windows.Forms.Button
+End Class
