@@ -399,3 +399,33 @@ Public Class DictBrasatix_Reconciliation
     Public SerTypee As String
     Public Statuss As String
 End Class
+Public Class MsgParser
+    Public SuccGrammer As String
+    Public SuccMsg As String
+    Public SuccPhrse As String
+    Public FailGrammer As String
+    Public FailMsg As String
+    Public FailPhrse As String
+    Public SerDwnGrammer As String
+    Public SerDwnMsg As String
+    Public SerDwnPhrse As String
+End Class
+''' <summary>Finds which of the timeout amounts add up to a sum.</summary>
+Public Class TestClass
+    ''' <summary>
+    ''' For amounts(1) to amounts(n), "S" for each amount in the first set that adds up to sum and
+    ''' "F" for the others; {"False"} when no set does.
+    ''' </summary>
+    Public Function MatchValue(ByVal amounts As Object(), ByVal n As Integer, ByVal sum As Double) As String()
+        For mask As Integer = 1 To (1 << n) - 1
+            Dim total As Double = 0
+            For i As Integer = 0 To n - 1
+                If (mask And (1 << i)) <> 0 Then total += Val(amounts(i + 1))
+            Next
+            If total = sum Then
+                Return Enumerable.Range(0, n).Select(Function(i) If((mask And (1 << i)) <> 0, "S", "F")).ToArray()
+            End If
+        Next
+        Return {"False"}
+    End Function
+End Class

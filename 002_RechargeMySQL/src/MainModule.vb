@@ -70,6 +70,8 @@ Public Delay = -1
     Public GlobalServiceDict As New Dictionary(Of String, Object)
     Public UserDetailDictionary As New Dictionary(Of String, Object)
     Public GlobalSettingDict As New Dictionary(Of String, Object)
+    Public PreSmsSettingDictionary As New Dictionary(Of String, Object)
+    Public Extra_Msg_Parser_Dictionary As New Dictionary(Of String, Object)
     Public CheckQuantumDictionary As New Dictionary(Of String, Object)
     Public ChannelBalDictionary As New Dictionary(Of String, Object)
     Public SimSettingDictionary As New Dictionary(Of String, Object)
@@ -117,6 +119,7 @@ Public Delay = -1
     Public frmcon6 As New MySqlConnection
     Public frmcon7 As New MySqlConnection
     Public frmcon8 As New MySqlConnection
+    Public frmcon13 As New MySqlConnection
     Public locker As New Object
     Public CrDrlocker As New Object
     Public Bal_Tfr_Ret As New Object
@@ -287,7 +290,7 @@ Public Delay = -1
     Public ObjInboxRecharge As frmInboxRecharge
     Public ObjSimSet As frmSimSetting
     Public ObjSMSSet As frmSMSSetting
-    Public ObjRecharge As frmRecharge
+    Public ObjRecharge As frmUpdateTran
     Public ObjNotify As frmNotify
     Public ObjPendingRechInfo As frmPendingRechInfo
     Public ObjOperator As frmService
@@ -595,6 +598,10 @@ Public Delay = -1
             frmcon8.Close()
         End If
 
+        If frmcon13.State = ConnectionState.Open Then
+            frmcon13.Close()
+        End If
+
         AppPath = Application.StartupPath
         ' With Option Compare Text, this Replace ignores case, so "\bin\Debug" is stripped too.
         ' When running from the build folder, this points AppPath at the project folder where
@@ -639,6 +646,7 @@ Public Delay = -1
         frmcon6.ConnectionString = ConStr
         frmcon7.ConnectionString = ConStr
         frmcon8.ConnectionString = ConStr
+        frmcon13.ConnectionString = ConStr
 
         ' The connections open in this order. If one Open throws, the ones after it stay closed.
         frmcon.Open()
@@ -648,6 +656,7 @@ Public Delay = -1
         frmcon6.Open()
         frmcon7.Open()
         frmcon8.Open()
+        frmcon13.Open()
 
         ''setting1
         ReadCmd = "AT+CMGL=" & Chr(34) & "ALL" & Chr(34)

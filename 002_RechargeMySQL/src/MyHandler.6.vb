@@ -13,7 +13,7 @@ Imports System.Security.Cryptography
 Imports System.Threading.Thread
 Imports System.Data.OleDb
 Imports System.Drawing
-Imports Interop.Microsoft.Office.Interop
+Imports Microsoft.Office.Interop
 Imports Http_Listener
 Imports System.Data.SqlClient
 

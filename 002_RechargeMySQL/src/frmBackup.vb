@@ -168,9 +168,9 @@ Public Class frmBackup
     ''' Writes a timestamped CSV of userinfo into a dated subfolder, then a gzip copy beside it.
     ''' Returns all rows joined with no separator, or whatever was built before a failure.
     ''' </summary>
-    Private Function MakeCsv()
-        ' There are slots for at most 30 columns; a wider row throws into the handler below.
-        Dim arr(29) As String
+    Friend Function MakeCsv()
+        ' One slot for each of the 35 userinfo columns the header names.
+        Dim arr(34) As String
         Dim strData, AllData, BackUp As String
         strData = ""
         AllData = ""

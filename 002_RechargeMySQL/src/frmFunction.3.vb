@@ -158,7 +158,7 @@ Partial Public Class frmFunction
             input = oResp.GetResponseStream()
             reader = New StreamReader(input)
             html = reader.ReadToEnd()
-            html = Trim(html)
+            html = Strings.Trim(html)
 
         Catch ex As Exception
             html = ex.Message & " " & url & "..3"

@@ -8,7 +8,7 @@ Public Class frmGenerateKey
     End Sub
 
     Public Shared Function getMD5Hash(ByVal strToHash As String) As String
-        Dim md5Obj As New Security.Cryptography.MD5CryptoServiceProvider()
+        Dim md5Obj As New System.Security.Cryptography.MD5CryptoServiceProvider()
         Dim bytesToHash() As Byte = System.Text.Encoding.ASCII.GetBytes(strToHash)
         bytesToHash = md5Obj.ComputeHash(bytesToHash)
         Dim strResult As String = ""

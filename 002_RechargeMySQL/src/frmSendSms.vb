@@ -130,14 +130,14 @@ Public Class frmSendSms
         Try
             Dim outputstr As String
             atccommand = str
-            ComPort.Item(myno).Write(atccommand & vbCrLf)
+            ComPort(myno).Write(atccommand & vbCrLf)
             outputstr = ""
             ' Each pass waits 100 ms, so timeout 300 allows up to 301 reads, about 30 seconds. The
             ' calling thread is blocked for that time.
             For j As Integer = 0 To timeout
                 Threading.Thread.Sleep(100)
                 ' Each read replaces outputstr, so only the last chunk is checked and returned.
-                outputstr = ComPort.Item(myno).ReadExisting
+                outputstr = ComPort(myno).ReadExisting
                 If outputstr.Contains("^HCMGSS:") Then
                     Exit For
                 End If
@@ -158,13 +158,13 @@ Public Class frmSendSms
             Dim outputstr As String
             atccommand = str
             ' This command ends with CR only; the other senders append CR LF.
-            ComPort.Item(myno).Write(atccommand & vbCr)
+            ComPort(myno).Write(atccommand & vbCr)
             txtlog(myno) = txtlog(myno).Insert(0, "Command :" & atccommand & vbCrLf)
             output = ""
             totoutput = ""
             For j As Integer = 0 To timeout
                 Threading.Thread.Sleep(100)
-                output = ComPort.Item(myno).ReadExisting
+                output = ComPort(myno).ReadExisting
                 ' Stop markers are looked for in the newest chunk only, while every chunk is added
                 ' to the returned text.
                 If output.Contains(vbCrLf & "OK") Then
@@ -191,12 +191,12 @@ Public Class frmSendSms
         Try
             Dim output As String
             atccommand = str
-            ComPort.Item(myno).Write(atccommand & vbCrLf)
+            ComPort(myno).Write(atccommand & vbCrLf)
             txtlog(myno) = txtlog(myno).Insert(0, "Command :" & atccommand & vbCrLf)
             output = ""
             For j As Integer = 0 To timeout
                 Threading.Thread.Sleep(100)
-                output = ComPort.Item(myno).ReadExisting
+                output = ComPort(myno).ReadExisting
                 If output.Contains("$HSM") Then
                     Exit For
                 End If
@@ -216,14 +216,14 @@ Public Class frmSendSms
             Dim totoutput As String
             Dim outputstr As String
             atccommand = str
-            ComPort.Item(myno).Write(atccommand & vbCrLf)
+            ComPort(myno).Write(atccommand & vbCrLf)
             txtlog(myno) = txtlog(myno).Insert(0, "Command :" & atccommand & vbCrLf)
             output = ""
             totoutput = ""
             ' timeout counts 100 ms waits: 100 is about 10 seconds, 150 is about 15 seconds.
             For j As Integer = 0 To timeout
                 Threading.Thread.Sleep(100)
-                output = ComPort.Item(myno).ReadExisting
+                output = ComPort(myno).ReadExisting
                 If output.Contains(vbCrLf & "OK") Then
                     totoutput = totoutput & output
                     Exit For
@@ -249,12 +249,12 @@ Public Class frmSendSms
             Dim output As String
             ' Trim removes outer spaces only, so the trailing Chr(26) is kept.
             atccommand = Trim(str)
-            ComPort.Item(myno).Write(atccommand & vbCrLf)
+            ComPort(myno).Write(atccommand & vbCrLf)
             txtlog(myno) = txtlog(myno).Insert(0, "Command :" & atccommand & vbCrLf)
             output = ""
             For j As Integer = 0 To timeout
                 Threading.Thread.Sleep(100)
-                output = ComPort.Item(myno).ReadExisting
+                output = ComPort(myno).ReadExisting
                 If output.Contains(vbCrLf & "OK") Then
                     Exit For
                 End If

@@ -73,7 +73,7 @@ Public Class frmSmsBalance
                     If smsdr2.Read = True Then
                         smsformat = smsdr2.Item("SmsFormat").ToString
                         balsmsto = smsdr2.Item("SmsTo")
-                        smsbalancecheck_flagOperator.Item(index) = smsformat & "," & balsmsto
+                        smsbalancecheck_flagOperator(index) = smsformat & "," & balsmsto
                     End If
                     smsdr2.Close()
                 Else
@@ -85,7 +85,7 @@ Public Class frmSmsBalance
                     If smsdr2.Read = True Then
                         smsformat = smsdr2.Item("SmsFormat").ToString
                         balsmsto = smsdr2.Item("SmsTo")
-                        smsbalancecheck_flagOperator.Item(index) = smsformat & "," & balsmsto
+                        smsbalancecheck_flagOperator(index) = smsformat & "," & balsmsto
                     End If
                     smsdr2.Close()
                 End If

@@ -1,0 +1,3 @@
+Public Class frmCreditDetail
+    Inherits System.Windows.Forms.Form
+End Class

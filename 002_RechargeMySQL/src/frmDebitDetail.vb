@@ -1,0 +1,3 @@
+Public Class frmDebitDetail
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,145 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
+        Me.TabControl1 = New System.Windows.Forms.TabControl()
+        Me.TabChannels = New System.Windows.Forms.TabPage()
+        Me.dgvChannels = New System.Windows.Forms.DataGridView()
+        Me.PanelChannel = New System.Windows.Forms.FlowLayoutPanel()
+        Me.btnStart = New System.Windows.Forms.Button()
+        Me.btnStop = New System.Windows.Forms.Button()
+        Me.btnRechargeInfo = New System.Windows.Forms.Button()
+        Me.btnPending = New System.Windows.Forms.Button()
+        Me.btnTimeout = New System.Windows.Forms.Button()
+        Me.lblStatusFbIn = New System.Windows.Forms.Label()
+        Me.cmbWalkInService = New System.Windows.Forms.ComboBox()
+        Me.cmbWalkInUser = New System.Windows.Forms.ComboBox()
+        Me.cmbPaymentUser = New System.Windows.Forms.ComboBox()
+        Me.Srch = New System.Windows.Forms.TabPage()
+        Me.PanelSrch = New System.Windows.Forms.FlowLayoutPanel()
+        Me.txtSrchMob = New System.Windows.Forms.TextBox()
+        Me.txtSrchAmnt = New System.Windows.Forms.TextBox()
+        Me.dgvSrch = New System.Windows.Forms.DataGridView()
+        Me.TabLog = New System.Windows.Forms.TabPage()
+        Me.txtLogView = New System.Windows.Forms.TextBox()
+        Me.CsvTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.ServerUploadTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.LogTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.TabControl1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Controls.Add(Me.TabChannels)
+        Me.TabControl1.Controls.Add(Me.Srch)
+        Me.TabControl1.Controls.Add(Me.TabLog)
+        Me.TabControl1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TabControl1.Name = "TabControl1"
+        '
+        'TabChannels
+        '
+        Me.TabChannels.Controls.Add(Me.dgvChannels)
+        Me.TabChannels.Controls.Add(Me.PanelChannel)
+        Me.TabChannels.Name = "TabChannels"
+        Me.TabChannels.Text = "Channels"
+        Me.dgvChannels.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.dgvChannels.ReadOnly = True
+        Me.dgvChannels.AllowUserToAddRows = False
+        Me.dgvChannels.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgvChannels.MultiSelect = False
+        Me.dgvChannels.Name = "dgvChannels"
+        Me.PanelChannel.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelChannel.Height = 34
+        Me.PanelChannel.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnStart, Me.btnStop, Me.btnRechargeInfo, Me.btnPending, Me.btnTimeout, Me.cmbWalkInService, Me.cmbWalkInUser, Me.cmbPaymentUser, Me.lblStatusFbIn})
+        Me.btnStart.Name = "btnStart"
+        Me.btnStart.Text = "Start"
+        Me.btnStop.Name = "btnStop"
+        Me.btnStop.Text = "Stop"
+        Me.btnRechargeInfo.Name = "btnRechargeInfo"
+        Me.btnRechargeInfo.Text = "Recharge Information"
+        Me.btnRechargeInfo.Width = 140
+        Me.btnPending.Name = "btnPending"
+        Me.btnPending.Text = "Pending"
+        Me.btnTimeout.Name = "btnTimeout"
+        Me.btnTimeout.Text = "Timeout"
+        Me.lblStatusFbIn.Name = "lblStatusFbIn"
+        Me.lblStatusFbIn.AutoSize = True
+        '
+        'Srch
+        '
+        Me.Srch.Controls.Add(Me.dgvSrch)
+        Me.Srch.Controls.Add(Me.PanelSrch)
+        Me.Srch.Name = "Srch"
+        Me.Srch.Text = "Search Inbox"
+        Me.PanelSrch.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelSrch.Height = 30
+        Me.PanelSrch.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtSrchMob, Me.txtSrchAmnt})
+        Me.txtSrchMob.Name = "txtSrchMob"
+        Me.txtSrchMob.Width = 150
+        Me.txtSrchAmnt.Name = "txtSrchAmnt"
+        Me.dgvSrch.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.dgvSrch.ReadOnly = True
+        Me.dgvSrch.AllowUserToAddRows = False
+        Me.dgvSrch.Name = "dgvSrch"
+        '
+        'TabLog
+        '
+        Me.TabLog.Controls.Add(Me.txtLogView)
+        Me.TabLog.Name = "TabLog"
+        Me.TabLog.Text = "Log"
+        Me.txtLogView.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.txtLogView.Multiline = True
+        Me.txtLogView.ReadOnly = True
+        Me.txtLogView.ScrollBars = System.Windows.Forms.ScrollBars.Both
+        Me.txtLogView.Name = "txtLogView"
+        Me.LogTimer.Interval = 2000
+        '
+        'frmMain
+        '
+        Me.ClientSize = New System.Drawing.Size(900, 560)
+        Me.Controls.Add(Me.TabControl1)
+        Me.Controls.Add(Me.MenuStrip1)
+        Me.MainMenuStrip = Me.MenuStrip1
+        Me.Name = "frmMain"
+        Me.Text = "Recharge Server"
+        Me.TabControl1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabChannels As System.Windows.Forms.TabPage
+    Friend WithEvents dgvChannels As System.Windows.Forms.DataGridView
+    Friend WithEvents PanelChannel As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents btnStart As System.Windows.Forms.Button
+    Friend WithEvents btnStop As System.Windows.Forms.Button
+    Friend WithEvents btnRechargeInfo As System.Windows.Forms.Button
+    Friend WithEvents btnPending As System.Windows.Forms.Button
+    Friend WithEvents btnTimeout As System.Windows.Forms.Button
+    Friend WithEvents lblStatusFbIn As System.Windows.Forms.Label
+    Friend WithEvents cmbWalkInService As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbWalkInUser As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPaymentUser As System.Windows.Forms.ComboBox
+    Friend WithEvents Srch As System.Windows.Forms.TabPage
+    Friend WithEvents PanelSrch As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents txtSrchMob As System.Windows.Forms.TextBox
+    Friend WithEvents txtSrchAmnt As System.Windows.Forms.TextBox
+    Friend WithEvents dgvSrch As System.Windows.Forms.DataGridView
+    Friend WithEvents TabLog As System.Windows.Forms.TabPage
+    Friend WithEvents txtLogView As System.Windows.Forms.TextBox
+    Friend WithEvents CsvTimer As System.Windows.Forms.Timer
+    Friend WithEvents ServerUploadTimer As System.Windows.Forms.Timer
+    Friend WithEvents LogTimer As System.Windows.Forms.Timer
+End Class

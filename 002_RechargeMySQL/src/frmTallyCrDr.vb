@@ -1,0 +1,3 @@
+Public Class frmTallyCrDr
+    Inherits System.Windows.Forms.Form
+End Class
