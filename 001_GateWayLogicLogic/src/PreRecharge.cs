@@ -1,4 +1,3 @@
-using GateWayLogic.DAL;
 using GateWayLogic.DTO;
 using System;
 using System.Net;

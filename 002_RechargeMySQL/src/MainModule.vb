@@ -120,6 +120,7 @@ Public Delay = -1
     Public frmcon7 As New MySqlConnection
     Public frmcon8 As New MySqlConnection
     Public frmcon13 As New MySqlConnection
+    Public CentralConStr As String
     Public locker As New Object
     Public CrDrlocker As New Object
     Public Bal_Tfr_Ret As New Object
@@ -625,6 +626,8 @@ Public Delay = -1
             Dim st As New StreamReader(AppPath & "\Settings.txt")
 
             ConStr = st.ReadLine
+            ' A second line, when present, points the central settings database at another server.
+            CentralConStr = st.ReadLine
 
             st.Close()
         End If
@@ -638,6 +641,7 @@ Public Delay = -1
         ' connectString is built independently of Settings.txt and targets the recharge_setting
         ' database. The frmcon connections are not opened with it.
         connectString = "datasource=lic.licenseserver.example;Port=3306; Database=recharge_setting;user id=<DB_USER>;password=<DB_PASSWORD>;allow user variables=true;"
+        If Not String.IsNullOrEmpty(CentralConStr) Then connectString = CentralConStr
 
         frmcon.ConnectionString = ConStr
         frmcon1.ConnectionString = ConStr
