@@ -4,15 +4,37 @@
 
 Public Module TestDb
     Private started As Boolean
+    ''' <summary>The texts of the message boxes the screens showed, in order; each is answered with Answer.</summary>
+    Public Messages As New List(Of String)
+    Public Answer As DialogResult = DialogResult.Yes
+    Private ReadOnly closer As New Timer With {.Interval = 50}
+
+    Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = Answer
+            End If
+        Next
+    End Sub
 
     ''' <summary>Runs the start once: frmInputChannel (Connect) and its button, which opens frmMain.</summary>
     Public Sub Start()
         If started Then Return
+        AddHandler closer.Tick, AddressOf CloseMessageBoxes
+        closer.Start()
         Dim input As New frmInputChannel
         input.Show()
         input.btnInputChannel.PerformClick()
         Application.DoEvents()
         started = True
+    End Sub
+
+    ''' <summary>A user row with the given balances; Parent is the parent's user name.</summary>
+    Public Sub AddUser(ByVal name As String, ByVal mobile As String, ByVal parent As String, Optional ByVal balance As Decimal = 0, Optional ByVal dmtBalance As Decimal = 0)
+        Exec("delete from userinfo where UName=@p0", name)
+        Exec("insert into userinfo (UName, UId, MobileNo, AlternateMob, Pin, City, Email, TypeName, Parent, CreatedDate, Balance, DMT_Balance) values (@p0, @p1, @p1, @p1, '1234', '*', '*', 'User', @p2, now(), @p3, @p4)", name, mobile, parent, balance, dmtBalance)
+        ObjFunction.UpdateUsersDict(mobile, name)
     End Sub
 
     Public Function Scalar(ByVal sql As String, ByVal ParamArray values As Object()) As Object
