@@ -19,7 +19,7 @@ Public Class FunctionTests
     Public Sub ARefundIsNotPostedTwiceForOneRecharge()
         AddUser("refund1", "9100000002", "admin", 100)
         Exec("delete from rechargetable where AutoNo=601")
-        Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime) values (601, 'airtel', 'RR', 10, 'Channel1', 'Failed', 'refund1', now())")
+        Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime) values (601, 'bsnl', 'RR', 10, 'Channel1', 'Failed', 'refund1', now())")
         DrCrossCheck = True
         ObjFunction.CreditDebitWithBalance("Dr", "refund1", "Refund", "", 10, "refund", 601)
         ObjFunction.CreditDebitWithBalance("Dr", "refund1", "Refund", "", 10, "refund", 601)

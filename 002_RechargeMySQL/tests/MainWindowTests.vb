@@ -1,0 +1,63 @@
+Imports System.IO
+Imports System.Net
+
+''' <summary>The main window: what its load sets going, its menu and the members other screens call.</summary>
+Public Class MainWindowTests
+    Public Sub New()
+        TestDb.Start()
+    End Sub
+
+    <Fact>
+    Public Sub TheLoadFillsTheSettingsTheUsersAndTheLogs()
+        Assert.Equal("Sms", GlobalSettingDict("NotifyVia").Vall)
+        Assert.Equal(100, LimitCount)
+        Assert.Equal(InputChannel + Limit - 1, getLimit)
+        Assert.True(UserDetailDictionary.ContainsKey("9000000000"))
+        Assert.Equal("admin", UserDetailDictionary("9000000000").UserNamee)
+        Assert.NotNull(ErrorLogTab)
+        Assert.NotNull(txtlog(getLimit))
+    End Sub
+
+    <Fact>
+    Public Sub AMenuItemOpensItsScreen()
+        Dim item As ToolStripItem = MainForm.MenuStrip1.Items.Cast(Of ToolStripMenuItem)().First(Function(m) m.Text = "Settings").DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "Quantum")
+        item.PerformClick()
+        Assert.True(ObjQuantum.Visible)
+        ObjQuantum.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SendSmsViaUrlReturnsTheBodyOrTheErrorText()
+        Dim port As Integer = FreePort()
+        Using listener As New HttpListener
+            listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+            listener.Start()
+            Dim answered = listener.GetContextAsync().ContinueWith(Sub(t)
+                                                                       Dim body As Byte() = Text.Encoding.UTF8.GetBytes("  sent " & t.Result.Request.QueryString("to") & " ")
+                                                                       t.Result.Response.OutputStream.Write(body, 0, body.Length)
+                                                                       t.Result.Response.Close()
+                                                                   End Sub)
+            Assert.Equal("sent 9000000001", MainForm.SendSmsViaUrl("http://127.0.0.1:" & port & "/sms?to=9000000001", "s", 5000))
+        End Using
+        Assert.NotEqual("", MainForm.SendSmsViaUrl("http://127.0.0.1:" & port & "/sms", "f", 2000))
+    End Sub
+
+    <Fact>
+    Public Sub TakeUserBackupWritesTheUserRowsAsCsv()
+        Dim folder As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "userbackup" & Guid.NewGuid().ToString("N"))
+        Exec("update GlobalSettings set Val=@p0 where KeyName='CsvPath'", folder)
+        ObjFunction.UpdateChckGlobalSettings("CsvPath")
+        MainForm.Take_User_Backup()
+        Dim csv As String = Directory.GetFiles(folder, "*.csv", SearchOption.AllDirectories).Single()
+        Dim lines As String() = File.ReadAllLines(csv)
+        Assert.StartsWith("UserName,UserId,MobileNo", lines(0))
+        Assert.Contains(lines, Function(l) l.StartsWith("admin,1001,9000000000,"))
+    End Sub
+
+    Friend Shared Function FreePort() As Integer
+        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+    End Function
+End Class
