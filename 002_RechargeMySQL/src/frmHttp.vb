@@ -73,7 +73,7 @@ Public Class frmHttp
 
             conn.Close()
         Catch ex As Exception
-            http1.Server.Close()
+            If http1 IsNot Nothing Then http1.Server.Close()
             cmdstart.Enabled = True
             cmdstop.Enabled = False
             Http_Flag_Json = False
