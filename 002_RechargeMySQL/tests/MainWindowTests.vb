@@ -54,6 +54,20 @@ Public Class MainWindowTests
         Assert.Contains(lines, Function(l) l.StartsWith("admin,1001,9000000000,"))
     End Sub
 
+    <Fact>
+    Public Sub SearchInInboxOfAChannelsRechargeListsTheMatchingInboxRowsOnTheSrchTab()
+        Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime, RechargeMobileNo) values (701, 'airtel', 'RR', 49, @p0, 'Timeout', 'admin', now(), '9811111111')", "Channel" & InputChannel)
+        Exec("insert into received values (801, 'AIRTEL', 'Recharge of Rs 49 for 9811111111 done', now(), @p0, false), (802, 'AIRTEL', 'Rs 49 for 9822222222', now(), @p0, false)", "Channel" & InputChannel)
+        MainForm.dgvChannels.CurrentCell = MainForm.dgvChannels.Rows(0).Cells(0)
+        MainForm.btnRechargeInfo.PerformClick()
+        ObjRecharge.dgvRecharge(0, 0).Value = True
+        ObjRecharge.SrchInbox.PerformClick()
+        Assert.Equal("Srch", MainForm.TabControl1.SelectedTab.Name)
+        Assert.Equal(1, MainForm.dgvSrch.Rows.Count)
+        Assert.Equal(801, CInt(MainForm.dgvSrch.Rows(0).Cells("AutoNo").Value))
+        ObjRecharge.Close()
+    End Sub
+
     Friend Shared Function FreePort() As Integer
         Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
         probe.Start()
