@@ -22,7 +22,16 @@ passed=0; failed=0
 for dir in 002_RechargeMySQL/tests/bin/Debug 001_GateWayLogicLogic/tests/bin/Debug; do
   cp "$runner"/* "$dir"/
   dll=$(ls "$dir"/*.Tests.dll)
-  (cd "$dir" && timeout 1200 mono xunit.console.exe "$(basename "$dll")" -noshadow -xml results.xml) | grep -vE "^\s*$"
+  rm -f "$dir/results.xml"
+  (cd "$dir" && exec mono xunit.console.exe "$(basename "$dll")" -noshadow -noappdomain -xml results.xml) > "$dir/output.txt" 2>&1 &
+  runner_pid=$!
+  # Mono may wait at exit for a worker that is still in its pass: once the results are written, it gets 15 s.
+  for i in $(seq 1 1200); do
+    kill -0 $runner_pid 2>/dev/null || break
+    grep -q "</assemblies>" "$dir/results.xml" 2>/dev/null && { sleep 15; kill -9 $runner_pid 2>/dev/null; break; }
+    sleep 1
+  done
+  grep -vE "^\s*$" "$dir/output.txt"
   t=$(grep -o 'total="[0-9]*"' "$dir/results.xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$dir/results.xml" | head -1 | tr -dc 0-9)
   e=$(grep -o 'errors="[0-9]*"' "$dir/results.xml" | head -1 | tr -dc 0-9)
   [ -n "$t" ] || { t=1; f=1; }

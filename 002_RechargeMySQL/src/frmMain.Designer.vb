@@ -32,6 +32,15 @@ Partial Class frmMain
         Me.txtSrchAmnt = New System.Windows.Forms.TextBox()
         Me.dgvSrch = New System.Windows.Forms.DataGridView()
         Me.TabLog = New System.Windows.Forms.TabPage()
+        Me.TabLogin = New System.Windows.Forms.TabPage()
+        Me.PanelLogin = New System.Windows.Forms.FlowLayoutPanel()
+        Me.lblGtalk = New System.Windows.Forms.Label()
+        Me.txtGtalkId = New System.Windows.Forms.TextBox()
+        Me.txtGtalkPwd = New System.Windows.Forms.TextBox()
+        Me.txtGtalkServer = New System.Windows.Forms.TextBox()
+        Me.btnGtalkConnect = New System.Windows.Forms.Button()
+        Me.btnGtalkDisconnect = New System.Windows.Forms.Button()
+        Me.lblStatusGtalk = New System.Windows.Forms.Label()
         Me.txtLogView = New System.Windows.Forms.TextBox()
         Me.CsvTimer = New System.Windows.Forms.Timer(Me.components)
         Me.ServerUploadTimer = New System.Windows.Forms.Timer(Me.components)
@@ -44,6 +53,7 @@ Partial Class frmMain
         Me.TabControl1.Controls.Add(Me.TabChannels)
         Me.TabControl1.Controls.Add(Me.Srch)
         Me.TabControl1.Controls.Add(Me.TabLog)
+        Me.TabControl1.Controls.Add(Me.TabLogin)
         Me.TabControl1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TabControl1.Name = "TabControl1"
         '
@@ -105,6 +115,29 @@ Partial Class frmMain
         Me.txtLogView.Name = "txtLogView"
         Me.LogTimer.Interval = 2000
         '
+        'TabLogin
+        '
+        Me.TabLogin.Controls.Add(Me.PanelLogin)
+        Me.TabLogin.Name = "TabLogin"
+        Me.TabLogin.Text = "Messengers"
+        Me.PanelLogin.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PanelLogin.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblGtalk, Me.txtGtalkId, Me.txtGtalkPwd, Me.txtGtalkServer, Me.btnGtalkConnect, Me.btnGtalkDisconnect, Me.lblStatusGtalk})
+        Me.lblGtalk.Text = "Gtalk (account, password, server):"
+        Me.lblGtalk.AutoSize = True
+        Me.txtGtalkId.Name = "txtGtalkId"
+        Me.txtGtalkId.Width = 160
+        Me.txtGtalkPwd.Name = "txtGtalkPwd"
+        Me.txtGtalkPwd.PasswordChar = "*"c
+        Me.txtGtalkServer.Name = "txtGtalkServer"
+        Me.txtGtalkServer.Text = "gmail.com"
+        Me.btnGtalkConnect.Name = "btnGtalkConnect"
+        Me.btnGtalkConnect.Text = "Connect"
+        Me.btnGtalkDisconnect.Name = "btnGtalkDisconnect"
+        Me.btnGtalkDisconnect.Text = "Disconnect"
+        Me.lblStatusGtalk.Name = "lblStatusGtalk"
+        Me.lblStatusGtalk.AutoSize = True
+        Me.PanelLogin.SetFlowBreak(Me.lblStatusGtalk, True)
+        '
         'frmMain
         '
         Me.ClientSize = New System.Drawing.Size(900, 560)
@@ -138,6 +171,15 @@ Partial Class frmMain
     Friend WithEvents txtSrchAmnt As System.Windows.Forms.TextBox
     Friend WithEvents dgvSrch As System.Windows.Forms.DataGridView
     Friend WithEvents TabLog As System.Windows.Forms.TabPage
+    Friend WithEvents TabLogin As System.Windows.Forms.TabPage
+    Friend WithEvents PanelLogin As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents lblGtalk As System.Windows.Forms.Label
+    Friend WithEvents txtGtalkId As System.Windows.Forms.TextBox
+    Friend WithEvents txtGtalkPwd As System.Windows.Forms.TextBox
+    Friend WithEvents txtGtalkServer As System.Windows.Forms.TextBox
+    Friend WithEvents btnGtalkConnect As System.Windows.Forms.Button
+    Friend WithEvents btnGtalkDisconnect As System.Windows.Forms.Button
+    Friend WithEvents lblStatusGtalk As System.Windows.Forms.Label
     Friend WithEvents txtLogView As System.Windows.Forms.TextBox
     Friend WithEvents CsvTimer As System.Windows.Forms.Timer
     Friend WithEvents ServerUploadTimer As System.Windows.Forms.Timer

@@ -77,10 +77,19 @@ Public Class frmMain
     End Sub
 
     Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        StopNotification()
+        objXmppGtalk.Close()
+        Application.Exit()
+    End Sub
+
+    ''' <summary>Clears the workers' flags and waits for each to finish its pass.</summary>
+    Sub StopNotification()
         For t As Integer = 0 To notifyThread.Length - 1
             notifyThread_flag(t) = False
         Next
-        Application.Exit()
+        For t As Integer = 0 To notifyThread.Length - 1
+            If notifyThread(t) IsNot Nothing Then notifyThread(t).Join(5000)
+        Next
     End Sub
 
     ''' <summary>The GlobalSettings value of a key as ChckGlobalSettings loaded it, "" when absent.</summary>
@@ -284,8 +293,37 @@ Public Class frmMain
         End Try
     End Function
 
-    Sub SendViaGtalk(ByVal toAddress As String, ByVal msg As String)
+#Region "Gtalk"
+    Private gtalkAccount As String
+
+    Private Sub btnGtalkConnect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGtalkConnect.Click
+        objXmppGtalk.Close()
+        gtalkAccount = txtGtalkId.Text.Trim
+        objXmppGtalk = New agsXMPP.XmppClientConnection With {.Username = txtGtalkId.Text.Trim.Split("@"c)(0), .Password = txtGtalkPwd.Text, .Server = txtGtalkServer.Text.Trim}
+        AddHandler objXmppGtalk.OnLogin, Sub(s) GtalkStatus(True, "Logged In")
+        AddHandler objXmppGtalk.OnAuthError, Sub(s, reason) GtalkStatus(False, "Login Failed : " & reason)
+        AddHandler objXmppGtalk.OnClose, Sub(s) GtalkStatus(False, "Connection Closed")
+        lblStatusGtalk.Text = "Connecting..."
+        objXmppGtalk.Open()
     End Sub
+
+    Private Sub btnGtalkDisconnect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGtalkDisconnect.Click
+        objXmppGtalk.Close()
+        GtalkStatus(False, "Disconnected")
+    End Sub
+
+    ''' <summary>Sets GtalkLogin; a failure or a close goes into GtalkLog. Called from the client's thread too.</summary>
+    Private Sub GtalkStatus(ByVal loggedIn As Boolean, ByVal text As String)
+        GtalkLogin = loggedIn
+        If Not loggedIn Then GtalkLog = GtalkLog.Insert(0, Date.Now & " Gtalk " & gtalkAccount & " : " & text & vbCrLf)
+        BeginInvoke(Sub() lblStatusGtalk.Text = text)
+    End Sub
+
+    ''' <summary>Sends a chat message from the logged-in Gtalk account (called from the notification workers).</summary>
+    Sub SendViaGtalk(ByVal toAddress As String, ByVal msg As String)
+        objXmppGtalk.Send(New agsXMPP.protocol.client.Message(Trim(toAddress), msg))
+    End Sub
+#End Region
 
 #Region "Walk-in lists"
     Private Sub FillCombo(ByVal combo As ComboBox, ByVal query As String)

@@ -28,18 +28,13 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SendSmsViaUrlReturnsTheBodyOrTheErrorText()
-        Dim port As Integer = FreePort()
-        Using listener As New HttpListener
-            listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
-            listener.Start()
-            Dim answered = listener.GetContextAsync().ContinueWith(Sub(t)
-                                                                       Dim body As Byte() = Text.Encoding.UTF8.GetBytes("  sent " & t.Result.Request.QueryString("to") & " ")
-                                                                       t.Result.Response.OutputStream.Write(body, 0, body.Length)
-                                                                       t.Result.Response.Close()
-                                                                   End Sub)
-            Assert.Equal("sent 9000000001", MainForm.SendSmsViaUrl("http://127.0.0.1:" & port & "/sms?to=9000000001", "s", 5000))
+        Dim url As String
+        Using gateway As New TestHttpServer With {.Reply = "  sent "}
+            url = gateway.Url
+            Assert.Equal("sent", MainForm.SendSmsViaUrl(url & "sms?to=9000000001", "s", 5000))
+            Assert.Equal("/sms?to=9000000001", gateway.Requests.Single())
         End Using
-        Assert.NotEqual("", MainForm.SendSmsViaUrl("http://127.0.0.1:" & port & "/sms", "f", 2000))
+        Assert.NotEqual("", MainForm.SendSmsViaUrl(url & "sms", "f", 2000))
     End Sub
 
     <Fact>
@@ -56,15 +51,17 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SearchInInboxOfAChannelsRechargeListsTheMatchingInboxRowsOnTheSrchTab()
-        Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime, RechargeMobileNo) values (701, 'airtel', 'RR', 49, @p0, 'Timeout', 'admin', now(), '9811111111')", "Channel" & InputChannel)
-        Exec("insert into received values (801, 'AIRTEL', 'Recharge of Rs 49 for 9811111111 done', now(), @p0, false), (802, 'AIRTEL', 'Rs 49 for 9822222222', now(), @p0, false)", "Channel" & InputChannel)
-        MainForm.dgvChannels.CurrentCell = MainForm.dgvChannels.Rows(0).Cells(0)
+        Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime, RechargeMobileNo) values (701, 'airtel', 'RR', 49, @p0, 'Timeout', 'admin', now(), '9811111111')", "Channel" & (InputChannel + 5))
+        Exec("insert into received values (801, 'AIRTEL', 'Recharge of Rs 49 for 9811111111 done', now(), @p0, false), (802, 'AIRTEL', 'Rs 49 for 9822222222', now(), @p0, false)", "Channel" & (InputChannel + 5))
+        MainForm.TabControl1.SelectedTab = MainForm.TabChannels
+        MainForm.dgvChannels.CurrentCell = MainForm.dgvChannels.Rows(5).Cells(0)
         MainForm.btnRechargeInfo.PerformClick()
         ObjRecharge.dgvRecharge(0, 0).Value = True
         ObjRecharge.SrchInbox.PerformClick()
         Assert.Equal("Srch", MainForm.TabControl1.SelectedTab.Name)
-        Assert.Equal(1, MainForm.dgvSrch.Rows.Count)
-        Assert.Equal(801, CInt(MainForm.dgvSrch.Rows(0).Cells("AutoNo").Value))
+        Dim listed As DataTable = MainForm.dgvSrch.DataSource
+        Assert.Equal(1, listed.Rows.Count)
+        Assert.Equal(801, CInt(listed.Rows(0)("AutoNo")))
         ObjRecharge.Close()
     End Sub
 

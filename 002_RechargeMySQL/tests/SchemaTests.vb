@@ -1,5 +1,9 @@
 ''' <summary>The positional inserts of the main screens, as the screens write them, against the shipped schema.</summary>
 Public Class SchemaTests
+    Public Sub New()
+        TestDb.Start()
+    End Sub
+
     Private Shared Sub Insert(ByVal connection As String, ByVal sql As String, ByVal ParamArray values As Object())
         Using cn As New MySqlConnection(connection)
             cn.Open()
@@ -59,7 +63,6 @@ Public Class SchemaTests
 
     <Fact>
     Public Sub CentralSettingsUploadsFitTheCentralTables()
-        Connect()
         Dim c As String = connectString
         Insert(c, "insert into simsetting values(@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8)", "CC1", "client", "circle", Now, "airtel", "RR", "AIRTEL", "1", "*")
         Insert(c, "insert into ussdsetting values(@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8)", "CC1", "client", "circle", Now, "airtel", "RR", "*1#", "121", "1")

@@ -1,13 +1,10 @@
 Public Class StartTests
     <Fact>
     Public Sub InputChannelShowsStoredChannelAndItsButtonSavesItAndOpensTheMainWindow()
-        Dim input As New frmInputChannel
-        input.Show()
-        Assert.Equal(CStr(Scalar("select Val from GlobalSettings where KeyName='InputChannel'")), input.txtInputChannel.Text)
-        input.txtInputChannel.Text = "3"
-        input.btnInputChannel.PerformClick()
+        TestDb.Start()
+        Assert.Equal(StoredInputChannel, ShownInputChannel)
         Assert.Equal("3", CStr(Scalar("select Val from GlobalSettings where KeyName='InputChannel'")))
-        Assert.True(MainForm.Visible)
         Assert.Equal(3, InputChannel)
+        Assert.True(MainForm.Visible)
     End Sub
 End Class

@@ -18,13 +18,19 @@ Public Module TestDb
         Next
     End Sub
 
-    ''' <summary>Runs the start once: frmInputChannel (Connect) and its button, which opens frmMain.</summary>
+    Public StoredInputChannel, ShownInputChannel As String
+
+    ''' <summary>Runs the start once: frmInputChannel (Connect) shows the stored channel, and its button with channel 3 opens frmMain.</summary>
     Public Sub Start()
         If started Then Return
         AddHandler closer.Tick, AddressOf CloseMessageBoxes
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) MainForm.StopNotification()
         closer.Start()
+        StoredInputChannel = CStr(Scalar("select Val from GlobalSettings where KeyName='InputChannel'"))
         Dim input As New frmInputChannel
         input.Show()
+        ShownInputChannel = input.txtInputChannel.Text
+        input.txtInputChannel.Text = "3"
         input.btnInputChannel.PerformClick()
         Application.DoEvents()
         started = True
@@ -38,7 +44,7 @@ Public Module TestDb
     End Sub
 
     Public Function Scalar(ByVal sql As String, ByVal ParamArray values As Object()) As Object
-        Using cn As New MySqlConnection(ConStr)
+        Using cn As New MySqlConnection(If(ConStr, IO.File.ReadAllLines("Settings.txt")(0)))
             cn.Open()
             Using cmd As New MySqlCommand(sql, cn)
                 For i As Integer = 0 To values.Length - 1
