@@ -112,9 +112,9 @@ Partial Public Class frmUser
         ' what is typed in the boxes now.
         cmd = New MySqlCommand(query, frmcon1)
         dr = cmd.ExecuteReader
+        If dr.FieldCount > a.Length Then ReDim a(dr.FieldCount - 1)
         While dr.Read
-            ' a must already hold at least FieldCount elements; each field goes to the slot with
-            ' the same index.
+            ' Each field goes to the slot with the same index.
             For i = 0 To dr.FieldCount - 1
                 ' Null fields are written as empty text between the commas.
                 If Not dr.Item(i).ToString = vbNullString Then

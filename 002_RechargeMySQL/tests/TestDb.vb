@@ -9,11 +9,26 @@ Public Module TestDb
     Public Answer As DialogResult = DialogResult.Yes
     Private ReadOnly closer As New Timer With {.Interval = 50}
 
+    ''' <summary>The file that the next file dialog chooses.</summary>
+    Public FileToChoose As String
+
+    Private Function Field(ByVal target As Object, ByVal name As String) As Object
+        Dim t As Type = target.GetType()
+        Do Until t.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing
+            t = t.BaseType
+        Loop
+        Return t.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(target)
+    End Function
+
     Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.GetType().Name = "MessageBoxForm" Then
-                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                Messages.Add(CStr(Field(f, "msgbox_text")))
                 f.DialogResult = Answer
+            ElseIf f.GetType().Name = "DialogForm" AndAlso TypeOf Field(f, "owner") Is FileDialog Then
+                Dim dialog As Object = Field(f, "owner")
+                CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = FileToChoose
+                CType(Field(dialog, "openSaveButton"), Button).PerformClick()
             End If
         Next
     End Sub
