@@ -71,6 +71,7 @@ Public Class Dialog1
                 deletefile("c:\Brasatix\special\sample.brix")
             End If
         Catch ex As Exception
+            If Dia Is Nothing Then Dia = New Dialog
             str1 = Dia.AxActiveLock1.SoftwareCode
             str2 = "3FB267DE"
             SoftwareCode = Mid(str1, 1, 1) & Mid(str2, 1, 1) & Mid(str1, 2, 1) & Mid(str1, 3, 1) & Mid(str2, 2, 1) & Mid(str2, 3, 1) & Mid(str1, 4, 1) & Mid(str2, 4, 1) & Mid(str1, 5, 1) & Mid(str1, 6, 1) & Mid(str2, 5, 1) & Mid(str1, 7, 1) & Mid(str2, 6, 1) & Mid(str2, 7, 1) & Mid(str1, 8, 1) & Mid(str2, 8, 1)

@@ -64,6 +64,7 @@ Public Class Dialog2
             End If
         Catch ex As Exception
             If Err.Number <> 0 Then
+                If MainModule.Dia Is Nothing Then MainModule.Dia = New Dialog
                 str1 = MainModule.Dia.AxActiveLock1.SoftwareCode
                 str2 = "3FB267DE"
                 SoftwareCode = Mid(str1, 1, 1) & Mid(str2, 1, 1) & Mid(str1, 2, 1) & Mid(str1, 3, 1) & Mid(str2, 2, 1) _

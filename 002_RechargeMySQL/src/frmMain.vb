@@ -8,6 +8,12 @@ Public Class frmMain
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ObjFunction = New frmFunction
+        If Application.CommonAppDataRegistry.GetValue("MasterPword") Is Nothing Then
+            ' The screens tell the administrator that the password starts as demo123 until it is changed.
+            Application.CommonAppDataRegistry.SetValue("MasterPword", "demo123")
+            Application.CommonAppDataRegistry.SetValue("PasswordChange", "False")
+        End If
+        getSecurityKey = CStr(Application.CommonAppDataRegistry.GetValue("SecurityKey"))
         ErrorLogTab = "" : NotifyLog = "" : HttpLog = "" : GtalkLog = "" : YahooLog = "" : FbLog = "" : WebSocUserLog = ""
         For i As Integer = 0 To SetDefineLimit
             txtlog(i) = ""
