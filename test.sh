@@ -15,6 +15,8 @@ export DISPLAY=${DISPLAY:-:99} MONO_IOMAP=all
 xdpyinfo >/dev/null 2>&1 || pgrep -x Xvfb >/dev/null || { Xvfb "$DISPLAY" -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; }
 bash 002_RechargeMySQL/setup-db.sh recharge || exit 1
 bash 002_RechargeMySQL/setup-db.sh recharge_test fresh || exit 1
+gcc -shared -fPIC -o stubs/PtyShim/ptyshim.so stubs/PtyShim/ptyshim.c -ldl || exit 1
+export LD_PRELOAD=$PWD/stubs/PtyShim/ptyshim.so
 dotnet build RechargeServer.slnx -nologo -v q 2>&1 | grep -E "error|Build succeeded" | sort -u
 [ "${PIPESTATUS[0]}" = 0 ] || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472 -maxdepth 0)

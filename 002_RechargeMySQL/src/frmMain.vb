@@ -256,8 +256,45 @@ Public Class frmMain
         ObjTimeout.Show()
     End Sub
 
+    Private Sub btnStart_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnStart.Click
+        If SelectedChannel() Is Nothing Then Return
+        Dim i As Integer = CInt(Val(recharge_info_channel_no.Replace("Channel", "")))
+        If thread_flag(i) Then Return
+        ObjThreadStart(i) = New ThreadStartClass(i)
+        ThrStart(i) = New Thread(AddressOf ObjThreadStart(i).Start)
+        ThrStart(i).Start()
+        ThrStart(i).Join()
+        LoadChannels()
+    End Sub
+
+    Private Sub btnStop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnStop.Click
+        If SelectedChannel() Is Nothing Then Return
+        Dim i As Integer = CInt(Val(recharge_info_channel_no.Replace("Channel", "")))
+        If ObjThreadStart(i) Is Nothing Then Return
+        ThrStop(i) = New Thread(AddressOf ObjThreadStart(i).Stop)
+        ThrStop(i).Start()
+        ThrStop(i).Join()
+        LoadChannels()
+    End Sub
+
     ''' <summary>Opens ComPort(n) on the port and returns the modem's answer to an identification command, "" when none answers.</summary>
     Function CheckDetail(ByVal channelNo As String, ByVal portName As String, ByVal channel As String) As String
+        Dim n As Integer = CInt(Val(channelNo))
+        Try
+            If ComPort(n) IsNot Nothing AndAlso ComPort(n).IsOpen Then ComPort(n).Close()
+            ComPort(n) = New IO.Ports.SerialPort(portName)
+            ComPort(n).Open()
+            ComPort(n).DiscardInBuffer()
+            ComPort(n).Write("ATI" & vbCr)
+            Dim answer As String = ""
+            For wait As Integer = 1 To 20
+                Thread.Sleep(100)
+                answer &= ComPort(n).ReadExisting()
+                If answer.Contains("OK") Then Return answer.Replace("OK", "").Trim()
+            Next
+        Catch ex As Exception
+            txtlog(n) = txtlog(n).Insert(0, Now & " " & channel & " CheckDetail : " & ex.Message & vbCrLf)
+        End Try
         Return ""
     End Function
 #End Region
