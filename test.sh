@@ -19,6 +19,7 @@ gcc -shared -fPIC -o stubs/PtyShim/ptyshim.so stubs/PtyShim/ptyshim.c -ldl || ex
 export LD_PRELOAD=$PWD/stubs/PtyShim/ptyshim.so
 dotnet build RechargeServer.slnx -nologo -v q 2>&1 | grep -E "error|Build succeeded" | sort -u
 [ "${PIPESTATUS[0]}" = 0 ] || { echo "0 passed, 1 failed"; exit 1; }
+bash stubs/ChatBridge/build.sh 002_RechargeMySQL/src/bin/Debug 002_RechargeMySQL/tests/bin/Debug || exit 1
 runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472 -maxdepth 0)
 passed=0; failed=0
 for dir in 002_RechargeMySQL/tests/bin/Debug 001_GateWayLogicLogic/tests/bin/Debug; do

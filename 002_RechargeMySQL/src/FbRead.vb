@@ -11,7 +11,7 @@ Public Class FbRead
 
     Public Sub New(ByVal s As String)
         Try
-            Ping_runStartInfoFb.FileName = "java "
+            Ping_runStartInfoFb.FileName = "java"
             Ping_runStartInfoFb.UseShellExecute = False
             Ping_runStartInfoFb.CreateNoWindow = True
             Ping_runStartInfoFb.Arguments = s

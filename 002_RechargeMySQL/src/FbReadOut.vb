@@ -14,7 +14,7 @@ Public Class FbReadOut
         ' Arguments are the jar path, user name and password, joined by single spaces.
         Dim FbAgsCodeOut = FbJarPath & " " & UserName & " " & Password
 
-        ObjRunStarInFoFb(i).FileName = "java "
+        ObjRunStarInFoFb(i).FileName = "java"
         ObjRunStarInFoFb(i).UseShellExecute = False
         ObjRunStarInFoFb(i).CreateNoWindow = True
         ObjRunStarInFoFb(i).Arguments = FbAgsCodeOut

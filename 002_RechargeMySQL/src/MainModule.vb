@@ -609,10 +609,10 @@ Public Delay = -1
         ' Settings.txt and the jar folders sit.
         AppPath = Replace(AppPath, "\bin\debug", "")
         ''Yahoo Change
-        JarPath = "-jar " & Chr(34) & AppPath & "\yahoojarfile\YahooMessage.jar" & Chr(34)
+        JarPath = "-jar " & Chr(34) & System.IO.Path.Combine(AppPath, "yahoojarfile", "YahooMessage.jar") & Chr(34)
 
         ''Facebook Change
-        FbJarPath = "-jar " & Chr(34) & AppPath & "\facebook\FacebookMessage.jar" & Chr(34)
+        FbJarPath = "-jar " & Chr(34) & System.IO.Path.Combine(AppPath, "facebook", "FacebookMessage.jar") & Chr(34)
 
         Search_Path = AppPath & "\Resources\search.png"
         Copy_Path = AppPath & "\Resources\copy.png"

@@ -10,6 +10,8 @@ Public Class ThreadStartClass
     Private ReadOnly index As Integer
     Private worker As Thread
     Private modem As String = ""
+    Private account As String = ""
+    Private password As String = ""
 
     Public Sub New(ByVal channel As Integer)
         index = channel
@@ -30,10 +32,17 @@ Public Class ThreadStartClass
                         sim_sms(index) = dr("SimSms").ToString
                         ActivateService(index) = dr("SimApp").ToString
                         AllSettingName(index) = dr("SettingName").ToString
+                        balancecheck_operator(index) = ActivateService(index)
                         portName = dr("ComPort").ToString
                         modem = dr("Modem").ToString
+                        account = dr("Account").ToString
+                        password = dr("AccountPassword").ToString
                     End Using
                 End Using
+                If sim_sms(index) = "Yahoo" Or sim_sms(index) = "Facebook" Then
+                    StartChat()
+                    Return
+                End If
                 ComPort(index) = New SerialPort(portName)
                 Using cmd As New MySqlCommand("select * from comportsetting where comport=@channel", cn)
                     cmd.Parameters.AddWithValue("@channel", "Channel" & index)
@@ -60,6 +69,41 @@ Public Class ThreadStartClass
             thread_flag(index) = False
             txtlog(index) = txtlog(index).Insert(0, Now & " Channel" & index & " not started : " & ex.Message & vbCrLf)
         End Try
+    End Sub
+
+    ''' <summary>A chat channel: the provider account's bridge, its reader, writer and the queue that fills the inbox.</summary>
+    Private Sub StartChat()
+        thread_flag(index) = True
+        If sim_sms(index) = "Yahoo" Then
+            YahooConnect(index) = True
+            ObjRunProcessOut(index) = New Process
+            ObjRunStarInFo(index) = New ProcessStartInfo
+            ArrayListRequestQueueOut(index) = New ArrayList
+            ObjYahooReadOut(index) = New YahooReadOut(account, password, index)
+            ObjYahooWriteOut(index) = New YahooWriteOut(index)
+            ObjProcessQueYahoo(index) = New ProcessQueueOutYahoo(index)
+            thr_YahooReadOut(index) = New Thread(AddressOf ObjYahooReadOut(index).ReadMessage) With {.IsBackground = True}
+            thr_YahooWriteOut(index) = New Thread(AddressOf ObjYahooWriteOut(index).WriteMessage) With {.IsBackground = True}
+            thrProcessQOut(index) = New Thread(AddressOf ObjProcessQueYahoo(index).ProcessQueueOut) With {.IsBackground = True}
+            thr_YahooReadOut(index).Start()
+            thr_YahooWriteOut(index).Start()
+            thrProcessQOut(index).Start()
+        Else
+            FbConnect(index) = True
+            ObjRunProcessOutFb(index) = New Process
+            ObjRunStarInFoFb(index) = New ProcessStartInfo
+            ArrayListRequestQueueOutFb(index) = New ArrayList
+            ObjFbReadOut(index) = New FbReadOut(account, password, index)
+            ObjFbWriteOut(index) = New FbWriteOut(index)
+            ObjProcessQueFb(index) = New ProcessQueueOutFb(index)
+            thr_FbReadOut(index) = New Thread(AddressOf ObjFbReadOut(index).ReadMessage) With {.IsBackground = True}
+            thr_FbWriteOut(index) = New Thread(AddressOf ObjFbWriteOut(index).WriteMessage) With {.IsBackground = True}
+            thrProcessQOutFb(index) = New Thread(AddressOf ObjProcessQueFb(index).ProcessQueueOut) With {.IsBackground = True}
+            thr_FbReadOut(index).Start()
+            thr_FbWriteOut(index).Start()
+            thrProcessQOutFb(index).Start()
+        End If
+        txtlog(index) = txtlog(index).Insert(0, Now & " Channel" & index & " started as " & sim_sms(index) & " " & account & vbCrLf)
     End Sub
 
     ''' <summary>Hands on the SMS that frmSendSms queued and the balance SMS that frmSmsBalance asked for.</summary>
@@ -90,6 +134,16 @@ Public Class ThreadStartClass
     Public Sub [Stop]()
         thread_flag(index) = False
         SmsBalBool(index) = False
+        If YahooConnect(index) Then
+            WIdOut(index) = account
+            WMessageOut(index) = "Loggout"
+            SentOut(index) = True
+        End If
+        If FbConnect(index) Then
+            WIdOutFb(index) = account
+            WMessageOutFb(index) = "Loggout"
+            SentOutFb(index) = True
+        End If
         If worker IsNot Nothing Then worker.Join(5000)
         If ComPort(index) IsNot Nothing AndAlso ComPort(index).IsOpen Then ComPort(index).Close()
         txtlog(index) = txtlog(index).Insert(0, Now & " Channel" & index & " stopped" & vbCrLf)

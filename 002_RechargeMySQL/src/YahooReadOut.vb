@@ -17,7 +17,7 @@ Public Class YahooReadOut
         '- - - - - - - - - - - - - - - - - - -
         'Inialisation Start Info
         '- - - - - - - - - - - - - - - - - - -
-        ObjRunStarInFo(i).FileName = "java "
+        ObjRunStarInFo(i).FileName = "java"
         ' Redirecting standard input and output needs UseShellExecute to be False.
         ObjRunStarInFo(i).UseShellExecute = False
         ObjRunStarInFo(i).CreateNoWindow = True

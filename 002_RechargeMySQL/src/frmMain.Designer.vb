@@ -41,6 +41,17 @@ Partial Class frmMain
         Me.btnGtalkConnect = New System.Windows.Forms.Button()
         Me.btnGtalkDisconnect = New System.Windows.Forms.Button()
         Me.lblStatusGtalk = New System.Windows.Forms.Label()
+        Me.lblYahoo = New System.Windows.Forms.Label()
+        Me.txtYahooId = New System.Windows.Forms.TextBox()
+        Me.txtYahooPwd = New System.Windows.Forms.TextBox()
+        Me.btnYahooConnect = New System.Windows.Forms.Button()
+        Me.btnYahooDisconnect = New System.Windows.Forms.Button()
+        Me.lblStatusYahooIn = New System.Windows.Forms.Label()
+        Me.lblFb = New System.Windows.Forms.Label()
+        Me.txtFbId = New System.Windows.Forms.TextBox()
+        Me.txtFbPwd = New System.Windows.Forms.TextBox()
+        Me.btnFbConnect = New System.Windows.Forms.Button()
+        Me.btnFbDisconnect = New System.Windows.Forms.Button()
         Me.txtLogView = New System.Windows.Forms.TextBox()
         Me.CsvTimer = New System.Windows.Forms.Timer(Me.components)
         Me.ServerUploadTimer = New System.Windows.Forms.Timer(Me.components)
@@ -71,7 +82,7 @@ Partial Class frmMain
         Me.dgvChannels.Name = "dgvChannels"
         Me.PanelChannel.Dock = System.Windows.Forms.DockStyle.Top
         Me.PanelChannel.Height = 34
-        Me.PanelChannel.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnStart, Me.btnStop, Me.btnRechargeInfo, Me.btnPending, Me.btnTimeout, Me.cmbWalkInService, Me.cmbWalkInUser, Me.cmbPaymentUser, Me.lblStatusFbIn})
+        Me.PanelChannel.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnStart, Me.btnStop, Me.btnRechargeInfo, Me.btnPending, Me.btnTimeout, Me.cmbWalkInService, Me.cmbWalkInUser, Me.cmbPaymentUser})
         Me.btnStart.Name = "btnStart"
         Me.btnStart.Text = "Start"
         Me.btnStop.Name = "btnStop"
@@ -121,7 +132,7 @@ Partial Class frmMain
         Me.TabLogin.Name = "TabLogin"
         Me.TabLogin.Text = "Messengers"
         Me.PanelLogin.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PanelLogin.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblGtalk, Me.txtGtalkId, Me.txtGtalkPwd, Me.txtGtalkServer, Me.btnGtalkConnect, Me.btnGtalkDisconnect, Me.lblStatusGtalk})
+        Me.PanelLogin.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblGtalk, Me.txtGtalkId, Me.txtGtalkPwd, Me.txtGtalkServer, Me.btnGtalkConnect, Me.btnGtalkDisconnect, Me.lblStatusGtalk, Me.lblYahoo, Me.txtYahooId, Me.txtYahooPwd, Me.btnYahooConnect, Me.btnYahooDisconnect, Me.lblStatusYahooIn, Me.lblFb, Me.txtFbId, Me.txtFbPwd, Me.btnFbConnect, Me.btnFbDisconnect, Me.lblStatusFbIn})
         Me.lblGtalk.Text = "Gtalk (account, password, server):"
         Me.lblGtalk.AutoSize = True
         Me.txtGtalkId.Name = "txtGtalkId"
@@ -137,6 +148,27 @@ Partial Class frmMain
         Me.lblStatusGtalk.Name = "lblStatusGtalk"
         Me.lblStatusGtalk.AutoSize = True
         Me.PanelLogin.SetFlowBreak(Me.lblStatusGtalk, True)
+        Me.lblYahoo.Text = "Yahoo In (account, password):"
+        Me.lblYahoo.AutoSize = True
+        Me.txtYahooId.Name = "txtYahooId"
+        Me.txtYahooPwd.Name = "txtYahooPwd"
+        Me.txtYahooPwd.PasswordChar = "*"c
+        Me.btnYahooConnect.Name = "btnYahooConnect"
+        Me.btnYahooConnect.Text = "Connect"
+        Me.btnYahooDisconnect.Name = "btnYahooDisconnect"
+        Me.btnYahooDisconnect.Text = "Disconnect"
+        Me.lblStatusYahooIn.Name = "lblStatusYahooIn"
+        Me.lblStatusYahooIn.AutoSize = True
+        Me.PanelLogin.SetFlowBreak(Me.lblStatusYahooIn, True)
+        Me.lblFb.Text = "Facebook In (account, password):"
+        Me.lblFb.AutoSize = True
+        Me.txtFbId.Name = "txtFbId"
+        Me.txtFbPwd.Name = "txtFbPwd"
+        Me.txtFbPwd.PasswordChar = "*"c
+        Me.btnFbConnect.Name = "btnFbConnect"
+        Me.btnFbConnect.Text = "Connect"
+        Me.btnFbDisconnect.Name = "btnFbDisconnect"
+        Me.btnFbDisconnect.Text = "Disconnect"
         '
         'frmMain
         '
@@ -180,6 +212,17 @@ Partial Class frmMain
     Friend WithEvents btnGtalkConnect As System.Windows.Forms.Button
     Friend WithEvents btnGtalkDisconnect As System.Windows.Forms.Button
     Friend WithEvents lblStatusGtalk As System.Windows.Forms.Label
+    Friend WithEvents lblYahoo As System.Windows.Forms.Label
+    Friend WithEvents txtYahooId As System.Windows.Forms.TextBox
+    Friend WithEvents txtYahooPwd As System.Windows.Forms.TextBox
+    Friend WithEvents btnYahooConnect As System.Windows.Forms.Button
+    Friend WithEvents btnYahooDisconnect As System.Windows.Forms.Button
+    Friend WithEvents lblStatusYahooIn As System.Windows.Forms.Label
+    Friend WithEvents lblFb As System.Windows.Forms.Label
+    Friend WithEvents txtFbId As System.Windows.Forms.TextBox
+    Friend WithEvents txtFbPwd As System.Windows.Forms.TextBox
+    Friend WithEvents btnFbConnect As System.Windows.Forms.Button
+    Friend WithEvents btnFbDisconnect As System.Windows.Forms.Button
     Friend WithEvents txtLogView As System.Windows.Forms.TextBox
     Friend WithEvents CsvTimer As System.Windows.Forms.Timer
     Friend WithEvents ServerUploadTimer As System.Windows.Forms.Timer

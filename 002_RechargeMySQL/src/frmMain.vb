@@ -228,7 +228,9 @@ Public Class frmMain
                 End Using
             Next
         End Using
+        Dim selected As Integer = If(dgvChannels.CurrentCell Is Nothing, 0, dgvChannels.CurrentCell.RowIndex)
         dgvChannels.DataSource = table
+        If selected < dgvChannels.Rows.Count Then dgvChannels.CurrentCell = dgvChannels.Rows(selected).Cells(0)
     End Sub
 
     Private Function SelectedChannel() As DataGridViewRow
@@ -318,7 +320,55 @@ Public Class frmMain
     Private Sub LogTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles LogTimer.Tick
         Dim text As String = ErrorLogTab & NotifyLog & HttpLog & GtalkLog & YahooLog & FbLog
         If txtLogView.Text <> text Then txtLogView.Text = text
+        If YahooIn Then lblStatusYahooIn.Text = "Logged In" Else If Not YahooConnectIn And lblStatusYahooIn.Text <> "" Then lblStatusYahooIn.Text = "Logged Out"
+        If FbIn Then lblStatusFbIn.Text = "Logged In" Else If Not FbConnectIn And lblStatusFbIn.Text = "Logged In" Then lblStatusFbIn.Text = "Logged Out"
     End Sub
+
+#Region "Yahoo In and Facebook In"
+    Private Sub btnYahooConnect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnYahooConnect.Click
+        If YahooConnectIn Then Return
+        YahooConnectIn = True
+        Ping_runProcess = New Process
+        Ping_runStartInfo = New ProcessStartInfo
+        ArrayListRequestQueueIn = New ArrayList
+        lblStatusYahooIn.Text = "Connecting..."
+        ObjYahooRead = New YahooRead(JarPath & " " & txtYahooId.Text.Trim & " " & txtYahooPwd.Text)
+        thr_YahooRead = New Thread(AddressOf ObjYahooRead.ReadMessage) With {.IsBackground = True}
+        thr_YahooRead.Start()
+        ObjYahooWrite = New YahooWrite
+        thr_YahooWrite = New Thread(AddressOf ObjYahooWrite.WriteMessage) With {.IsBackground = True}
+        thr_YahooWrite.Start()
+    End Sub
+
+    Private Sub btnYahooDisconnect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnYahooDisconnect.Click
+        WId = txtYahooId.Text.Trim
+        WMessage = "Loggout"
+        Sent = True
+        YahooIn = False
+    End Sub
+
+    Private Sub btnFbConnect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFbConnect.Click
+        If FbConnectIn Then Return
+        FbConnectIn = True
+        Ping_runProcessFb = New Process
+        Ping_runStartInfoFb = New ProcessStartInfo
+        ArrayListRequestQueueInFb = New ArrayList
+        lblStatusFbIn.Text = "Connecting..."
+        ObjFbRead = New FbRead(FbJarPath & " " & txtFbId.Text.Trim & " " & txtFbPwd.Text)
+        thr_FbRead = New Thread(AddressOf ObjFbRead.ReadMessage) With {.IsBackground = True}
+        thr_FbRead.Start()
+        ObjFbWrite = New FbWrite
+        thr_FbWrite = New Thread(AddressOf ObjFbWrite.WriteMessage) With {.IsBackground = True}
+        thr_FbWrite.Start()
+    End Sub
+
+    Private Sub btnFbDisconnect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFbDisconnect.Click
+        WIdFb = txtFbId.Text.Trim
+        WMessageFb = "Loggout"
+        SentFb = True
+        FbIn = False
+    End Sub
+#End Region
 
     ''' <summary>HTTP GET of the gateway URL: the trimmed body, or the error text when it fails.</summary>
     Function SendSmsViaUrl(ByVal url As String, ByVal kind As String, ByVal timeoutMs As Integer) As String

@@ -37,7 +37,7 @@ CREATE TABLE channelbalance (ChannelId VARCHAR(20) PRIMARY KEY, Balance DECIMAL(
   Min VARCHAR(20), Max VARCHAR(20), AllowedUsers VARCHAR(255), Delay VARCHAR(20), Series VARCHAR(255), NtAllowedSeries VARCHAR(255), Active VARCHAR(20));
 CREATE TABLE cominfo (Channel VARCHAR(20) PRIMARY KEY, SimSms VARCHAR(20), SimApp VARCHAR(255), SettingName VARCHAR(100), ComPort VARCHAR(50),
   Balance VARCHAR(50), InboundCarrier TINYINT(1), Outbound_Carrier TINYINT(1), Rejaction_2digit TINYINT(1), Enable_Addrange TINYINT(1),
-  Modem VARCHAR(100), Field11 VARCHAR(100), Pre_Paid TINYINT(1), Field13 VARCHAR(100), Field14 VARCHAR(20), Field15 VARCHAR(20),
+  Modem VARCHAR(100), Account VARCHAR(100), Pre_Paid TINYINT(1), AccountPassword VARCHAR(100), Field14 VARCHAR(20), Field15 VARCHAR(20),
   Field16 VARCHAR(20), Field17 VARCHAR(20));
 CREATE TABLE comportsetting (Comport VARCHAR(20) PRIMARY KEY, BaudRate VARCHAR(20), Parity VARCHAR(20), DataBits VARCHAR(20), StopBits VARCHAR(20), HndShake VARCHAR(20));
 CREATE TABLE portsetting (PortName VARCHAR(20) PRIMARY KEY, HttpPort VARCHAR(10));
