@@ -193,8 +193,8 @@ Public Class frmComplain
         ' The filters are reset only when the panel opens, so clicking Search while it is already
         ' showing keeps what was entered.
         If Panel1.Visible = False Then
-            dtpfrom.Text = Now()
-            dtpto.Text = Now()
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             cmbsertype.Text = ""
@@ -366,8 +366,8 @@ Public Class frmComplain
     End Sub
 
     Private Sub cmdreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdreset.Click
-        dtpfrom.Text = Now()
-        dtpto.Text = Now()
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         cmbsertype.Text = ""

@@ -237,7 +237,7 @@ Public Class frmCouponEntryDetails
     Private Sub serachtool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles serachtool.Click
         ' Returning here keeps the filters already entered in the open panel.
         If Panel1.Visible = True Then Exit Sub
-        dtpfrom.Text = Now() : dtpto.Text = Now()
+        dtpfrom.Value = Now : dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtVno.Clear()
@@ -305,7 +305,7 @@ Public Class frmCouponEntryDetails
         End If
     End Sub
     Private Sub cmdreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdreset.Click
-        dtpfrom.Text = Now() : dtpto.Text = Now()
+        dtpfrom.Value = Now : dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtVno.Clear()

@@ -244,8 +244,8 @@ Public Class frmCrDrDetail
         ' Fields are reset only when the panel is hidden, so pressing Search again while it is
         ' open keeps what was typed.
         If Panel1.Visible = False Then
-            dtpfrom.Text = Now
-            dtpto.Text = Now()
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             txtmobile.Clear()
@@ -350,8 +350,8 @@ Public Class frmCrDrDetail
         Panel1.Hide()
     End Sub
     Private Sub cmdreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdreset.Click
-        dtpfrom.Text = Now
-        dtpto.Text = Now()
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtmobile.Clear()

@@ -34,8 +34,8 @@ Public Class frmCrossCreditCheck
     Dim operation As Object
     Dim GetAns() As String
     Private Sub frmCrossCreditCheck_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        DateTimePicker1.Text = Now()
-        DateTimePicker2.Text = Now()
+        DateTimePicker1.Value = Now
+        DateTimePicker2.Value = Now
     End Sub
     Private Sub CreateColumn(ByVal s As String, ByVal w As Integer)
         col = New ColumnHeader
@@ -323,8 +323,8 @@ Public Class frmCrossCreditCheck
     Private Sub serachtool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles serachtool.Click
         Panel3.Visible = True
         ' Resets the pickers but leaves the previous dates in the text boxes.
-        DateTimePicker1.Text = Now()
-        DateTimePicker2.Text = Now()
+        DateTimePicker1.Value = Now
+        DateTimePicker2.Value = Now
     End Sub
     Public Sub checkrecords()
         ' Sets the list query that ReadFolder runs, so this must be called before ReadFolder. Both

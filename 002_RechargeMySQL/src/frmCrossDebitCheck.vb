@@ -26,8 +26,8 @@ Public Class frmCrossDebitCheck
     ''' closes, and checkrecords needs both boxes to hold a parseable date.
     ''' </summary>
     Private Sub frmCrossDebitCheck_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
     End Sub
     Private Sub CreateColumn(ByVal s As String, ByVal w As Integer)
         col = New ColumnHeader
@@ -376,8 +376,8 @@ Public Class frmCrossDebitCheck
         Panel1.Visible = True
         ' Only the pickers reset to today. The text boxes keep the previous range until a calendar
         ' is opened and closed.
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
     End Sub
 
     Private Sub alltool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles alltool.Click

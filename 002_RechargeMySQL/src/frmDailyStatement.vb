@@ -544,8 +544,8 @@ Public Class frmDailyStatement
         ' Fields reset only when the panel opens. Clicking while it is already open keeps what was
         ' typed.
         If Panel1.Visible = False Then
-            dtpfrom.Text = Now
-            dtpto.Text = Now
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             txtuname.Clear()
@@ -609,8 +609,8 @@ Public Class frmDailyStatement
 
     End Sub
     Public Sub SrchClear()
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtmobile.Clear()

@@ -261,7 +261,7 @@ Public Class frmDailyStmntClosing
     Private Sub serachtool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles serachtool.Click
         ' Opening the panel while it is already visible does nothing, so text typed there is kept.
         If Panel1.Visible = False Then
-            dtpfrom.Text = Now
+            dtpfrom.Value = Now
             txtdtfrom.Clear()
             txtdtfrom.Focus()
             Panel1.Show()
@@ -312,7 +312,7 @@ Public Class frmDailyStmntClosing
         End If
     End Sub
     Public Sub SrchClear()
-        dtpfrom.Text = Now
+        dtpfrom.Value = Now
         txtdtfrom.Clear()
         txtdtfrom.Focus()
     End Sub

@@ -166,8 +166,8 @@ Public Class frmDailyUsage
         If Panel1.Visible = False Then
             ' The pickers reset to today, but the search reads the text boxes. Those stay empty
             ' until a date is picked or typed.
-            dtpfrom.Text = Now
-            dtpto.Text = Now
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             txtuname.Clear()
@@ -215,8 +215,8 @@ Public Class frmDailyUsage
 
     End Sub
     Sub SrchClear()
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtuname.Clear()

@@ -133,8 +133,8 @@ Public Class frmDailyUsageByUser
         ' Clicking Search while the panel is already open does nothing, which keeps any values the
         ' user has entered.
         If Panel1.Visible = False Then
-            dtpfrom.Text = Now
-            dtpto.Text = Now
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             txtuname.Clear()
@@ -176,8 +176,8 @@ Public Class frmDailyUsageByUser
         Panel1.Hide()
     End Sub
     Sub SrchClear()
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtuname.Clear()

@@ -105,7 +105,7 @@ Partial Class frmDailyUsageDateWise
         'dtpto
         '
         Me.dtpto.CalendarFont = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.dtpto.CustomFormat = ""
+        Me.dtpto.CustomFormat = "yyyy-MM-dd"
         Me.dtpto.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtpto.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpto.Location = New System.Drawing.Point(375, 15)
@@ -118,7 +118,7 @@ Partial Class frmDailyUsageDateWise
         'dtpfrom
         '
         Me.dtpfrom.CalendarFont = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.dtpfrom.CustomFormat = ""
+        Me.dtpfrom.CustomFormat = "yyyy-MM-dd"
         Me.dtpfrom.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtpfrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpfrom.Location = New System.Drawing.Point(221, 14)

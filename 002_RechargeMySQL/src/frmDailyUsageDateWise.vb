@@ -186,8 +186,8 @@ Public Class frmDailyUsageDateWise
         ' The fields are reset only when the panel is hidden, so clicking again while it is open
         ' keeps what was typed.
         If Panel1.Visible = False Then
-            dtpfrom.Text = Now
-            dtpto.Text = Now
+            dtpfrom.Value = Now
+            dtpto.Value = Now
 
             txtdtfrom.Clear()
             txtdtto.Clear()
@@ -245,8 +245,8 @@ Public Class frmDailyUsageDateWise
         End If
     End Sub
     Public Sub SrchClear()
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
 
         txtdtfrom.Clear()
         txtdtto.Clear()

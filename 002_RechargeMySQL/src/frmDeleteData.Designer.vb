@@ -61,7 +61,7 @@ Partial Class frmDeleteData
         'dp1
         '
         Me.dp1.CalendarFont = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.dp1.CustomFormat = ""
+        Me.dp1.CustomFormat = "yyyy-MM-dd"
         Me.dp1.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dp1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dp1.Location = New System.Drawing.Point(581, 46)

@@ -371,7 +371,7 @@ Public Class frmDeleteData
         flag = False
         ChkDate = False
         txtdate.Text = ""
-        dp1.Text = Now()
+        dp1.Value = Now
         RchCnt = 0
         InbCnt = 0
         CrCnt = 0

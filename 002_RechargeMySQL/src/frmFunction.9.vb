@@ -61,6 +61,14 @@ Partial Public Class frmFunction
         LoadRows("select * from service_down", Service_Down_Dictionary, KeyOf("user", "service", "apptype"), AddressOf Service_DownRow)
         LoadRows("select * from offer_cross_check_active", Offer_Cross_Check_Active_Dictionary, KeyOf("service"), AddressOf Offer_Cross_Check_ActiveRow)
         LoadRows("select * from ExtraCommision", ExtraCommDictionary, KeyOf("User", "Service", "AppType"), AddressOf ExtraCommRow)
+        LoadRows("select * from offer_commission", Offer_Commission_Dictionary, KeyOf("Service"), AddressOf Offer_CommissionRow)
+    End Sub
+
+    Sub UpdateOffer_Commission(ByVal service As String)
+        SyncLock Offer_Commission_Dictionary
+            Offer_Commission_Dictionary.Remove(LCase(service))
+        End SyncLock
+        LoadRows("select * from offer_commission where Service=@p0", Offer_Commission_Dictionary, KeyOf("Service"), AddressOf Offer_CommissionRow, service)
     End Sub
 
     Sub ChckGlobalSettings()
@@ -264,6 +272,10 @@ Partial Public Class frmFunction
 
     Private Function Extra_Message_ParserRow(ByVal dr As MySqlDataReader) As Object
         Return New DictExtra_Msg_Parser With {.ChannelIdd = dr("ChannelId").ToString, .Servicee = dr("Service").ToString, .Rr_2_Stvv = dr("Rr_To_Stv").ToString, .Stv_2_Rrr = dr("Stv_To_Rr").ToString}
+    End Function
+
+    Private Function Offer_CommissionRow(ByVal dr As MySqlDataReader) As Object
+        Return New DictOffer_Commission With {.Servicee = dr("Service").ToString, .Phrasee = dr("Phrase").ToString, .Grammarr = dr("Grammar").ToString, .SenderIdd = dr("SenderId").ToString}
     End Function
 
     Private Function ExtraCommRow(ByVal dr As MySqlDataReader) As Object

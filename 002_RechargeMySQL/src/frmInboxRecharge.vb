@@ -281,8 +281,8 @@ Public Class frmInboxRecharge
         ' typed. AllClick is cleared so paging no longer shows the whole table.
         If Not Panel1.Visible Then
             AllClick = False
-            dtpfrom.Text = Now
-            dtpto.Text = Now
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             txtmobile.Clear()
@@ -590,8 +590,8 @@ Public Class frmInboxRecharge
     End Sub
 
     Private Sub cmdreset_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdreset.Click
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtmobile.Clear()

@@ -244,8 +244,8 @@ Public Class frmPaymentCrossCheck
     Private Sub frmPaymentCrossCheck_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The text boxes, not the pickers, feed the search. Clearing them means a date must be
         ' picked or typed before searching.
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
     End Sub

@@ -11,8 +11,8 @@ Public Class frmR_Offer_Calculation
         str = ""
         ext = ""
         ' The text boxes mirror the pickers, and the searches parse them with Convert.ToDateTime.
-        dtpfrom.Text = Now
-        dtpto.Text = Now
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Text = dtpfrom.Text
         txtdtto.Text = dtpto.Text
         getServices()

@@ -155,7 +155,7 @@ Partial Class frmRefundCrossCheck
         'DpTo
         '
         Me.DpTo.CalendarFont = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DpTo.CustomFormat = ""
+        Me.DpTo.CustomFormat = "yyyy-MM-dd"
         Me.DpTo.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DpTo.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DpTo.Location = New System.Drawing.Point(375, 15)
@@ -168,7 +168,7 @@ Partial Class frmRefundCrossCheck
         'DpFrom
         '
         Me.DpFrom.CalendarFont = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DpFrom.CustomFormat = ""
+        Me.DpFrom.CustomFormat = "yyyy-MM-dd"
         Me.DpFrom.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DpFrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DpFrom.Location = New System.Drawing.Point(221, 14)

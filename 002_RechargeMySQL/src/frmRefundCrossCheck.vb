@@ -27,8 +27,8 @@ Public Class frmRefundCrossCheck
     Dim searchCreditType As String
     Dim searchAmount As String
     Private Sub frmRefundCrossCheck_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        DpFrom.Text = Now
-        DpTo.Text = Now
+        DpFrom.Value = Now
+        DpTo.Value = Now
         txtDtFrom.Clear()
 
         txtDtTo.Clear()
@@ -36,8 +36,8 @@ Public Class frmRefundCrossCheck
         cmbcredittype.Text = ""
     End Sub
     Private Sub serachtool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles serachtool.Click
-        DpFrom.Text = Now
-        DpTo.Text = Now
+        DpFrom.Value = Now
+        DpTo.Value = Now
         txtDtFrom.Clear()
 
         txtDtTo.Clear()
@@ -150,8 +150,8 @@ Public Class frmRefundCrossCheck
 
     End Sub
     Private Sub cmdreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdreset.Click
-        DpFrom.Text = Now
-        DpTo.Text = Now
+        DpFrom.Value = Now
+        DpTo.Value = Now
         txtDtFrom.Clear()
 
         txtDtTo.Clear()

@@ -241,8 +241,8 @@ Public Class frmSimTally
         If Panel1.Visible = False Then
             ' The pickers are reset to today before the panel is shown. The text boxes start empty
             ' and must be filled before a search runs.
-            dtpfrom.Text = Now()
-            dtpto.Text = Now()
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             txtdtfrom.Focus()
@@ -271,8 +271,8 @@ Public Class frmSimTally
         End If
     End Sub
     Sub SrchClear()
-        dtpfrom.Text = Now()
-        dtpto.Text = Now()
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtdtfrom.Focus()

@@ -185,8 +185,8 @@ Partial Public Class frmStatement
     End Sub
     Private Sub serachtool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles serachtool.Click
         If (Panel1.Visible = False) Then
-            dtpfrom.Text = Now()
-            dtpto.Text = Now()
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             txtuname.Clear()
@@ -227,8 +227,8 @@ Partial Public Class frmStatement
         SrchClear()
     End Sub
     Sub SrchClear()
-        dtpfrom.Text = Now()
-        dtpto.Text = Now()
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         txtmobile.Clear()

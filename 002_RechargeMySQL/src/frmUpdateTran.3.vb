@@ -184,8 +184,8 @@ Partial Public Class frmUpdateTran
         ' Criteria are reset only when the panel is hidden, so an open search keeps what was
         ' typed.
         If Panel1.Visible = False Then
-            dtpfrom.Text = Now
-            dtpto.Text = Now
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             cmbsertype.Text = ""

@@ -161,8 +161,8 @@ Partial Public Class frmUpdateTran
     Private Sub cmdreset_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdreset.Click
         ' Only the date, service type and service fields are cleared. The user, status and mobile
         ' filters keep their values.
-        dtpfrom.Text = Now()
-        dtpto.Text = Now()
+        dtpfrom.Value = Now
+        dtpto.Value = Now
         txtdtfrom.Clear()
         txtdtto.Clear()
         cmbsertype.Text = ""

@@ -90,8 +90,8 @@ Public Class frmUserSearch
 
     Private Sub serachtool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles serachtool.Click
         If Panel1.Visible = False Then
-            dtpfrom.Text = Now
-            dtpto.Text = Now
+            dtpfrom.Value = Now
+            dtpto.Value = Now
             txtdtfrom.Clear()
             txtdtto.Clear()
             txtmobile.Clear()

@@ -1,0 +1,82 @@
+''' <summary>The screens that existing buttons open: Credit/Debit detail, the credit-debit tally and the R-offer message setting.</summary>
+Public Class ScreenTests
+    Public Sub New()
+        TestDb.Start()
+    End Sub
+
+    ''' <summary>frmUserSearch with one user checked, then one of its buttons.</summary>
+    Private Shared Sub FromUserSearch(ByVal user As String, ByVal click As Action(Of frmUserSearch))
+        Dim search As New frmUserSearch
+        search.Show()
+        search.lsvinbox.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(1).Text = user).Checked = True
+        click(search)
+        search.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CreditOfTheCheckedUserListsItsCreditRows()
+        AddUser("crview", "9122222222", "admin", 0)
+        ObjFunction.CreditWithBalance("crview", "Balance", "admin", 70, "top up", 0)
+        FromUserSearch("crview", Sub(s) s.credittool.PerformClick())
+        Dim rows As DataTable = ObjCredit.dgvDetail.DataSource
+        Assert.Equal(70D, CDec(rows.Rows.Cast(Of DataRow)().Single()("Amount")))
+        Assert.Equal("", sqlWelmevia)
+        ObjCredit.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DebitOfTheCheckedUserListsItsDebitRows()
+        AddUser("drview", "9122222223", "admin", 100)
+        ObjFunction.DebitWithBalance("drview", "Recharge", "admin", 25, "recharge", 0)
+        FromUserSearch("drview", Sub(s) s.debittool.PerformClick())
+        Dim rows As DataTable = ObjDebit.dgvDetail.DataSource
+        Assert.Equal(25D, CDec(rows.Rows.Cast(Of DataRow)().Single()("Amount")))
+        ObjDebit.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TheTallyOfACheckedDayShowsTransfersBesideTheirCreditAndDebitRows()
+        Exec("insert into crdrdetail values (9201, 'tally1', 'Cash', 'Balance', 80, 'tally1', 'admin', 0, 80, 500, 420, 'Manually', '127.0.0.1', now(), '*', '*', '*')")
+        ObjFunction.CreditWithBalance("tally1", "Balance", "admin", 80, "transfer", 0)
+        Dim check As New frmPaymentCrossCheck
+        check.Show()
+        check.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        check.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        check.cmdsearch.PerformClick()
+        For Each item As ListViewItem In check.lsvCr.Items
+            item.Checked = True
+        Next
+        check.btnChkCr.PerformClick()
+        Assert.Equal(Now.ToString("yyyy-MM-dd"), CStr(CrDrDate))
+        Assert.StartsWith("Transfers : ", ObjTallyCrDr.lblTransfer.Text)
+        Assert.Contains(CType(ObjTallyCrDr.dgvTransfer.DataSource, DataTable).Rows.Cast(Of DataRow)(), Function(r) CStr(r("UserName")) = "tally1")
+        Assert.Contains(CType(ObjTallyCrDr.dgvCredit.DataSource, DataTable).Rows.Cast(Of DataRow)(), Function(r) CStr(r("UserName")) = "tally1" AndAlso CDec(r("Amount")) = 80)
+        ObjTallyCrDr.Close()
+        check.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AnROfferSettingSavedOnItsScreenLetsTheCalculationFindTheServicesMessages()
+        Exec("insert ignore into GlobalService values ('roffer', 'RO', 0, 0, 0, 0, 0)")
+        Exec("insert into received values (9301, 'ROFFER', 'Offer applied Rs 249 for 9855555555', now(), 'Channel1', false), (9302, 'OTHER', 'Offer applied Rs 99 for 9855555556', now(), 'Channel1', false)")
+        Dim setting As New frmR_Offer_Message_Setting
+        setting.Show()
+        setting.cmbService.Text = "roffer"
+        setting.txtPhrase.Text = "Offer applied"
+        setting.txtGrammar.Text = "Offer applied Rs <amt> for <mobileno>"
+        setting.txtSenderId.Text = "ROFFER"
+        setting.btnSave.PerformClick()
+        setting.Close()
+        Assert.True(Offer_Commission_Dictionary.ContainsKey("roffer"))
+
+        Dim calculation As New frmR_Offer_Calculation
+        calculation.Show()
+        calculation.cmbservice.SelectedItem = "roffer"
+        calculation.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        calculation.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        calculation.cmdsearch.PerformClick()
+        Assert.Equal(1, calculation.dgOffer.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+        Assert.Equal("249", calculation.dgOffer.Rows(0).Cells(2).Value.ToString.Trim)
+        calculation.Close()
+    End Sub
+End Class
