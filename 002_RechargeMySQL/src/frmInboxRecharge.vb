@@ -302,7 +302,7 @@ Public Class frmInboxRecharge
         Panel1.Hide()
     End Sub
 
-    Private Sub cmdok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdok.Click
         Panel2.Hide()
     End Sub
 

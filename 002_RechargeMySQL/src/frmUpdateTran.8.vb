@@ -207,7 +207,7 @@ Partial Public Class frmUpdateTran
     ''' Only the first matching user is used. If there is no match, the combo box keeps its earlier
     ''' text.
     ''' </summary>
-    Private Sub txtMob_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtMob_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMob.Leave
         'function to find user name when mob is entered
         Dim con As New MySqlConnection(constr1)
         Using con
@@ -223,7 +223,7 @@ Partial Public Class frmUpdateTran
         End Using
     End Sub
 
-    Private Sub cmbUser_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbUser_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbUser.SelectedIndexChanged
         'function to find userid when user name is selected
         Dim con As New MySqlConnection(constr1)
         Using con
@@ -239,7 +239,7 @@ Partial Public Class frmUpdateTran
         End Using
     End Sub
 
-    Private Sub txtUserID_Leave_1(ByVal sender As System.Object, ByVal e As System.EventArgs)  'function to find username if userid is entered
+    Private Sub txtUserID_Leave_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtUserID.Leave  'function to find username if userid is entered
         Dim con As New MySqlConnection(constr1)
         Using con
             Using com As MySqlCommand = New MySqlCommand("select UName from Userinfo where Uid=@uid", con)

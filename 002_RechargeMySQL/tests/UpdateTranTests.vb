@@ -1,0 +1,124 @@
+''' <summary>frmUpdateTran (a channel's Recharge Information): the status buttons and Auto Correction 2.</summary>
+Public Class UpdateTranTests
+    Private Shared nextNo As Integer = 1100
+    Private ReadOnly channel As String
+
+    Public Sub New()
+        TestDb.Start()
+        nextNo += 20
+        channel = "Channel" & (InputChannel + 11 + (nextNo \ 20) Mod 15)
+        AddUser("tranuser", "9188888888", "admin", 1000)
+        Exec("delete from channelbalance where ChannelId=@p0", channel)
+        Exec("insert into channelbalance (ChannelId, Balance) values (@p0, 5000)", channel)
+    End Sub
+
+    ''' <summary>Today's rows on the test's channel with these statuses (oldest first); returns their AutoNo.</summary>
+    Private Function Rows(ByVal ParamArray rowsOf As (Status As String, Amount As Integer, SimBalance As Integer)()) As Integer()
+        Dim numbers As New List(Of Integer)
+        For Each r In rowsOf
+            nextNo += 1
+            Exec("insert into rechargetable values (@p0, 'Sim', '0', '*', 'bsnl', 'RR', @p1, @p2, @p3, '0', @p4, '0', '0', now(), '*', '*', '*', '*', '*', now(), 'tranuser', '9866666666', 0, 'sms', '127.0.0.1', '*')", nextNo, r.Amount, channel, r.Status, r.SimBalance)
+            numbers.Add(nextNo)
+        Next
+        Return numbers.ToArray()
+    End Function
+
+    ''' <summary>Opens the channel's screen as the main window does, checks every row and clicks the button.</summary>
+    Private Sub Click(ByVal button As Func(Of frmUpdateTran, Button))
+        recharge_info_channel_no = channel
+        recharge_info_service = "bsnl"
+        ObjRecharge = New frmUpdateTran
+        ObjRecharge.Show()
+        For Each row As DataGridViewRow In ObjRecharge.dgvRecharge.Rows
+            row.Cells(0).Value = True
+        Next
+        button(ObjRecharge).Visible = True
+        button(ObjRecharge).PerformClick()
+        ObjRecharge.Close()
+    End Sub
+
+    Private Shared Function Status(ByVal autoNo As Integer) As String
+        Return CStr(Scalar("select Status from rechargetable where AutoNo=@p0", autoNo))
+    End Function
+
+    Private Shared Function Notified(ByVal autoNo As Integer) As Boolean
+        Return CLng(Scalar("select count(*) from notify where AutoNo=@p0", autoNo)) = 1
+    End Function
+
+    Private Shared Function Balance() As Decimal
+        Return CDec(Scalar("select Balance from userinfo where UName='tranuser'"))
+    End Function
+
+    <Fact>
+    Public Sub FailToSuccessWithNotifyChargesAndSendsTheNoticeAgain()
+        Dim no = Rows(("Failed", 30, 0))(0)
+        Exec("insert into notify values (@p0, true, 'sent')", no)
+        Click(Function(f) f.btnFtoSwithNotify)
+        Assert.Equal("Success", Status(no))
+        Assert.Equal(970D, Balance())
+        Assert.False(CBool(Scalar("select ReadMsg from notify where AutoNo=@p0", no)))
+    End Sub
+
+    <Fact>
+    Public Sub SuccessToFailWithNotifyRefundsAndQueuesTheNotice()
+        Dim no = Rows(("Success", 40, 0))(0)
+        Click(Function(f) f.btnStoFwithNotify)
+        Assert.Equal("Failed", Status(no))
+        Assert.Equal(1040D, Balance())
+        Assert.False(CBool(Scalar("select ReadMsg from notify where AutoNo=@p0", no)))
+    End Sub
+
+    <Fact>
+    Public Sub InProcessToFailedNotifiesWithoutRefund()
+        Dim no = Rows(("InProcess", 25, 0))(0)
+        Click(Function(f) f.btnInProcess)
+        Assert.Equal("Failed", Status(no))
+        Assert.Equal(1000D, Balance())
+        Assert.True(Notified(no))
+    End Sub
+
+    <Fact>
+    Public Sub InProcessToSuccessChargesTheUserAndTheChannelAndNotifies()
+        Dim no = Rows(("InProcess", 25, 0))(0)
+        Click(Function(f) f.btnInpToSuccess)
+        Assert.Equal("Success", Status(no))
+        Assert.Equal(975D, Balance())
+        Assert.Equal(4975D, CDec(Scalar("select Balance from channelbalance where ChannelId=@p0", channel)))
+        Assert.True(Notified(no))
+    End Sub
+
+    <Fact>
+    Public Sub InProcessToTimeoutChargesWithoutNotice()
+        Dim no = Rows(("InProcess", 25, 0))(0)
+        Click(Function(f) f.btnInpToTimeout)
+        Assert.Equal("Timeout", Status(no))
+        Assert.Equal(975D, Balance())
+        Assert.False(Notified(no))
+    End Sub
+
+    <Fact>
+    Public Sub ResendPutsTimeoutsAndResendFailPutsFailuresBackToPendingCountingThem()
+        Dim numbers = Rows(("Timeout", 10, 0), ("Failed", 20, 0), ("Success", 30, 0))
+        Click(Function(f) f.btnReProcess)
+        Assert.Equal({"Pending", "Failed", "Success"}, numbers.Select(AddressOf Status).ToArray())
+        Click(Function(f) f.btnResendFail)
+        Assert.Equal({"Pending", "Pending", "Success"}, numbers.Select(AddressOf Status).ToArray())
+        Assert.Equal({1L, 1L, 0L}, numbers.Select(Function(n) CLng(Scalar("select ReProcess_Count from rechargetable where AutoNo=@p0", n))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub AutoCorrection2DecidesTheTimeoutsFromTheSimBalance()
+        ' Sim balance 1000 before; 50 and 20 were sent as Timeouts; the last Success (10) leaves 970: only the 20 went through.
+        Dim numbers = Rows(("Success", 5, 1000), ("Timeout", 50, 0), ("Timeout", 20, 0), ("Success", 10, 970))
+        Click(Function(f) f.btnAuto4)
+        Assert.Equal({"Success", "Failed", "Success", "Success"}, numbers.Select(AddressOf Status).ToArray())
+        Assert.Equal(1050D, Balance())
+    End Sub
+
+    <Fact>
+    Public Sub MatchValueFindsWhichAmountsMakeTheSumOrSaysFalse()
+        Dim t As New TestClass
+        Assert.Equal({"S", "F", "S"}, t.MatchValue({"x", "50", "20", "30", "y"}, 3, 80))
+        Assert.Equal({"False"}, t.MatchValue({"x", "50", "20", "30", "y"}, 3, 45))
+    End Sub
+End Class
