@@ -521,7 +521,7 @@ Public Class frmTimeoutRecharge
                     Try
                         ' A failing notify insert is logged and does not stop the loop, so the
                         ' status update above stays.
-                        com = New MySqlCommand("insert into notify values (" & no & ", false, '',false)", frmcon)
+                        com = New MySqlCommand("insert into notify values (" & no & ", false, '' )", frmcon)
                         com.ExecuteNonQuery()
                     Catch ex As Exception
                         ' Inserting at position 0 puts the newest entry at the top, and the
@@ -584,7 +584,7 @@ Public Class frmTimeoutRecharge
                     com.Parameters.AddWithValue("@chnl", chnl)
                     com.ExecuteNonQuery()
                     Try
-                        com = New MySqlCommand("insert into notify values (" & no & ", false, '',false )", frmcon)
+                        com = New MySqlCommand("insert into notify values (" & no & ", false, '' )", frmcon)
                         com.ExecuteNonQuery()
                     Catch ex As Exception
                         ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry In Noitfy Operation Failed:" & ex.Message & ex.StackTrace.ToString() & vbNewLine)

@@ -71,7 +71,11 @@ Module Modem
             messages(index) = Nothing
             Return ok
         End If
-        If command = "AT+STIN?" Then Return vbCrLf & "+STIN: 0" & vbCrLf & ok
+        ' SIM toolkit: after a restart the module says it is ready; each response to the SIM brings its next
+        ' proactive command.
+        If command = "AT+CFUN=1" Then Return ok & vbCrLf & "+WIND: 4" & vbCrLf
+        If command = "AT+STIN?" OrElse command.StartsWith("AT+STGR=") Then Return vbCrLf & "+STIN: 0" & vbCrLf & ok
+        If command.StartsWith("AT^SSTR=") Then Return ok & vbCrLf & "^SSTN: 37" & vbCrLf
         If command.StartsWith("AT+STGI=") Then Return vbCrLf & "+STGI: " & command.Substring(8) & ",""Menu""" & vbCrLf & ok
         If command.StartsWith("AT^SSTGI=") Then Return vbCrLf & "^SSTGI: " & command.Substring(9) & ",0" & vbCrLf & ok
         If command.StartsWith("AT") Then Return ok
