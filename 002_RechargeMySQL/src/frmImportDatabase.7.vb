@@ -225,7 +225,7 @@ Partial Public Class frmImportDatabase
             chkTableList.Items.Add("OfferSettings")
             chkTableList.Items.Add("PreUssdSetting")
             chkTableList.Items.Add("PreUssdStkSetting")
-            chkTableList.Items.Add("PurchaseSetting")
+            chkTableList.Items.Add("PurchaseSettings")
             chkTableList.Items.Add("Quantum")
             chkTableList.Items.Add("RechargeApiSetting")
             chkTableList.Items.Add("Reprocess")

@@ -8,6 +8,8 @@ Partial Public Class frmImportDatabase
     Private Sub btnImport_Click_1(sender As Object, e As EventArgs) Handles btnImport.Click
         ' The button stays disabled until both loops finish and the message box is closed.
         btnImport.Enabled = False
+        ' Made here rather than with the form: where no OleDb provider is installed, the form still opens.
+        If OledbCon Is Nothing Then OledbCon = New OleDbConnection
         ' The connection string is set only while the connection is closed, because an open
         ' connection's string cannot be changed. Connections stay open after a run, so a later
         ' click reuses the same file even if txtsfile1 has changed.

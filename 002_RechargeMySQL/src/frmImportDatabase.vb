@@ -4,7 +4,7 @@ Imports MySql.Data.MySqlClient
 Imports System.Data.OleDb
 Partial Public Class frmImportDatabase
     Dim MySqlCon As New MySqlConnection
-    Dim OledbCon As New OleDbConnection
+    Dim OledbCon As OleDbConnection
 
     Dim txtlog As String
 
