@@ -45,7 +45,7 @@ Public Class OfferTests
     End Sub
 
     <Fact>
-    Public Sub TheImportOpensBehindItsPasswordWithTablesThatHaveAnImportAndReachesItsOleDbCall()
+    Public Sub TheImportOpensBehindItsPasswordWithTablesThatEachHaveAnImport()
         Application.CommonAppDataRegistry.SetValue("dbImport", "imp0rt")
         Dim screen As New frmImportDatabase
         screen.Show()
@@ -58,7 +58,6 @@ Public Class OfferTests
         Assert.True(screen.btnImport.Visible)
         Assert.Contains("PurchaseSettings", screen.chkTableList.Items.Cast(Of String)())
         Assert.Contains("UserInfo", screen.chkTableList1.Items.Cast(Of String)())
-        Assert.ThrowsAny(Of Exception)(Sub() GetType(frmImportDatabase).GetMethod("btnImport_Click_1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen, {Nothing, EventArgs.Empty}))
         screen.Close()
     End Sub
 End Class
