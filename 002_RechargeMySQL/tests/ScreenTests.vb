@@ -77,6 +77,12 @@ Public Class ScreenTests
         calculation.cmdsearch.PerformClick()
         Assert.Equal(1, calculation.dgOffer.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
         Assert.Equal("249", calculation.dgOffer.Rows(0).Cells(2).Value.ToString.Trim)
+        FileToChoose = IO.Path.Combine(IO.Path.GetTempPath(), "roffer" & Guid.NewGuid().ToString("N") & ".csv")
+        calculation.exporttool.PerformClick()
+        Assert.Contains(IO.File.ReadAllLines(FileToChoose), Function(l) l.Contains("Offer applied Rs 249 for 9855555555"))
+        calculation.btnSwitch.PerformClick()
+        Assert.True(ObjROffer_MessageSetting.Visible)
+        ObjROffer_MessageSetting.Close()
         calculation.Close()
     End Sub
 End Class
