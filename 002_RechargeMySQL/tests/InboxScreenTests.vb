@@ -1,0 +1,48 @@
+''' <summary>The inbox and broadcast screens of the recharge menu.</summary>
+Public Class InboxScreenTests
+    Public Sub New()
+        TestDb.Start()
+    End Sub
+
+    <Fact>
+    Public Sub SendSmsToUserBroadcastsThroughTheGatewayToEveryActiveUser()
+        AddUser("activeone", "9133333331", "admin")
+        AddUser("inactiveone", "9133333332", "admin")
+        Exec("update userinfo set IsActive=False where UName='inactiveone'")
+        Using gateway As New TestHttpServer With {.Reply = "queued"}
+            InternetUrl4rmSettting = gateway.Url & "send?to=<mobileno>&text=<message>"
+            Dim screen As New frmSendSmsToUser
+            screen.Show()
+            screen.txtsmssend.Text = "Rates revised"
+            screen.btnSend.PerformClick()
+            Dim sent As String() = gateway.Requests.ToArray()
+            Assert.Contains("/send?to=9133333331&text=Rates revised", sent)
+            Assert.DoesNotContain("/send?to=9133333332&text=Rates revised", sent)
+            Dim active As Long = CLng(Scalar("select count(*) from userinfo where IsActive=True"))
+            Assert.Equal("Message send to  " & active & " contacts out of " & active, Messages.Last())
+            screen.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InboxRechargeListsSearchesMarksReadAndDeletes()
+        Exec("insert into received values (1601, 'BSNL', 'Recharge 9866000001 done', now(), 'Channel1', false), (1602, 'BSNL', 'Balance low', now(), 'Channel1', false)")
+        Dim screen As New frmInboxRecharge
+        screen.Show()
+        Dim check = Sub(autoNo As String)
+                        For Each row As DataGridViewRow In screen.dgvInbox.Rows
+                            row.Cells(0).Value = CStr(row.Cells(1).Value) = autoNo
+                        Next
+                    End Sub
+        Assert.Contains("1601", screen.dgvInbox.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
+        check("1601")
+        screen.markreadtool.PerformClick()
+        Assert.True(CBool(Scalar("select ReadMsg from received where AutoNo=1601")))
+        Assert.False(CBool(Scalar("select ReadMsg from received where AutoNo=1602")))
+        check("1602")
+        screen.deletetool.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from received where AutoNo=1602")))
+        Assert.Equal(1L, CLng(Scalar("select count(*) from received where AutoNo=1601")))
+        screen.Close()
+    End Sub
+End Class
