@@ -23,18 +23,66 @@ Public Class UpdateTranTests
         Return numbers.ToArray()
     End Function
 
-    ''' <summary>Opens the channel's screen as the main window does, checks every row and clicks the button.</summary>
-    Private Sub Click(ByVal button As Func(Of frmUpdateTran, Button))
+    ''' <summary>Opens the channel's screen as the main window does.</summary>
+    Private Function Open() As frmUpdateTran
         recharge_info_channel_no = channel
         recharge_info_service = "bsnl"
         ObjRecharge = New frmUpdateTran
         ObjRecharge.Show()
-        For Each row As DataGridViewRow In ObjRecharge.dgvRecharge.Rows
-            row.Cells(0).Value = True
+        Return ObjRecharge
+    End Function
+
+    ''' <summary>Checks the rows (every row when none is named) and clicks the button.</summary>
+    Private Sub Check(ByVal screen As frmUpdateTran, ByVal button As Func(Of frmUpdateTran, Object), ByVal ParamArray only As Integer())
+        For Each row As DataGridViewRow In screen.dgvRecharge.Rows
+            row.Cells(0).Value = only.Length = 0 OrElse only.Contains(CInt(row.Cells(1).Value))
         Next
-        button(ObjRecharge).Visible = True
-        button(ObjRecharge).PerformClick()
+        button(screen).Visible = True
+        button(screen).PerformClick()
+    End Sub
+
+    ''' <summary>Opens the channel's screen, checks every row and clicks the button.</summary>
+    Private Sub Click(ByVal button As Func(Of frmUpdateTran, Object))
+        Check(Open(), button)
         ObjRecharge.Close()
+    End Sub
+
+    Private Function Listed(ByVal screen As frmUpdateTran) As Integer()
+        Return screen.dgvRecharge.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells(1).Value IsNot Nothing).Select(Function(r) CInt(r.Cells(1).Value)).OrderBy(Function(n) n).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub TheListSearchesDeletesAndSwitchesToTheArchive()
+        Dim numbers = Rows(("Success", 10, 0), ("Timeout", 20, 0))
+        Dim screen = Open()
+        Assert.Equal(numbers, Listed(screen))
+        screen.serachtool.PerformClick()
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Details for Proper Search.", Messages.Last())
+        screen.cmbStatus.Text = "Timeout"
+        screen.cmdsearch.PerformClick()
+        Assert.Contains(numbers(1), Listed(screen))
+        Assert.DoesNotContain(numbers(0), Listed(screen))
+        screen.alltool.PerformClick()
+        Check(screen, Function(f) f.deletetool, numbers(1))
+        Assert.Equal(0L, CLng(Scalar("select count(*) from rechargetable where AutoNo=@p0", numbers(1))))
+        Assert.Equal({numbers(0)}, Listed(screen))
+        screen.btnSwitch.PerformClick()
+        Assert.Equal("Switch to Live", screen.btnSwitch.Text)
+        screen.Close()
+    End Sub
+
+    <Fact>
+    Public Sub InProcessToPendingTimeoutToSuccessAndTimeoutToFailedWithItsRefund()
+        Dim numbers = Rows(("InProcess", 10, 0), ("Timeout", 20, 0), ("Timeout", 30, 0))
+        Dim screen = Open()
+        Check(screen, Function(f) f.btnPending, numbers(0))
+        Check(screen, Function(f) f.btnSuc, numbers(1))
+        Check(screen, Function(f) f.btnFail, numbers(2))
+        screen.Close()
+        Assert.Equal({"Pending", "Success", "Failed"}, numbers.Select(AddressOf Status).ToArray())
+        Assert.True(Notified(numbers(1)) AndAlso Notified(numbers(2)))
+        Assert.Equal(1030D, Balance())
     End Sub
 
     Private Shared Function Status(ByVal autoNo As Integer) As String
