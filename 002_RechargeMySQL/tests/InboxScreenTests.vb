@@ -45,4 +45,25 @@ Public Class InboxScreenTests
         Assert.Equal(1L, CLng(Scalar("select count(*) from received where AutoNo=1601")))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub InboxRechargeSearchesByDateAndMobileAndCountsPerSender()
+        Exec("insert into received values (1611, 'SENDERA', 'Recharge done one', now(), 'Channel1', false), (1612, 'SENDERA', 'Recharge done two', now(), 'Channel1', false), (1613, 'SENDERB', 'Other', now(), 'Channel1', false)")
+        Dim screen As New frmInboxRecharge
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Details for Proper Search.", Messages.Last())
+        screen.txtmobile.Text = "SENDERA"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Details Proper Date for Search.", Messages.Last())
+        screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        screen.cmdsearch.PerformClick()
+        Dim found = screen.dgvInbox.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells(1).Value IsNot Nothing).Select(Function(r) CStr(r.Cells(1).Value)).OrderBy(Function(n) n).ToArray()
+        Assert.Equal({"1611", "1612"}, found)
+        screen.counttool.PerformClick()
+        Dim counted = screen.lsvcount.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "SENDERA")
+        Assert.Equal("2", counted.SubItems(1).Text)
+        screen.Close()
+    End Sub
 End Class
