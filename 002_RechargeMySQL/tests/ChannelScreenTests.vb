@@ -32,6 +32,11 @@ Public Class ChannelScreenTests
         ObjPendingRechInfo.btnPendingToFail.PerformClick()
         Assert.Equal("Failed", CStr(Scalar("select Status from rechargetable where AutoNo=1501")))
         Assert.Equal(1L, CLng(Scalar("select count(*) from notify where AutoNo=1501")))
+        Recharge(1504, "Pending")
+        ObjPendingRechInfo.alltool.PerformClick()
+        CheckAll(ObjPendingRechInfo.lsvinbox)
+        ObjPendingRechInfo.deletetool.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from rechargetable where AutoNo=1504")))
         ObjPendingRechInfo.Close()
     End Sub
 
@@ -53,6 +58,11 @@ Public Class ChannelScreenTests
         Assert.Equal("Failed", CStr(Scalar("select Status from rechargetable where AutoNo=1503")))
         Assert.Equal(540D, CDec(Scalar("select Balance from userinfo where UName='chanuser'")))
         Assert.Equal(1L, CLng(Scalar("select count(*) from notify where AutoNo=1503")))
+        Recharge(1505, "Timeout")
+        screen.alltool.PerformClick()
+        CheckAll(screen.lsvinbox)
+        screen.deletetool.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from rechargetable where AutoNo=1505")))
         screen.Close()
     End Sub
 End Class

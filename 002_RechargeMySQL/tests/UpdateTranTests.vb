@@ -6,7 +6,7 @@ Public Class UpdateTranTests
     Public Sub New()
         TestDb.Start()
         nextNo += 20
-        channel = "Channel" & (InputChannel + 11 + (nextNo \ 20) Mod 15)
+        channel = "Channel" & (InputChannel + 100 + nextNo \ 20)
         AddUser("tranuser", "9188888888", "admin", 1000)
         Exec("delete from channelbalance where ChannelId=@p0", channel)
         Exec("insert into channelbalance (ChannelId, Balance) values (@p0, 5000)", channel)
@@ -161,6 +161,37 @@ Public Class UpdateTranTests
         Click(Function(f) f.btnAuto4)
         Assert.Equal({"Success", "Failed", "Success", "Success"}, numbers.Select(AddressOf Status).ToArray())
         Assert.Equal(1050D, Balance())
+    End Sub
+
+    <Fact>
+    Public Sub AllPagesThroughTheChannelsRowsByLimitCount()
+        Dim numbers = Rows(("Success", 10, 0), ("Success", 11, 0), ("Success", 12, 0))
+        LimitCount = 2
+        Try
+            Dim screen = Open()
+            screen.alltool.PerformClick()
+            Assert.Equal({numbers(1), numbers(2)}, Listed(screen))
+            screen.cmdnext.PerformClick()
+            Assert.Equal({numbers(0)}, Listed(screen))
+            screen.cmdfirst.PerformClick()
+            Assert.Equal({numbers(1), numbers(2)}, Listed(screen))
+            screen.Close()
+        Finally
+            LimitCount = 100
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AutoCorrections1And3And4ScanTheDayAndReport()
+        Dim numbers = Rows(("Success", 5, 1000), ("Timeout", 30, 0), ("Success", 10, 960))
+        Click(Function(f) f.btnSyn)
+        Assert.Equal({"Success", "Success", "Success"}, numbers.Select(AddressOf Status).ToArray())
+        Dim scans As Func(Of frmUpdateTran, Object)() = {Function(f) f.btnAuto5, Function(f) f.btnAuto6}
+        For Each button In scans
+            Messages.Clear()
+            Click(button)
+            Assert.StartsWith("Auto Correction done for 0 Slots", Messages.Last())
+        Next
     End Sub
 
     <Fact>
