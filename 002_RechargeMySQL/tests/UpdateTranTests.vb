@@ -108,6 +108,16 @@ Public Class UpdateTranTests
     End Sub
 
     <Fact>
+    Public Sub FailToSuccessWithoutNotifyChargesAndLeavesTheNoticeAlone()
+        Dim no = Rows(("Failed", 30, 0))(0)
+        Exec("insert into notify values (@p0, true, 'sent')", no)
+        Click(Function(f) f.btnFtoSwithOutNotify)
+        Assert.Equal("Success", Status(no))
+        Assert.Equal(970D, Balance())
+        Assert.True(CBool(Scalar("select ReadMsg from notify where AutoNo=@p0", no)))
+    End Sub
+
+    <Fact>
     Public Sub SuccessToFailWithNotifyRefundsAndQueuesTheNotice()
         Dim no = Rows(("Success", 40, 0))(0)
         Click(Function(f) f.btnStoFwithNotify)
