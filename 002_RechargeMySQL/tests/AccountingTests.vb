@@ -30,6 +30,30 @@ Public Class AccountingTests
         screen.Close()
     End Sub
 
+    Private Shared Function Field(ByVal form As Form, ByVal name As String) As Control
+        Return form.Controls.Find(name, True).Single()
+    End Function
+
+    <Fact>
+    Public Sub AUserAddedOnTheUserScreenGetsANewIdAndReachesTheUserDictionary()
+        Dim screen As New frmUser
+        screen.Show()
+        screen.cmdadd.PerformClick()
+        Field(screen, "txtuser").Text = "newshop"
+        Field(screen, "txtmobile").Text = "9101010101"
+        Field(screen, "txtpin").Text = "4321"
+        Field(screen, "txtcity").Text = "Pune"
+        Field(screen, "txtemail").Text = "*"
+        screen.cmbTypeName.Text = "Dealer"
+        screen.cmbParent.Text = "admin"
+        screen.cmdsave.PerformClick()
+        Dim uid As String = CStr(Scalar("select UId from userinfo where UName='newshop'"))
+        Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where UId=@p0 and UName<>'newshop'", uid)))
+        Assert.Equal("newshop", UserDetailDictionary("9101010101").UserNamee)
+        Assert.Equal("admin", ModifyUserDictionary("newshop").Parentt)
+        screen.Close()
+    End Sub
+
     <Fact>
     Public Sub TheAccountingReminderOpensTheThreeCheckScreens()
         Dim reminder As New frmAccountingPopUp
