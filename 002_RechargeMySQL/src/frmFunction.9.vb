@@ -45,8 +45,8 @@ Partial Public Class frmFunction
         ChckGlobalSettings()
         Fail_Key()
         LoadRows("select * from userinfo", UserDetailDictionary, Function(dr) dr("MobileNo").ToString, AddressOf UserRow)
-        LoadRows("select * from PreUssdSetting", PreUssdDict, KeyOf("UssdApplication", "AppType"), AddressOf PreUssdRow)
-        LoadRows("select * from PreUssdStkSetting", PreUssdDictStk, KeyOf("UssdApplication", "AppType"), AddressOf PreUssdStkRow)
+        LoadRows("select * from PreUssdSetting", PreUssdDict, KeyOf("UssdApplication", "AppType"), AddressOf PreUssdRow(Of DictPreUssd))
+        LoadRows("select * from PreUssdStkSetting", PreUssdDictStk, KeyOf("UssdApplication", "AppType"), AddressOf PreUssdRow(Of DictPreUssdStk))
         LoadRows("select * from ReProcess", ReprocessDict, KeyOf("ChannelId"), AddressOf ReProcessRow)
         LoadRows("select * from simsetting", SimSettingDictionary, KeyOf("settingname", "simapplication", "apptype"), AddressOf SimSettingRow)
         LoadRows("select * from ussdsetting", UssdSettingDictionary, KeyOf("settingname", "ussdapplication", "apptype"), AddressOf UssdSettingRow)
@@ -91,11 +91,11 @@ Partial Public Class frmFunction
     End Sub
 
     Sub UpdPreUssdSetting(ByVal app As String, ByVal apptype As String)
-        LoadRows("select * from PreUssdSetting where UssdApplication=@p0 and AppType=@p1", PreUssdDict, KeyOf("UssdApplication", "AppType"), AddressOf PreUssdRow, app, apptype)
+        LoadRows("select * from PreUssdSetting where UssdApplication=@p0 and AppType=@p1", PreUssdDict, KeyOf("UssdApplication", "AppType"), AddressOf PreUssdRow(Of DictPreUssd), app, apptype)
     End Sub
 
     Sub UpdPreUssdSettingStk(ByVal app As String, ByVal apptype As String)
-        LoadRows("select * from PreUssdStkSetting where UssdApplication=@p0 and AppType=@p1", PreUssdDictStk, KeyOf("UssdApplication", "AppType"), AddressOf PreUssdStkRow, app, apptype)
+        LoadRows("select * from PreUssdStkSetting where UssdApplication=@p0 and AppType=@p1", PreUssdDictStk, KeyOf("UssdApplication", "AppType"), AddressOf PreUssdRow(Of DictPreUssdStk), app, apptype)
     End Sub
 
     Sub UpdReprocess(ByVal channelId As String)
@@ -184,14 +184,16 @@ Partial Public Class frmFunction
             .BalanceCapp = dr("BalanceCap").ToString, .Emaill = dr("Email").ToString}
     End Function
 
-    Private Function PreUssdRow(ByVal dr As MySqlDataReader) As Object
-        Return New DictPreUssd With {.UssdAppp = dr("UssdApplication").ToString, .UssdTypee = dr("AppType").ToString, .UssdFormatt = dr("UssdFormat").ToString,
-            .pausesettingg = dr("PauseSetting").ToString, .RechargeAmtt = dr("RechargeAmt").ToString, .UssdActivee = dr("UssdActive").ToString}
-    End Function
-
-    Private Function PreUssdStkRow(ByVal dr As MySqlDataReader) As Object
-        Return New DictPreUssdStk With {.UssdAppp = dr("UssdApplication").ToString, .UssdTypee = dr("AppType").ToString, .UssdFormatt = dr("UssdFormat").ToString,
-            .pausesettingg = dr("PauseSetting").ToString, .RechargeAmtt = dr("RechargeAmt").ToString, .UssdActivee = dr("UssdActive").ToString}
+    ''' <summary>PreUssdSetting and PreUssdStkSetting share their columns and their Dict fields.</summary>
+    Private Function PreUssdRow(Of T As New)(ByVal dr As MySqlDataReader) As Object
+        Dim row As Object = New T
+        row.UssdAppp = dr("UssdApplication").ToString
+        row.UssdTypee = dr("AppType").ToString
+        row.UssdFormatt = dr("UssdFormat").ToString
+        row.pausesettingg = dr("PauseSetting").ToString
+        row.RechargeAmtt = dr("RechargeAmt").ToString
+        row.UssdActivee = dr("UssdActive").ToString
+        Return row
     End Function
 
     Private Function ReProcessRow(ByVal dr As MySqlDataReader) As Object
