@@ -54,6 +54,47 @@ Public Class AccountingTests
         screen.Close()
     End Sub
 
+    Private Shared Sub Recharge(ByVal autoNo As Integer, ByVal status As String, ByVal user As String)
+        Exec("insert into rechargetable values (@p0, 'Sim', '0', '*', 'bsnl', 'RR', 35, 'Channel1', @p1, '0', '0', '0', '0', now(), '*', '*', '*', '*', '*', now(), @p2, '9866666669', 0, 'sms', '127.0.0.1', '*')", autoNo, status, user)
+    End Sub
+
+    Private Shared Sub CheckRow(ByVal list As ListView, ByVal autoNo As Integer)
+        list.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = CStr(autoNo)).Checked = True
+    End Sub
+
+    <Fact>
+    Public Sub CrossCreditCheckPostsTheDebitThatASuccessfulRechargeLacks()
+        AddUser("crosscr", "9102020201", "admin", 200)
+        Recharge(1801, "Success", "crosscr")
+        Dim screen As New frmCrossCreditCheck
+        screen.Show()
+        screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        screen.btnSrch.PerformClick()
+        CheckRow(screen.lsvinbox, 1801)
+        screen.counttool.PerformClick()
+        Assert.Equal(1L, CLng(Scalar("select count(*) from debitdetail where RechargeId=1801")))
+        Assert.Equal(165D, CDec(Scalar("select Balance from userinfo where UName='crosscr'")))
+        screen.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CrossDebitCheckPostsTheRefundThatAFailedChargedRechargeLacks()
+        AddUser("crossdr", "9102020202", "admin", 200)
+        Recharge(1802, "Failed", "crossdr")
+        ObjFunction.DebitWithBalance("crossdr", "Recharge", "", 35, "charged", 1802)
+        Dim screen As New frmCrossDebitCheck
+        screen.Show()
+        screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        screen.cmdsearch.PerformClick()
+        CheckRow(screen.lsvinbox, 1802)
+        screen.counttool.PerformClick()
+        Assert.Equal(1L, CLng(Scalar("select count(*) from creditdetail where RechargeId=1802")))
+        Assert.Equal(200D, CDec(Scalar("select Balance from userinfo where UName='crossdr'")))
+        screen.Close()
+    End Sub
+
     <Fact>
     Public Sub TheAccountingReminderOpensTheThreeCheckScreens()
         Dim reminder As New frmAccountingPopUp
