@@ -96,6 +96,26 @@ Public Class AccountingTests
     End Sub
 
     <Fact>
+    Public Sub RefundCrossCheckRevertsADoubleRefund()
+        AddUser("doublerf", "9102020203", "admin", 100)
+        ObjFunction.CreditWithBalance("doublerf", "Refund", "", 35, "refund", 1803)
+        ObjFunction.CreditWithBalance("doublerf", "Refund", "", 35, "refund", 1803)
+        Dim screen As New frmRefundCrossCheck
+        screen.Show()
+        screen.txtDtFrom.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtDtTo.Text = Now.ToString("yyyy-MM-dd")
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter CreditType to Search.", Messages.Last())
+        screen.cmbcredittype.Text = "Refund"
+        screen.cmdsearch.PerformClick()
+        screen.lsvinbox.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(9).Text = "1803").Checked = True
+        screen.cmdRevert.PerformClick()
+        Assert.Equal(1L, CLng(Scalar("select count(*) from debitdetail where RechargeId=1803")))
+        Assert.Equal(135D, CDec(Scalar("select Balance from userinfo where UName='doublerf'")))
+        screen.Close()
+    End Sub
+
+    <Fact>
     Public Sub TheAccountingReminderOpensTheThreeCheckScreens()
         Dim reminder As New frmAccountingPopUp
         reminder.Show()
