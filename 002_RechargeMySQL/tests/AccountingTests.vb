@@ -116,6 +116,43 @@ Public Class AccountingTests
     End Sub
 
     <Fact>
+    Public Sub BalanceTallyTakesASnapshotAndDeletesIt()
+        Dim before As Long = CLng(Scalar("select count(*) from baltally"))
+        Dim screen As New frmBalanceTallyiVew
+        screen.Show()
+        screen.btnChck.PerformClick()
+        Assert.Equal(before + 1, CLng(Scalar("select count(*) from baltally")))
+        Dim newest As Integer = CInt(Scalar("select max(AutoNo) from baltally"))
+        Assert.Equal(CLng(Scalar("select sum(Balance) from userinfo")), CLng(Scalar("select UnusedBal from baltally where AutoNo=@p0", newest)))
+        screen.alltool.PerformClick()
+        CheckRow(screen.lsvinbox, newest)
+        screen.deletetool.PerformClick()
+        Assert.Equal(before, CLng(Scalar("select count(*) from baltally")))
+        screen.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UserBalanceDataOpensOnlyWithTheMasterPasswordAndSavesItsEdits()
+        Application.CommonAppDataRegistry.SetValue("MasterPword", "master2")
+        Exec("insert into userdata (UId, UName, MobileNo, TypeName, Parent, OrignalBalance, NewBalance, BalanceDiff, CreatedDate) values ('1', 'baldata', '9102020204', 'User', 'admin', 10, 20, 10, now())")
+        Dim screen As New frmUserBalData
+        screen.Show()
+        screen.txtPword.Text = "wrong"
+        screen.btnEnter.PerformClick()
+        Assert.Equal("Wrong Password", screen.lblWrong.Text)
+        screen.txtPword.Text = "master2"
+        screen.btnEnter.PerformClick()
+        Dim row As DataGridViewRow = screen.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("UName").Value) = "baldata")
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.DataGridView1, {New DataGridViewCellEventArgs(row.Cells("NewBalance").ColumnIndex, row.Index)})
+        row.Cells("NewBalance").Value = 25
+        screen.DataGridView1.EndEdit()
+        screen.BindingContext(screen.DataGridView1.DataSource).EndCurrentEdit()
+        screen.btnSave.PerformClick()
+        Assert.Equal(25D, CDec(Scalar("select NewBalance from userdata where UName='baldata'")))
+        screen.Close()
+    End Sub
+
+    <Fact>
     Public Sub TheAccountingReminderOpensTheThreeCheckScreens()
         Dim reminder As New frmAccountingPopUp
         reminder.Show()
