@@ -355,6 +355,16 @@ Partial Public Class frmUser
                         pin = detail.pinn.ToString
                         txtpin.Text = pin
                     End If
+                    ' The grid has no DMT columns: the save writes these boxes back, so they start from the stored values.
+                    Using cn As New MySqlConnection(ConStr)
+                        Using dmt As New MySqlCommand("select DMT_Balance, DMT_BalanceCap from userinfo where uname=@uname", cn)
+                            dmt.Parameters.AddWithValue("@uname", txtuser.Text)
+                            cn.Open()
+                            Using dr As MySqlDataReader = dmt.ExecuteReader
+                                If dr.Read Then txtDmtBalance.Text = dr(0).ToString : txtDmt_Bal_Cap.Text = dr(1).ToString
+                            End Using
+                        End Using
+                    End Using
                     context = "Edit"
                     EnableText(True)
                     EnableButton(False)

@@ -152,6 +152,40 @@ Public Class AccountingTests
         screen.Close()
     End Sub
 
+    ''' <summary>Clicks the user's row in frmUser's grid, as a person does before Edit or Delete.</summary>
+    Private Shared Sub PickUser(ByVal screen As frmUser, ByVal name As String)
+        Dim table As DataTable = CType(screen.dguser.DataSource, DataTable)
+        screen.dguser.CurrentRowIndex = table.Rows.IndexOf(table.Rows.Cast(Of DataRow)().First(Function(r) CStr(r(0)) = name))
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.dguser, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub AUserIsEditedAndDeletedOnlyWithTheMasterPasswordAndAnEditKeepsPinAndDmtBalance()
+        Application.CommonAppDataRegistry.SetValue("MasterPword", "master3")
+        AddUser("edituser", "9102020205", "admin", 100, 40)
+        Dim screen As New frmUser
+        screen.Show()
+        PickUser(screen, "edituser")
+        screen.cmdedit.PerformClick()
+        screen.txtPword.Text = "wrong"
+        screen.btnEnter.PerformClick()
+        Assert.Equal("1234", CStr(Scalar("select Pin from userinfo where UName='edituser'")))
+        screen.txtPword.Text = "master3"
+        screen.btnEnter.PerformClick()
+        Field(screen, "txtcity").Text = "Nashik"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Nashik", CStr(Scalar("select City from userinfo where UName='edituser'")))
+        Assert.Equal("1234", CStr(Scalar("select Pin from userinfo where UName='edituser'")))
+        Assert.Equal(40D, CDec(Scalar("select DMT_Balance from userinfo where UName='edituser'")))
+        PickUser(screen, "edituser")
+        screen.cmddelete.PerformClick()
+        screen.txtPword.Text = "master3"
+        screen.btnEnter.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where UName='edituser'")))
+        Assert.False(ModifyUserDictionary.ContainsKey("edituser"))
+        screen.Close()
+    End Sub
+
     <Fact>
     Public Sub TheAccountingReminderOpensTheThreeCheckScreens()
         Dim reminder As New frmAccountingPopUp
