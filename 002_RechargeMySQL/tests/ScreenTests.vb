@@ -35,6 +35,30 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
+    Public Sub ResetPinOfTheCheckedUserStoresANewPinAndSendsItThroughTheGateway()
+        AddUser("pinuser", "9122222224", "admin", 0)
+        Using gateway As New TestHttpServer
+            InternetUrl4rmSettting = gateway.Url & "send?to=<mobileno>&text=<message>"
+            FromUserSearch("pinuser", Sub(s) s.resettool.PerformClick())
+            Dim pin As String = CStr(Scalar("select Pin from userinfo where UName='pinuser'"))
+            Assert.NotEqual("1234", pin)
+            Assert.Equal(pin, UserDetailDictionary("9122222224").Pinn)
+            Assert.Contains("/send?to=9122222224&text=Your Pin has been change due to security reason and your new Pin is : " & pin & ".", gateway.Requests)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StatementOfTheCheckedUserListsItsLedger()
+        AddUser("stmtuser", "9122222225", "admin", 0)
+        ObjFunction.CreditWithBalance("stmtuser", "Balance", "admin", 60, "top up", 0)
+        FromUserSearch("stmtuser", Sub(s) s.statemttool.PerformClick())
+        Assert.Equal("", sqlWelmevia)
+        Assert.True(ObjStatement.Visible)
+        Assert.Contains(ObjStatement.lsvinbox.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(c) c.Text = "60.00" OrElse c.Text = "60"))
+        ObjStatement.Close()
+    End Sub
+
+    <Fact>
     Public Sub TheTallyOfACheckedDayShowsTransfersBesideTheirCreditAndDebitRows()
         Exec("insert into crdrdetail values (9201, 'tally1', 'Cash', 'Balance', 80, 'tally1', 'admin', 0, 80, 500, 420, 'Manually', '127.0.0.1', now(), '*', '*', '*')")
         ObjFunction.CreditWithBalance("tally1", "Balance", "admin", 80, "transfer", 0)
