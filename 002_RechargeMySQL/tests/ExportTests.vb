@@ -32,6 +32,31 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub CrDrDetailSearchesByDateAndUserInTheLiveAndTheArchivedLog()
+        Exec("delete from archived_crdrdetail where AutoNo=9103")
+        Exec("insert into archived_crdrdetail values (9103, 'exp1', 'Cash', 'Balance', 15, 'exp1', 'admin', 0, 15, 100, 85, 'Manually', '127.0.0.1', now(), '*', '*', '*')")
+        Dim screen As New frmCrDrDetail
+        screen.Show()
+        Dim listed = Function() screen.dgvInbox.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells(1).Value IsNot Nothing).Select(Function(r) CStr(r.Cells(1).Value)).ToList()
+        screen.serachtool.PerformClick()
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Date to Search.", Messages.Last())
+        screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtuname.Text = "exp1"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"exp1"}, listed().Distinct().ToArray())
+        screen.btnSwitch.PerformClick()
+        screen.serachtool.PerformClick()
+        screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtuname.Text = "exp1"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal(1, listed().Count)
+        screen.Close()
+    End Sub
+
+    <Fact>
     Public Sub CrDrDetailExportsTodaysRowsToACsv()
         Dim lines As String() = File.ReadAllLines(Export("csv"))
         Assert.StartsWith("UserName,PaymentType,CreditType,Amount", lines(0))
