@@ -187,6 +187,23 @@ Public Class AccountingTests
     End Sub
 
     <Fact>
+    Public Sub TheUserScreenSearchesByMobileAndItsAdvanceSettingUpdatesEveryUserUnderTheAdmin()
+        AddUser("srchuser", "9102020206", "admin", 0)
+        Dim screen As New frmUser
+        screen.Show()
+        screen.btnsrch.PerformClick()
+        screen.txtsrchmob.Text = "9102020206"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"srchuser"}, CType(screen.dguser.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+        screen.btnAdvanceSetting.PerformClick()
+        screen.cmbadvAdmin.SelectedItem = "admin"
+        Field(screen, "txtAdvLimit").Text = "77"
+        screen.btnAdvUpdatetoAll.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where Limits<>77")))
+        screen.Close()
+    End Sub
+
+    <Fact>
     Public Sub TheAccountingReminderOpensTheThreeCheckScreens()
         Dim reminder As New frmAccountingPopUp
         reminder.Show()
