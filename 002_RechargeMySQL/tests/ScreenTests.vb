@@ -48,6 +48,31 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
+    Public Sub UserSearchFindsByNameResetsEveryPinAndOpensTheCheckedUsersDailyStatement()
+        AddUser("dailyuser", "9122222226", "admin", 0)
+        ObjFunction.CreditWithBalance("dailyuser", "Balance", "admin", 45, "top up", 0)
+        Dim search As New frmUserSearch
+        search.Show()
+        search.serachtool.PerformClick()
+        search.txtuname.Text = "dailyuser"
+        search.cmdsearch.PerformClick()
+        Assert.Equal({"dailyuser"}, search.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text).ToArray())
+        Using gateway As New TestHttpServer
+            InternetUrl4rmSettting = gateway.Url & "send?to=<mobileno>&text=<message>"
+            search.resetAlltool.PerformClick()
+            Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where Pin='1234'")))
+            Assert.Equal(CInt(Scalar("select count(*) from userinfo")), gateway.Requests.Count)
+        End Using
+        search.lsvinbox.Items(0).Checked = True
+        search.btndaily.PerformClick()
+        Assert.Equal("", sqlWelmevia)
+        Dim day As ListViewItem = ObjDailyStatement.lsvinbox.Items.Cast(Of ListViewItem)().Single()
+        Assert.Contains(day.SubItems.Cast(Of ListViewItem.ListViewSubItem)(), Function(c) Val(c.Text) = 45)
+        ObjDailyStatement.Close()
+        search.Close()
+    End Sub
+
+    <Fact>
     Public Sub StatementOfTheCheckedUserListsItsLedger()
         AddUser("stmtuser", "9122222225", "admin", 0)
         ObjFunction.CreditWithBalance("stmtuser", "Balance", "admin", 60, "top up", 0)
