@@ -39,4 +39,39 @@ Public Class ReportTests
         Assert.Equal(1L, CLng(Scalar("select count(*) from received where AutoNo=1912")))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AComplaintGoesBackToPendingOnlyWhenSolvedAndIsDeleted()
+        Exec("insert into rechargetable values (1921, 'Sim', '0', '*', 'bsnl', 'RR', 25, 'Channel1', 'Success', '0', '0', '0', '0', now(), '*', '*', '*', '*', '*', now(), 'admin', '9866666670', 0, 'sms', '127.0.0.1', '*')")
+        Exec("insert into complaindetail values (1921, 1921, 'Solved', 'not received', 'refunded', 'admin', now(), now()), (1922, 1921, 'Pending', 'again', '-', 'admin', now(), null)")
+        Dim screen As New frmComplain
+        screen.Show()
+        For Each item As ListViewItem In screen.lsvinbox.Items
+            item.Checked = True
+        Next
+        screen.btnPending.PerformClick()
+        Assert.Equal("Pending", CStr(Scalar("select Status from complaindetail where AutoNo=1921")))
+        Assert.Contains("Only Record with Status Solved can be done to Pending", Messages)
+        screen.lsvinbox.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "1922").Checked = True
+        screen.deletetool.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from complaindetail where AutoNo=1922")))
+        screen.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CouponStatusesAreSetForTheCheckedCoupons()
+        Exec("insert into couponentry values (1931, 'bsnl', 'RR', 10, 'V1', 'S1', 'UnUsed', now(), '', '', '')")
+        Dim screen As New frmCouponEntryDetails
+        screen.Show()
+        Dim check = Sub() screen.lsvinbox.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "1931").Checked = True
+        check()
+        screen.btnUsed.PerformClick()
+        Assert.Equal("Used", CStr(Scalar("select Status from couponentry where AutoNo=1931")))
+        check()
+        screen.btnSuspence.PerformClick()
+        Assert.StartsWith("Sus", CStr(Scalar("select Status from couponentry where AutoNo=1931")))
+        check()
+        screen.btnUnUsed.PerformClick()
+        Assert.Equal("UnUsed", CStr(Scalar("select Status from couponentry where AutoNo=1931")))
+        screen.Close()
+    End Sub
 End Class
