@@ -21,6 +21,22 @@ Public Class ReportTests
         screen.Close()
     End Sub
     <Fact>
+    Public Sub DeleteArchiveSettingsSavedThenOldArchivedInboxRowsAreDeleted()
+        Exec("insert into archived_received values (1951, 'OLD', 'old', now() - interval 40 day, 'Channel1', true), (1952, 'NEWER', 'newer', now() - interval 2 day, 'Channel1', true)")
+        Dim screen As New frmDelete_Archive
+        screen.Show()
+        screen.btnEdit.PerformClick()
+        screen.chkInb.Checked = True
+        screen.txtInb.Text = "30"
+        screen.btnSave.PerformClick()
+        Assert.Equal(30, CInt(Scalar("select Days from archive_delete where Details='Inbox'")))
+        screen.btnDelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from archived_received where AutoNo=1951")))
+        Assert.Equal(1L, CLng(Scalar("select count(*) from archived_received where AutoNo=1952")))
+        screen.Close()
+    End Sub
+
+    <Fact>
     Public Sub DeleteDataNeedsTheMasterPasswordThenDeletesTheInboxBeforeTheDate()
         Application.CommonAppDataRegistry.SetValue("MasterPword", "master4")
         Exec("insert into received values (1911, 'OLD', 'old', now() - interval 20 day, 'Channel1', true), (1912, 'NEW', 'new', now(), 'Channel1', false)")
