@@ -90,4 +90,27 @@ Public Class ReportTests
         Assert.Equal("UnUsed", CStr(Scalar("select Status from couponentry where AutoNo=1931")))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AnIncomeRowAndAPurchaseSettingAreAddedOnTheirScreens()
+        Exec("insert ignore into GlobalService values ('incomeco', 'IC', 0, 0, 0, 0, 0)")
+        Dim income As New frmIncomeTabEntry
+        income.Show()
+        income.cmdadd.PerformClick()
+        income.cmbsimapp.SelectedValue = "incomeco"
+        income.cmbapptype.Text = "RR"
+        income.Controls.Find("txtpurchase", True).Single().Text = "2.5"
+        income.Controls.Find("txtsell", True).Single().Text = "3"
+        income.cmdsave.PerformClick()
+        Assert.Equal(3D, CDec(Scalar("select Sell from incometable where Service='incomeco' and AppType='RR'")))
+        income.Close()
+
+        Dim purchase As New frmPurchaseSettings
+        purchase.Show()
+        purchase.cmdadd.PerformClick()
+        purchase.txtOperator.Text = "9800000001"
+        purchase.txtKeyword.Text = "Stock added"
+        purchase.cmdsave.PerformClick()
+        Assert.Equal("Stock added", CStr(Scalar("select Keyword from purchasesettings where MobileNo='9800000001'")))
+        purchase.Close()
+    End Sub
 End Class
