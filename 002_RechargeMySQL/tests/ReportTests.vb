@@ -91,8 +91,30 @@ Public Class ReportTests
         screen.Close()
     End Sub
     <Fact>
+    Public Sub IncomeSumsTheSuccessfulRechargesOfADealersDownlineWithTheServicesPercentages()
+        AddUser("incdealer", "9177770001", "admin", 100)
+        Exec("update userinfo set TypeName='Dealer' where UName='incdealer'")
+        ObjFunction.UpdateUsersDict("9177770001", "incdealer")
+        AddUser("incuser", "9177770002", "incdealer", 100)
+        Exec("insert ignore into GlobalService values ('incomeco', 'IC', 0, 0, 0, 0, 0)")
+        Exec("delete from incometable where Service='incomeco'")
+        Exec("insert into incometable values ('incomeco', 'RR', 2, 3)")
+        Exec("insert into rechargetable values (1961, 'Sim', '0', '*', 'incomeco', 'RR', 100, 'Channel1', 'Success', '0', '500', '0', '0', now(), '*', '*', '*', '*', '*', now(), 'incuser', '9866666672', 0, 'sms', '127.0.0.1', '*')")
+        Dim screen As New frmIncomeTab
+        screen.Show()
+        screen.cmbWalkInUName.SelectedItem = "incdealer"
+        screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        screen.btnSrch.PerformClick()
+        Dim row As DataGridViewRow = screen.dgIncomeTab.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = "incomeco")
+        Assert.Equal({"RR", "100", "2.00", "3.00"}, Enumerable.Range(1, 4).Select(Function(c) CStr(row.Cells(c).Value)).ToArray())
+        screen.Close()
+    End Sub
+
+    <Fact>
     Public Sub AnIncomeRowAndAPurchaseSettingAreAddedOnTheirScreens()
         Exec("insert ignore into GlobalService values ('incomeco', 'IC', 0, 0, 0, 0, 0)")
+        Exec("delete from incometable where Service='incomeco'")
         Dim income As New frmIncomeTabEntry
         income.Show()
         income.cmdadd.PerformClick()
