@@ -61,7 +61,7 @@ Public Class ScreenTests
             InternetUrl4rmSettting = gateway.Url & "send?to=<mobileno>&text=<message>"
             search.resetAlltool.PerformClick()
             Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where Pin='1234'")))
-            Assert.Equal(CInt(Scalar("select count(*) from userinfo")), gateway.Requests.Count(Function(r) r.Contains("your new Pin is")))
+            Assert.Equal(CInt(Scalar("select count(*) from userinfo")), gateway.Requests.Where(Function(r) r.Contains("your new Pin is")).Count())
         End Using
         search.lsvinbox.Items(0).Checked = True
         search.btndaily.PerformClick()
