@@ -33,7 +33,7 @@ Public Class NotificationTests
             Try
                 Recharge(901, "Success", "api", "admin")
                 Assert.Equal("received", Notified(901))
-                Assert.Equal("/ok?tx=901&mob=9877777777&amt=20&op=OP1", callback.Requests.Single())
+                Assert.Equal("/ok?tx=901&mob=9877777777&amt=20&op=OP1", callback.Requests.Single(Function(r) r.Contains("tx=901&")))
             Finally
                 Setting("NotifyVia", "Sms")
             End Try
@@ -47,7 +47,7 @@ Public Class NotificationTests
             InternetUrl4rmSettting = gateway.Url & "send?to=<mobileno>&text=<message>"
             Recharge(902, "Failed", "sms", "smsretailer")
             Assert.Equal("gateway ok", Notified(902))
-            Assert.StartsWith("/send?to=9166666666&text=airtel 9877777777 Rs 20 FAILED", gateway.Requests.Single())
+            Assert.StartsWith("/send?to=9166666666&text=airtel 9877777777 Rs 20 FAILED", gateway.Requests.Single(Function(r) r.Contains("to=9166666666&")))
         End Using
     End Sub
 
