@@ -135,4 +135,24 @@ Public Class ReportTests
         Assert.Equal("Stock added", CStr(Scalar("select Keyword from purchasesettings where MobileNo='9800000001'")))
         purchase.Close()
     End Sub
+    <Fact>
+    Public Sub PurchaseReportTakesTheKeywordFromSettingsAndListsOnlyThatNumbersMatchingMessages()
+        Exec("delete from purchasesettings")
+        Exec("insert into purchasesettings values ('9800000061', 'STOCK')")
+        Exec("insert into received values (1961, '9800000061', 'STOCK 500 added', now(), 'Channel1', false), (1962, '9800000061', 'hello', now(), 'Channel1', false), (1963, '9700000063', 'STOCK 9', now(), 'Channel1', false)")
+        Dim screen As New frmPurchaseReport
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.cmbOperator.Text = "9800000061"
+        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.cmbOperator, {EventArgs.Empty})
+        Assert.Equal("STOCK", screen.txtKeyword.Text)
+        screen.txtdtfrom.Text = ""
+        screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Proper Date for Search.", Messages.Last())
+        screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"1961"}, screen.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(1).Text).ToArray())
+        screen.Close()
+    End Sub
 End Class
