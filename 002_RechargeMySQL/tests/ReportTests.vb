@@ -155,4 +155,43 @@ Public Class ReportTests
         Assert.Equal({"1961"}, screen.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(1).Text).ToArray())
         screen.Close()
     End Sub
+    Private Shared Function Rows(ByVal list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(item) String.Join(" ", item.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(1).Select(Function(cell) cell.Text))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub DailyUsageNeedsBothDatesThenSumsOneUsersAmountsPerChannelAndStatus()
+        For Each row As Object() In {New Object() {1971, 100, "UsageA", "Success", "usage7"}, New Object() {1972, 30, "UsageA", "Failed", "usage7"}, New Object() {1973, 50, "UsageB", "Success", "usage7"}, New Object() {1974, 999, "UsageA", "Success", "other7"}}
+            Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime) values (@p0, 'bsnl', 'RR', @p1, @p2, @p3, @p4, '2020-03-03 10:00:00')", row)
+        Next
+        Dim screen As New frmDailyUsage
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Date to Search.", Messages.Last())
+        screen.txtdtfrom.Text = "2020-03-03"
+        screen.txtdtto.Text = "2020-03-03"
+        screen.txtuname.Text = "usage7"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"UsageA 0 0 0 100 30", "UsageB 0 0 0 50 0"}, Rows(screen.lsvinbox))
+        Assert.Equal({"0 0 0 150 30"}, Rows(screen.lsvtally))
+        screen.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SimTallyTakesOpeningAndClosingFromTheDaysFirstAndLastSuccessAndShowsTheDifference()
+        For Each row As Object() In {New Object() {1981, 50, "Success", "950"}, New Object() {1982, 20, "Failed", "930"}, New Object() {1983, 100, "Success", "800"}}
+            Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, SimBalance, UserName, CurTime) values (@p0, 'bsnl', 'RR', @p1, 'TallyA', @p2, @p3, 'tally7', '2020-04-04 10:00:00')", row)
+        Next
+        Dim screen As New frmSimTally
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.txtdtfrom.Text = "2020-04-04"
+        screen.txtdtto.Text = "2020-04-04"
+        screen.cmdsearch.PerformClick()
+        Dim item As ListViewItem = screen.lsvinbox.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "TallyA")
+        Assert.Equal("TallyA 2020-04-04 1000 800 200 150 50", Rows(screen.lsvinbox)(item.Index))
+        Assert.Equal(Drawing.Color.Blue, item.SubItems(7).ForeColor)
+        screen.Close()
+    End Sub
 End Class
