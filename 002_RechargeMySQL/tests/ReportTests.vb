@@ -194,4 +194,27 @@ Public Class ReportTests
         Assert.Equal(Drawing.Color.Blue, item.SubItems(7).ForeColor)
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub StatementFindsTheUserByMobileAndTotalsCreditsAndDebitsInTheLiveThenTheArchivedTables()
+        AddUser("stm7", "9800000071", "admin")
+        Exec("insert into creditdetail (AutoNo, UserName, PaymentType, CreditType, Amount, RechargeId, CreatedDate) values (1991, 'stm7', 'Cash', 'Balance', 100, 0, '2020-05-05 09:00:00'), (1992, 'stm7', 'Cash', 'Balance', 40, 0, '2020-05-05 11:00:00')")
+        Exec("insert into debitdetail (AutoNo, UserName, PaymentType, DebitType, Amount, RechargeId, CreatedDate) values (1993, 'stm7', 'Cash', 'Recharge', 25, 0, '2020-05-05 10:00:00')")
+        Exec("insert into archived_creditdetail (AutoNo, UserName, PaymentType, CreditType, Amount, RechargeId, CreatedDate) values (1994, 'stm7', 'Cash', 'Balance', 70, 0, '2020-05-05 08:00:00')")
+        Dim screen As New frmStatement
+        screen.Show()
+        For Each archived As Boolean In {False, True}
+            screen.serachtool.PerformClick()
+            screen.txtmobile.Text = "9800000071"
+            GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.txtmobile, {EventArgs.Empty})
+            Assert.Equal("stm7", screen.txtuname.Text)
+            screen.txtdtfrom.Text = "2020-05-05"
+            screen.txtdtto.Text = "2020-05-05"
+            screen.cmdsearch.PerformClick()
+            Assert.Equal(If(archived, 1, 3), screen.lsvinbox.Items.Count)
+            Assert.Equal(If(archived, "70.00", "140.00"), screen.lblCr.Text)
+            Assert.Equal(If(archived, "", "25.00"), screen.lblDr1.Text)
+            screen.btnSwitch.PerformClick()
+        Next
+        screen.Close()
+    End Sub
 End Class
