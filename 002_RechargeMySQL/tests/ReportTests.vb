@@ -217,4 +217,25 @@ Public Class ReportTests
         Next
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub DailyStatementShowsTheChosenUsersDayAndMarksADayWhoseClosingDoesNotAddUp()
+        Exec("insert into creditdetail (AutoNo, UserName, PaymentType, CreditType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2001, 'dst7', 'Cash', 'Balance', 100, 100, 0, now() - interval 1 second), (2003, 'dst8', 'Cash', 'Balance', 100, 100, 0, '2020-06-06 09:00:00')")
+        Exec("insert into debitdetail (AutoNo, UserName, PaymentType, DebitType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2002, 'dst7', 'Cash', 'Recharge', 30, 70, 0, now()), (2004, 'dst8', 'Cash', 'Recharge', 30, 60, 0, '2020-06-06 10:00:00')")
+        sqlWelmevia = "dst7"
+        Dim screen As New frmDailyStatement
+        screen.Show()
+        Assert.Equal("", sqlWelmevia)
+        Dim day As ListViewItem = screen.lsvinbox.Items.Cast(Of ListViewItem)().Single()
+        Assert.Equal({"0.00", "30.00", "100.00", "70.00", "70"}, {day.SubItems(2).Text, day.SubItems(3).Text, day.SubItems(4).Text, day.SubItems(10).Text, day.SubItems(11).Text})
+        Assert.NotEqual(Drawing.Color.Firebrick, day.BackColor)
+        screen.serachtool.PerformClick()
+        screen.txtuname.Text = "dst8"
+        screen.txtdtfrom.Text = "2020-06-06"
+        screen.txtdtto.Text = "2020-06-06"
+        screen.cmdsearch.PerformClick()
+        day = screen.lsvinbox.Items.Cast(Of ListViewItem)().Single()
+        Assert.Equal({"60.00", "70"}, {day.SubItems(10).Text, day.SubItems(11).Text})
+        Assert.Equal(Drawing.Color.Firebrick, day.BackColor)
+        screen.Close()
+    End Sub
 End Class
