@@ -238,4 +238,25 @@ Public Class ReportTests
         Assert.Equal(Drawing.Color.Firebrick, day.BackColor)
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub DailyStatementClosingSetsTheStatementsRechargesAgainstTheChannelsSuccessesOfTheFromDay()
+        Exec("insert into debitdetail (AutoNo, UserName, PaymentType, DebitType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2011, 'cls7', 'Cash', 'Recharge', 80, 20, 2012, '2020-07-07 10:00:00')")
+        For Each row As Object() In {New Object() {2012, 80}, New Object() {2013, 20}}
+            Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime) values (@p0, 'bsnl', 'RR', @p1, 'ClsA', 'Success', 'cls7', '2020-07-07 10:00:00')", row)
+        Next
+        Dim screen As New frmDailyStmntClosing
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Date to Search.", Messages.Last())
+        screen.txtdtfrom.Text = "2020-07-07"
+        screen.cmdsearch.PerformClick()
+        Assert.Contains("2020-07-07 100.00 80.00 0.00 0.00 0.00 0.00 0.00 0.00 20.00", Rows(screen.lsvinbox))
+        Assert.Equal({"ClsA 0 0 0 100 0"}, Rows(screen.lsvDU))
+        Dim tally As ListViewItem = screen.lsvtally.Items(0)
+        Dim difference As Integer = CDec(tally.SubItems(1).Text) - CDec(tally.SubItems(6).Text) - 100
+        Assert.Equal(difference.ToString(), screen.lbltalllybal.Text)
+        Assert.Equal(If(difference = 0, Drawing.Color.Black, Drawing.Color.Firebrick), screen.lbltalllybal.ForeColor)
+        screen.Close()
+    End Sub
 End Class
