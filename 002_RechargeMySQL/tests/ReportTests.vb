@@ -259,4 +259,39 @@ Public Class ReportTests
         Assert.Equal(If(difference = 0, Drawing.Color.Black, Drawing.Color.Firebrick), screen.lbltalllybal.ForeColor)
         screen.Close()
     End Sub
+
+    ''' <summary>Four recharges of user7 over 2020-08-08 and 09 on the given channel, and one of another user.</summary>
+    Private Shared Sub AddUsageDays(ByVal firstAutoNo As Integer, ByVal channel As String)
+        For Each row As Object() In {New Object() {0, 40, "bsnl", "Success", "user7", "2020-08-08"}, New Object() {1, 10, "airtel", "Failed", "user7", "2020-08-08"}, New Object() {2, 25, "bsnl", "Success", "user7", "2020-08-09"}, New Object() {3, 15, "bsnl", "Success", "user7", "2020-08-09"}, New Object() {4, 500, "bsnl", "Success", "other7", "2020-08-09"}}
+            Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime) values (@p0, @p1, 'RR', @p2, @p3, @p4, @p5, @p6)", firstAutoNo + row(0), row(2), row(1), channel, row(3), row(4), row(5))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DailyUsageByUserSumsPerUserChannelDayAndService()
+        AddUsageDays(2021, "ByUserA")
+        Dim screen As New frmDailyUsageByUser
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.txtdtfrom.Text = "2020-08-08"
+        screen.txtdtto.Text = "2020-08-09"
+        screen.txtuname.Text = "user7"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"user7 ByUserA 2020-08-08 airtel RR 0 0 0 0 10", "user7 ByUserA 2020-08-08 bsnl RR 0 0 0 40 0", "user7 ByUserA 2020-08-09 bsnl RR 0 0 0 40 0"}, Rows(screen.lsvinbox).OrderBy(Function(row) row).ToArray())
+        Assert.Equal({"0 0 0 80 10"}, Rows(screen.lsvtally))
+        screen.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DailyUsageDateWiseSumsPerChannelAndDay()
+        AddUsageDays(2031, "DateWiseA")
+        Dim screen As New frmDailyUsageDateWise
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.txtdtfrom.Text = "2020-08-08"
+        screen.txtdtto.Text = "2020-08-09"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"DateWiseA 2020-08-08 0 0 0 40 10", "DateWiseA 2020-08-09 0 0 0 540 0"}, Rows(screen.lsvinbox).Where(Function(row) row.StartsWith("DateWiseA")).OrderBy(Function(row) row).ToArray())
+        screen.Close()
+    End Sub
 End Class
