@@ -179,7 +179,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub SimTallyTakesOpeningAndClosingFromTheDaysFirstAndLastSuccessAndShowsTheDifference()
+    Public Sub SimTallyTakesOpeningAndClosingFromTheDaysFirstAndLastSuccessShowsTheDifferenceAndExportsIt()
         For Each row As Object() In {New Object() {1981, 50, "Success", "950"}, New Object() {1982, 20, "Failed", "930"}, New Object() {1983, 100, "Success", "800"}}
             Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, SimBalance, UserName, CurTime) values (@p0, 'bsnl', 'RR', @p1, 'TallyA', @p2, @p3, 'tally7', '2020-04-04 10:00:00')", row)
         Next
@@ -192,6 +192,13 @@ Public Class ReportTests
         Dim item As ListViewItem = screen.lsvinbox.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "TallyA")
         Assert.Equal("TallyA 2020-04-04 1000 800 200 150 50", Rows(screen.lsvinbox)(item.Index))
         Assert.Equal(Drawing.Color.Blue, item.SubItems(7).ForeColor)
+        FileToChoose = IO.Path.Combine(IO.Path.GetTempPath(), "simtally" & Guid.NewGuid().ToString("N") & ".xls")
+        screen.exporttool.PerformClick()
+        Using stream As New IO.FileStream(FileToChoose, IO.FileMode.Open, IO.FileAccess.Read)
+            Dim sheet As NPOI.SS.UserModel.ISheet = NPOI.SS.UserModel.WorkbookFactory.Create(stream).GetSheetAt(0)
+            Dim row As NPOI.SS.UserModel.IRow = Enumerable.Range(1, sheet.LastRowNum).Select(Function(r) sheet.GetRow(r)).Single(Function(r) r.GetCell(0).StringCellValue = "TallyA")
+            Assert.Equal({1000.0, 800, 200, 150, 50}, Enumerable.Range(2, 5).Select(Function(c) row.GetCell(c).NumericCellValue).ToArray())
+        End Using
         screen.Close()
     End Sub
     <Fact>
