@@ -37,7 +37,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub DeleteDataNeedsTheMasterPasswordThenDeletesTheInboxBeforeTheDate()
+    Public Sub DeleteDataNeedsTheMasterPasswordThenDeletesTheInboxBeforeTheDateOrEmptiesTheArchivedInbox()
         Application.CommonAppDataRegistry.SetValue("MasterPword", "master4")
         Exec("insert into received values (1911, 'OLD', 'old', now() - interval 20 day, 'Channel1', true), (1912, 'NEW', 'new', now(), 'Channel1', false)")
         Dim screen As New frmDeleteData
@@ -52,6 +52,12 @@ Public Class ReportTests
         screen.txtdate.Text = Now.AddDays(-10).ToString("yyyy-MM-dd")
         screen.btnDelete.PerformClick()
         Assert.Equal(0L, CLng(Scalar("select count(*) from received where AutoNo=1911")))
+        Assert.Equal(1L, CLng(Scalar("select count(*) from received where AutoNo=1912")))
+        Exec("insert into archived_received values (1913, 'ARCH', 'archived', now(), 'Channel1', true)")
+        screen.chkInbox.Checked = True
+        screen.chkAllArchived.Checked = True
+        screen.btnDelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from archived_received")))
         Assert.Equal(1L, CLng(Scalar("select count(*) from received where AutoNo=1912")))
         screen.Close()
     End Sub
