@@ -97,6 +97,26 @@ Public Class ReportTests
         screen.Close()
     End Sub
     <Fact>
+    Public Sub CouponSearchFiltersByDatesServiceAndStatusAndTheCheckedCouponIsDeleted()
+        Exec("insert into couponentry values (1932, 'airtel', 'RR', 10, 'V32', 'S32', 'Used', '2020-09-09 10:00:00', '', '', ''), (1933, 'airtel', 'RR', 10, 'V33', 'S33', 'UnUsed', '2020-09-09 11:00:00', '', '', ''), (1934, 'bsnl', 'RR', 10, 'V34', 'S34', 'Used', '2020-09-09 12:00:00', '', '', ''), (1935, 'airtel', 'RR', 10, 'V35', 'S35', 'Used', '2020-09-11 12:00:00', '', '', '')")
+        Dim screen As New frmCouponEntryDetails
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Details for Proper Search.", Messages.Last())
+        screen.txtdtfrom.Text = "2020-09-09"
+        screen.txtdtto.Text = "2020-09-10"
+        screen.cmbservice.Text = "airtel"
+        screen.cmbStatus.Text = "Used"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"1932"}, screen.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(1).Text).ToArray())
+        screen.lsvinbox.Items(0).Checked = True
+        screen.deletetool.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from couponentry where AutoNo=1932")))
+        Assert.Equal(0, screen.lsvinbox.Items.Count)
+        screen.Close()
+    End Sub
+    <Fact>
     Public Sub IncomeSumsTheSuccessfulRechargesOfADealersDownlineWithTheServicesPercentages()
         AddUser("incdealer", "9177770001", "admin", 100)
         Exec("update userinfo set TypeName='Dealer' where UName='incdealer'")
