@@ -80,6 +80,22 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub ComplaintSearchNeedsADateAndFiltersByTheRechargesService()
+        Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, RechargeMobileNo, CurTime) values (1924, 'airtel', 'RR', 20, 'Channel1', 'Success', 'admin', '9866666671', '2020-10-10 09:00:00'), (1926, 'bsnl', 'RR', 20, 'Channel1', 'Success', 'admin', '9866666672', '2020-10-10 09:00:00')")
+        Exec("insert into complaindetail values (1923, 1924, 'Pending', 'late', '-', 'admin', '2020-10-10 10:00:00', null), (1925, 1926, 'Pending', 'late', '-', 'admin', '2020-10-10 10:00:00', null)")
+        Dim screen As New frmComplain
+        screen.Show()
+        screen.serachtool.PerformClick()
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("Enter Details for Proper Search.", Messages.Last())
+        screen.txtdtfrom.Text = "2020-10-10"
+        screen.txtdtto.Text = "2020-10-11"
+        screen.cmbservice.Text = "airtel"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"1923"}, screen.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(1).Text).ToArray())
+        screen.Close()
+    End Sub
+    <Fact>
     Public Sub CouponStatusesAreSetForTheCheckedCoupons()
         Exec("insert into couponentry values (1931, 'bsnl', 'RR', 10, 'V1', 'S1', 'UnUsed', now(), '', '', '')")
         Dim screen As New frmCouponEntryDetails
