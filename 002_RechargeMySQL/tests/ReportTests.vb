@@ -343,4 +343,36 @@ Public Class ReportTests
         Assert.Equal({"DateWiseA 2020-08-08 0 0 0 40 10", "DateWiseA 2020-08-09 0 0 0 540 0"}, Rows(screen.lsvinbox).Where(Function(row) row.StartsWith("DateWiseA")).OrderBy(Function(row) row).ToArray())
         screen.Close()
     End Sub
+
+    Private Shared Function Control(ByVal screen As Form, ByVal name As String) As Object
+        Return screen.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(screen)
+    End Function
+
+    <Theory>
+    <InlineData("frmDailyStatement")>
+    <InlineData("frmStatement")>
+    <InlineData("frmDailyUsage")>
+    <InlineData("frmDailyUsageByUser")>
+    <InlineData("frmDailyUsageDateWise")>
+    <InlineData("frmPurchaseReport")>
+    Public Sub AReportExportsTheSearchedDayToACsv(ByVal screenName As String)
+        Exec("delete from rechargetable where CurTime like '2020-11-11%'")
+        Exec("delete from debitdetail where CreatedDate like '2020-11-11%'")
+        Exec("delete from received where CreatedDtTime like '2020-11-11%'")
+        Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, SimBalance, UserName, CurTime) values (2041, 'bsnl', 'RR', 61, 'ExpA', 'Success', '900', 'exp7', '2020-11-11 10:00:00')")
+        Exec("insert into debitdetail (AutoNo, UserName, PaymentType, DebitType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2042, 'exp7', 'Cash', 'Recharge', 61, 39, 2041, '2020-11-11 10:00:00')")
+        Exec("insert into received values (2043, '9800000043', 'ExpA 61', '2020-11-11 10:00:00', 'Channel1', false)")
+        Dim screen As Form = CType(Activator.CreateInstance(GetType(frmMain).Assembly.GetType("RechargeMySQL." & screenName)), Form)
+        screen.Show()
+        Control(screen, "serachtool").PerformClick()
+        Control(screen, "txtdtfrom").Text = "2020-11-11"
+        Control(screen, "txtdtto").Text = "2020-11-11"
+        If screen.GetType().GetProperty("txtuname", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then Control(screen, "txtuname").Text = "exp7"
+        Control(screen, "cmdsearch").PerformClick()
+        FileToChoose = IO.Path.Combine(IO.Path.GetTempPath(), screenName & Guid.NewGuid().ToString("N") & ".csv")
+        Control(screen, "exporttool").PerformClick()
+        screen.Close()
+        Assert.Equal("Export Completed", Messages.Last())
+        Assert.Contains("61", IO.File.ReadAllLines(FileToChoose).Skip(1).Single())
+    End Sub
 End Class
