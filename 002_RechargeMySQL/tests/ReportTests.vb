@@ -178,6 +178,29 @@ Public Class ReportTests
         purchase.Close()
     End Sub
     <Fact>
+    Public Sub APurchaseSettingIsRefusedTwiceThenEditedAndDeleted()
+        Exec("delete from purchasesettings where MobileNo='9800000051'")
+        Exec("insert into purchasesettings values ('9800000051', 'OLD')")
+        Dim purchase As New frmPurchaseSettings
+        purchase.Show()
+        purchase.cmdadd.PerformClick()
+        purchase.txtOperator.Text = "9800000051"
+        purchase.txtKeyword.Text = "NEW"
+        purchase.cmdsave.PerformClick()
+        Assert.Equal("Record Already Exist.", Messages.Last())
+        Assert.Equal("OLD", CStr(Scalar("select group_concat(Keyword) from purchasesettings where MobileNo='9800000051'")))
+        purchase.txtOperator.Text = "9800000051"
+        purchase.cmdedit.PerformClick()
+        purchase.txtKeyword.Text = "NEW"
+        purchase.cmdsave.PerformClick()
+        Assert.Equal("NEW", CStr(Scalar("select group_concat(Keyword) from purchasesettings where MobileNo='9800000051'")))
+        purchase.txtOperator.Text = "9800000051"
+        purchase.txtKeyword.Text = "NEW"
+        purchase.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from purchasesettings where MobileNo='9800000051'")))
+        purchase.Close()
+    End Sub
+    <Fact>
     Public Sub PurchaseReportTakesTheKeywordFromSettingsAndListsOnlyThatNumbersMatchingMessages()
         Exec("delete from purchasesettings")
         Exec("insert into purchasesettings values ('9800000061', 'STOCK')")
@@ -267,7 +290,7 @@ Public Class ReportTests
         screen.Close()
     End Sub
     <Fact>
-    Public Sub DailyStatementShowsTheChosenUsersDayAndMarksADayWhoseClosingDoesNotAddUp()
+    Public Sub DailyStatementShowsTheChosenUsersDayMarksADayWhoseClosingDoesNotAddUpAndSwitchesToTheArchive()
         Exec("insert into creditdetail (AutoNo, UserName, PaymentType, CreditType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2001, 'dst7', 'Cash', 'Balance', 100, 100, 0, now() - interval 1 second), (2003, 'dst8', 'Cash', 'Balance', 100, 100, 0, '2020-06-06 09:00:00')")
         Exec("insert into debitdetail (AutoNo, UserName, PaymentType, DebitType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2002, 'dst7', 'Cash', 'Recharge', 30, 70, 0, now()), (2004, 'dst8', 'Cash', 'Recharge', 30, 60, 0, '2020-06-06 10:00:00')")
         sqlWelmevia = "dst7"
@@ -285,6 +308,14 @@ Public Class ReportTests
         day = screen.lsvinbox.Items.Cast(Of ListViewItem)().Single()
         Assert.Equal({"60.00", "70"}, {day.SubItems(10).Text, day.SubItems(11).Text})
         Assert.Equal(Drawing.Color.Firebrick, day.BackColor)
+        Exec("insert into archived_debitdetail (AutoNo, UserName, PaymentType, DebitType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2005, 'dst8', 'Cash', 'Recharge', 5, 55, 0, '2020-06-06 11:00:00')")
+        screen.btnSwitch.PerformClick()
+        screen.serachtool.PerformClick()
+        screen.txtuname.Text = "dst8"
+        screen.txtdtfrom.Text = "2020-06-06"
+        screen.txtdtto.Text = "2020-06-06"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal("5.00", screen.lsvinbox.Items.Cast(Of ListViewItem)().Single().SubItems(3).Text)
         screen.Close()
     End Sub
     <Fact>
