@@ -1,0 +1,30 @@
+''' <summary>The settings screens: each edits its table and refreshes its dictionary through frmFunction.</summary>
+Public Class SettingsTests
+    Public Sub New()
+        TestDb.Start()
+    End Sub
+
+    <Fact>
+    Public Sub AServiceIsAddedToTheWalkInListAndItsDictionaryThenEditedAndDeleted()
+        Exec("delete from globalservice where Service='TestSvc7'")
+        Dim screen As New frmService
+        screen.Show()
+        Dim shortName As TextBox = CType(screen.Controls.Find("txtShortName", True).Single(), TextBox)
+        screen.cmdadd.PerformClick()
+        screen.txtService.Text = "TestSvc7"
+        shortName.Text = "TS7"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("TS7", CStr(Scalar("select ShortName from globalservice where Service='TestSvc7'")))
+        Assert.Equal("TS7", CType(GlobalServiceDict("testsvc7"), DictGlobalServices).ShortNamee)
+        Assert.Contains("TestSvc7", MainForm.cmbWalkInService.Items.Cast(Of Object)().Select(Function(item) MainForm.cmbWalkInService.GetItemText(item)))
+        screen.txtService.Text = "TestSvc7"
+        screen.cmdedit.PerformClick()
+        shortName.Text = "T7"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("T7", CType(GlobalServiceDict("testsvc7"), DictGlobalServices).ShortNamee)
+        screen.txtService.Text = "TestSvc7"
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from globalservice where Service='TestSvc7'")))
+        screen.Close()
+    End Sub
+End Class
