@@ -27,4 +27,27 @@ Public Class SettingsTests
         Assert.Equal(0L, CLng(Scalar("select count(*) from globalservice where Service='TestSvc7'")))
         screen.Close()
     End Sub
+
+    <Fact>
+    Public Sub AnSmsTemplateIsAddedOnceThenEditedAndReachesTheDictionary()
+        Exec("delete from smstemplate where TemplateName='Tmpl7'")
+        Dim screen As New frmSmsTemplate
+        screen.Show()
+        Dim name As TextBox = CType(screen.Controls.Find("txtTempName", True).Single(), TextBox)
+        For Each value As String In {"first", "second"}
+            screen.cmdadd.PerformClick()
+            name.Text = "Tmpl7"
+            screen.txtValue.Text = value
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Template Name already Exists.", Messages.Last())
+        Assert.Equal("first", CType(SmsTemplateDictionary("Tmpl7"), DictSmsTemplate).TemplateValuee)
+        name.Text = "Tmpl7"
+        screen.cmdedit.PerformClick()
+        screen.txtValue.Text = "edited"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("edited", CStr(Scalar("select group_concat(TemplateValue) from smstemplate where TemplateName='Tmpl7'")))
+        Assert.Equal("edited", CType(SmsTemplateDictionary("Tmpl7"), DictSmsTemplate).TemplateValuee)
+        screen.Close()
+    End Sub
 End Class
