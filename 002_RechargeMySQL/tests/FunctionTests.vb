@@ -52,7 +52,7 @@ Public Class FunctionTests
     End Sub
 
     <Fact>
-    Public Sub AFailKeySavedOnItsScreenReachesTheDictionaryThatTheScreenChecks()
+    Public Sub AFailKeySavedOnItsScreenReachesTheDictionaryThatTheScreenChecksAndLeavesItWhenDeleted()
         Dim screen As New frmFail_Key
         screen.Show()
         screen.cmdadd.PerformClick()
@@ -64,6 +64,10 @@ Public Class FunctionTests
         screen.cmdsave.PerformClick()
         Assert.Equal("Keyword Already Exist", Messages.Last())
         Assert.Equal(1L, CLng(Scalar("select count(*) from fail_key where Keyy='not done'")))
+        screen.txtFail.Text = "Not Done"
+        screen.cmddelete.PerformClick()
+        Assert.False(Fail_KeyDictionary.ContainsKey("not done"))
+        Assert.Equal(0L, CLng(Scalar("select count(*) from fail_key where Keyy='not done'")))
         screen.Close()
     End Sub
 End Class
