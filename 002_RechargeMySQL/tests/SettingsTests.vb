@@ -50,4 +50,31 @@ Public Class SettingsTests
         Assert.Equal("edited", CType(SmsTemplateDictionary("Tmpl7"), DictSmsTemplate).TemplateValuee)
         screen.Close()
     End Sub
+
+    <Fact>
+    Public Sub ABankNeedsEveryFieldIsAddedThenLoadedFromTheGridEditedAndDeleted()
+        Exec("delete from bankdetails")
+        Dim screen As New frmBank
+        screen.Show()
+        screen.cmdadd.PerformClick()
+        screen.txtBanker.Text = "banker7"
+        screen.txtBank.Text = "First Bank"
+        screen.txtIfsc.Text = "IFSC0007"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Please Enter Account No", Messages.Last())
+        screen.txtAccount.Text = "700007"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("First Bank", CStr(Scalar("select BankName from bankdetails where Banker='banker7'")))
+        screen.dgbank.CurrentRowIndex = 0
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.dgbank, {EventArgs.Empty})
+        Assert.Equal("700007", screen.txtAccount.Text)
+        screen.cmdedit.PerformClick()
+        screen.txtBank.Text = "Second Bank"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Second Bank", CStr(Scalar("select BankName from bankdetails where Banker='banker7'")))
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.dgbank, {EventArgs.Empty})
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from bankdetails")))
+        screen.Close()
+    End Sub
 End Class
