@@ -156,7 +156,7 @@ Public Class AccountingTests
     Private Shared Sub PickUser(ByVal screen As frmUser, ByVal name As String)
         Dim table As DataTable = CType(screen.dguser.DataSource, DataTable)
         screen.dguser.CurrentRowIndex = table.Rows.IndexOf(table.Rows.Cast(Of DataRow)().First(Function(r) CStr(r(0)) = name))
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.dguser, {EventArgs.Empty})
+        Raise(screen.dguser, "OnClick")
     End Sub
 
     <Fact>

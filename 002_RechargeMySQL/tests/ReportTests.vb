@@ -209,7 +209,7 @@ Public Class ReportTests
         screen.Show()
         screen.serachtool.PerformClick()
         screen.cmbOperator.Text = "9800000061"
-        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.cmbOperator, {EventArgs.Empty})
+        Raise(screen.cmbOperator, "OnLeave")
         Assert.Equal("STOCK", screen.txtKeyword.Text)
         screen.txtdtfrom.Text = ""
         screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
@@ -250,10 +250,7 @@ Public Class ReportTests
         Next
         Dim screen As New frmSimTally
         screen.Show()
-        screen.serachtool.PerformClick()
-        screen.txtdtfrom.Text = "2020-04-04"
-        screen.txtdtto.Text = "2020-04-04"
-        screen.cmdsearch.PerformClick()
+        Search(screen, "2020-04-04", "2020-04-04")
         Dim item As ListViewItem = screen.lsvinbox.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "TallyA")
         Assert.Equal("TallyA 2020-04-04 1000 800 200 150 50", Rows(screen.lsvinbox)(item.Index))
         Assert.Equal(Drawing.Color.Blue, item.SubItems(7).ForeColor)
@@ -277,7 +274,7 @@ Public Class ReportTests
         For Each archived As Boolean In {False, True}
             screen.serachtool.PerformClick()
             screen.txtmobile.Text = "9800000071"
-            GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.txtmobile, {EventArgs.Empty})
+            Raise(screen.txtmobile, "OnLeave")
             Assert.Equal("stm7", screen.txtuname.Text)
             screen.txtdtfrom.Text = "2020-05-05"
             screen.txtdtto.Text = "2020-05-05"
@@ -300,21 +297,13 @@ Public Class ReportTests
         Dim day As ListViewItem = screen.lsvinbox.Items.Cast(Of ListViewItem)().Single()
         Assert.Equal({"0.00", "30.00", "100.00", "70.00", "70"}, {day.SubItems(2).Text, day.SubItems(3).Text, day.SubItems(4).Text, day.SubItems(10).Text, day.SubItems(11).Text})
         Assert.NotEqual(Drawing.Color.Firebrick, day.BackColor)
-        screen.serachtool.PerformClick()
-        screen.txtuname.Text = "dst8"
-        screen.txtdtfrom.Text = "2020-06-06"
-        screen.txtdtto.Text = "2020-06-06"
-        screen.cmdsearch.PerformClick()
+        Search(screen, "2020-06-06", "2020-06-06", "dst8")
         day = screen.lsvinbox.Items.Cast(Of ListViewItem)().Single()
         Assert.Equal({"60.00", "70"}, {day.SubItems(10).Text, day.SubItems(11).Text})
         Assert.Equal(Drawing.Color.Firebrick, day.BackColor)
         Exec("insert into archived_debitdetail (AutoNo, UserName, PaymentType, DebitType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2005, 'dst8', 'Cash', 'Recharge', 5, 55, 0, '2020-06-06 11:00:00')")
         screen.btnSwitch.PerformClick()
-        screen.serachtool.PerformClick()
-        screen.txtuname.Text = "dst8"
-        screen.txtdtfrom.Text = "2020-06-06"
-        screen.txtdtto.Text = "2020-06-06"
-        screen.cmdsearch.PerformClick()
+        Search(screen, "2020-06-06", "2020-06-06", "dst8")
         Assert.Equal("5.00", screen.lsvinbox.Items.Cast(Of ListViewItem)().Single().SubItems(3).Text)
         screen.Close()
     End Sub
@@ -352,11 +341,7 @@ Public Class ReportTests
         AddUsageDays(2021, "ByUserA")
         Dim screen As New frmDailyUsageByUser
         screen.Show()
-        screen.serachtool.PerformClick()
-        screen.txtdtfrom.Text = "2020-08-08"
-        screen.txtdtto.Text = "2020-08-09"
-        screen.txtuname.Text = "user7"
-        screen.cmdsearch.PerformClick()
+        Search(screen, "2020-08-08", "2020-08-09", "user7")
         Assert.Equal({"user7 ByUserA 2020-08-08 airtel RR 0 0 0 0 10", "user7 ByUserA 2020-08-08 bsnl RR 0 0 0 40 0", "user7 ByUserA 2020-08-09 bsnl RR 0 0 0 40 0"}, Rows(screen.lsvinbox).OrderBy(Function(row) row).ToArray())
         Assert.Equal({"0 0 0 80 10"}, Rows(screen.lsvtally))
         screen.Close()
@@ -367,10 +352,7 @@ Public Class ReportTests
         AddUsageDays(2031, "DateWiseA")
         Dim screen As New frmDailyUsageDateWise
         screen.Show()
-        screen.serachtool.PerformClick()
-        screen.txtdtfrom.Text = "2020-08-08"
-        screen.txtdtto.Text = "2020-08-09"
-        screen.cmdsearch.PerformClick()
+        Search(screen, "2020-08-08", "2020-08-09")
         Assert.Equal({"DateWiseA 2020-08-08 0 0 0 40 10", "DateWiseA 2020-08-09 0 0 0 540 0"}, Rows(screen.lsvinbox).Where(Function(row) row.StartsWith("DateWiseA")).OrderBy(Function(row) row).ToArray())
         screen.Close()
     End Sub
@@ -378,6 +360,15 @@ Public Class ReportTests
     Private Shared Function Control(ByVal screen As Form, ByVal name As String) As Object
         Return screen.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(screen)
     End Function
+
+    ''' <summary>Opens the search panel, fills the dates (and the user, if given) and searches, as the user does.</summary>
+    Private Shared Sub Search(ByVal screen As Form, ByVal dateFrom As String, ByVal dateTo As String, Optional ByVal user As String = Nothing)
+        Control(screen, "serachtool").PerformClick()
+        Control(screen, "txtdtfrom").Text = dateFrom
+        Control(screen, "txtdtto").Text = dateTo
+        If user IsNot Nothing Then Control(screen, "txtuname").Text = user
+        Control(screen, "cmdsearch").PerformClick()
+    End Sub
 
     <Theory>
     <InlineData("frmDailyStatement")>
@@ -395,11 +386,7 @@ Public Class ReportTests
         Exec("insert into received values (2043, '9800000043', 'ExpA 61', '2020-11-11 10:00:00', 'Channel1', false)")
         Dim screen As Form = CType(Activator.CreateInstance(GetType(frmMain).Assembly.GetType("RechargeMySQL." & screenName)), Form)
         screen.Show()
-        Control(screen, "serachtool").PerformClick()
-        Control(screen, "txtdtfrom").Text = "2020-11-11"
-        Control(screen, "txtdtto").Text = "2020-11-11"
-        If screen.GetType().GetProperty("txtuname", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then Control(screen, "txtuname").Text = "exp7"
-        Control(screen, "cmdsearch").PerformClick()
+        Search(screen, "2020-11-11", "2020-11-11", If(screen.Controls.Find("txtuname", True).Any(), "exp7", Nothing))
         FileToChoose = IO.Path.Combine(IO.Path.GetTempPath(), screenName & Guid.NewGuid().ToString("N") & ".csv")
         Control(screen, "exporttool").PerformClick()
         screen.Close()

@@ -66,13 +66,13 @@ Public Class SettingsTests
         screen.cmdsave.PerformClick()
         Assert.Equal("First Bank", CStr(Scalar("select BankName from bankdetails where Banker='banker7'")))
         screen.dgbank.CurrentRowIndex = 0
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.dgbank, {EventArgs.Empty})
+        Raise(screen.dgbank, "OnClick")
         Assert.Equal("700007", screen.txtAccount.Text)
         screen.cmdedit.PerformClick()
         screen.txtBank.Text = "Second Bank"
         screen.cmdsave.PerformClick()
         Assert.Equal("Second Bank", CStr(Scalar("select BankName from bankdetails where Banker='banker7'")))
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen.dgbank, {EventArgs.Empty})
+        Raise(screen.dgbank, "OnClick")
         screen.cmddelete.PerformClick()
         Assert.Equal(0L, CLng(Scalar("select count(*) from bankdetails")))
         screen.Close()

@@ -70,6 +70,11 @@ Public Module TestDb
         End Using
     End Function
 
+    ''' <summary>Raises a control's event as the user's click or leaving the box would, e.g. Raise(grid, "OnClick").</summary>
+    Public Sub Raise(ByVal target As Control, ByVal handler As String)
+        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    End Sub
+
     Public Sub Exec(ByVal sql As String, ByVal ParamArray values As Object())
         Using cn As New MySqlConnection(ConStr)
             cn.Open()
