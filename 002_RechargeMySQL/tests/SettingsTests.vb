@@ -77,4 +77,105 @@ Public Class SettingsTests
         Assert.Equal(0L, CLng(Scalar("select count(*) from bankdetails")))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub ASimSettingIsSavedEditedUploadedDownloadedAndDeletedWithItsDictionary()
+        Exec("delete from simsetting")
+        Exec("delete from recharge_setting.simsetting where SimApplication='Sim7App'")
+        Exec("insert ignore into globalservice values ('Sim7App', 'S7', 0, 0, 0, 0, 0)")
+        Dim screen As New frmSimSetting
+        screen.Show()
+        Dim sender As TextBox = CType(screen.Controls.Find("txtsender", True).Single(), TextBox)
+        screen.cmdadd.PerformClick()
+        screen.cmbSettingName.Text = "Sim7"
+        screen.cmbsimapp.Text = "Sim7App"
+        screen.cmbapptype.Text = "Rr"
+        sender.Text = "SEND7"
+        screen.txtPause.Text = "1500ms"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("1500 *", CStr(Scalar("select concat(PauseSetting, ' ', Stk) from simsetting where SettingName='Sim7'")))
+        Assert.Equal("SEND7", CType(SimSettingDictionary("sim7+sim7app+rr"), DictSimSetting).SenderIDD)
+        screen.dgsim.CurrentRowIndex = 0
+        Raise(screen.dgsim, "OnClick")
+        screen.cmdedit.PerformClick()
+        sender.Text = "SEND8"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("SEND8", CType(SimSettingDictionary("sim7+sim7app+rr"), DictSimSetting).SenderIDD)
+
+        screen.btnUpload.PerformClick()
+        screen.txtWalkInPword.Text = "wrong"
+        screen.btnWalkInEnter.PerformClick()
+        Assert.Equal("Wrong Password", screen.lblWalkInWrong.Text)
+        screen.txtWalkInPword.Text = "<upload-password>"
+        screen.btnWalkInEnter.PerformClick()
+        screen.cmbSettingName1.Text = "Sim7"
+        screen.cmbsimapp1.Text = "Sim7App"
+        screen.cmbapptype1.Text = "Rr"
+        screen.cmbCircle.Text = "Delhi"
+        screen.btnUp.PerformClick()
+        Assert.Equal("Record Uploaded", Messages.Last())
+        Answer = DialogResult.No
+        screen.btnUp.PerformClick()
+        Answer = DialogResult.Yes
+        Assert.Equal("Delhi SEND8", CStr(Scalar("select group_concat(circle, ' ', SenderId) from recharge_setting.simsetting where SimApplication='Sim7App'")))
+
+        Exec("update simsetting set SenderID='OLD' where SettingName='Sim7'")
+        screen.btnDwnld.PerformClick()
+        screen.cmbsimapp2.Text = "Sim7App"
+        screen.cmbapptype2.Text = "Rr"
+        screen.cmbSettingName2.Text = "Sim7"
+        screen.btnDwn.PerformClick()
+        screen.dgvSetting(0, 0).Value = True
+        screen.btnDownlaodSetting.PerformClick()
+        Assert.Equal("Setting Downloaded", Messages.Last())
+        Assert.Equal("SEND8", CStr(Scalar("select SenderID from simsetting where SettingName='Sim7'")))
+
+        Raise(screen.dgsim, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from simsetting")))
+        Assert.False(SimSettingDictionary.ContainsKey("sim7+sim7app+rr"))
+        screen.Close()
+    End Sub
+    <Fact>
+    Public Sub AUssdSettingIsSavedUploadedDownloadedAndDeletedWithItsDictionary()
+        Exec("delete from ussdsetting")
+        Exec("delete from recharge_setting.ussdsetting where UssdApplication='Ussd7App'")
+        Exec("insert ignore into globalservice values ('Ussd7App', 'U7', 0, 0, 0, 0, 0)")
+        Dim screen As New frmUssdSetting
+        screen.Show()
+        Dim format As TextBox = CType(screen.Controls.Find("txtsmsformat", True).Single(), TextBox)
+        screen.cmdadd.PerformClick()
+        screen.cmbSettingName.Text = "Ussd7"
+        screen.cmbsimapp.Text = "Ussd7App"
+        screen.cmbapptype.Text = "RR"
+        format.Text = "*123*<mobileno>*<amt>#"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("*123*<mobileno>*<amt>#", CType(UssdSettingDictionary("ussd7+ussd7app+rr"), DictUssdSetting).SMSFormatt)
+
+        screen.btnUpload.PerformClick()
+        screen.txtWalkInPword.Text = "CHANGE_ME_UPLOAD_PASSWORD"
+        screen.btnWalkInEnter.PerformClick()
+        screen.cmbSettingName1.Text = "Ussd7"
+        screen.cmbsimapp1.Text = "Ussd7App"
+        screen.cmbapptype1.Text = "RR"
+        screen.cmbCircle.Text = "Delhi"
+        screen.btnUp.PerformClick()
+        Assert.Equal("Delhi *123*<mobileno>*<amt>#", CStr(Scalar("select group_concat(circle, ' ', SmsFormat) from recharge_setting.ussdsetting where UssdApplication='Ussd7App'")))
+
+        Exec("update ussdsetting set SMSFormat='old' where SettingName='Ussd7'")
+        screen.btnDwnld.PerformClick()
+        screen.cmbsimapp2.Text = "Ussd7App"
+        screen.cmbapptype2.Text = "RR"
+        screen.cmbSettingName2.Text = "Ussd7"
+        screen.btnDwn.PerformClick()
+        screen.dgvSetting(0, 0).Value = True
+        screen.btnDownlaodSetting.PerformClick()
+        Assert.Equal("*123*<mobileno>*<amt>#", CStr(Scalar("select SMSFormat from ussdsetting where SettingName='Ussd7'")))
+
+        screen.dgsms.CurrentRowIndex = 0
+        Raise(screen.dgsms, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from ussdsetting")))
+        Assert.False(UssdSettingDictionary.ContainsKey("ussd7+ussd7app+rr"))
+        screen.Close()
+    End Sub
 End Class
