@@ -217,7 +217,7 @@ Partial Public Class frmFunction
     Private Function UssdStkSettingRow(ByVal dr As MySqlDataReader) As Object
         Return New DictUssdStkSetting With {.SettingNamee = dr(0).ToString, .UssdApplicationn = dr(1).ToString, .AppTypee = dr(2).ToString, .SMSFormatt = dr(3).ToString,
             .SMSFromm = dr(4).ToString, .PauseSettingg = dr(5).ToString, .AmtTagg = dr(6).ToString, .MenuTagg = dr(7).ToString, .OfferFormatt = dr(8).ToString,
-            .DynamicActivee = dr(9).ToString, .NotAllowedTagg = dr(10).ToString, .SubMenuu = dr(11).ToString, .AllowedAmtt = dr(12).ToString,
+            .DynamicActivee = If(CBool(dr(9)), "1", "0"), .NotAllowedTagg = dr(10).ToString, .SubMenuu = dr(11).ToString, .AllowedAmtt = dr(12).ToString,
             .NotAllowedAmtt = dr(13).ToString, .AllowedKeywordd = dr(14).ToString, .NotAllowedKeywordd = dr(15).ToString, .Regexx = dr(16).ToString,
             .RegexActivee = dr(17).ToString}
     End Function

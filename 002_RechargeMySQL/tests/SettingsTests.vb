@@ -178,4 +178,54 @@ Public Class SettingsTests
         Assert.False(UssdSettingDictionary.ContainsKey("ussd7+ussd7app+rr"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AUssdStkSettingIsSavedUploadedWithItsDynamicFlagDownloadedAndDeleted()
+        Exec("delete from ussdstksetting")
+        Exec("delete from recharge_setting.ussdstksetting where UssdApplication='Stk7App'")
+        Exec("insert ignore into globalservice values ('Stk7App', 'K7', 0, 0, 0, 0, 0)")
+        Dim screen As New frmUssdStkSetting
+        screen.Show()
+        Dim format As TextBox = CType(screen.Controls.Find("txtsmsformat", True).Single(), TextBox)
+        screen.cmdadd.PerformClick()
+        screen.cmbSettingName.Text = "Stk7"
+        screen.cmbsimapp.Text = "Stk7App"
+        screen.cmbapptype.Text = "RR"
+        format.Text = "*444#"
+        screen.txtMenuTag.Text = "Recharge"
+        screen.chkDynamic.Checked = True
+        screen.cmdsave.PerformClick()
+        Dim saved As DictUssdStkSetting = CType(UssdStkSettingDictionary("stk7+stk7app+rr"), DictUssdStkSetting)
+        Assert.Equal("*444# Recharge 1 *", String.Join(" ", saved.SMSFormatt, saved.MenuTagg, saved.DynamicActivee, saved.AllowedAmtt))
+
+        screen.btnUpload.PerformClick()
+        screen.txtWalkInPword.Text = "CHANGE_ME_UPLOAD_PASSWORD"
+        screen.btnWalkInEnter.PerformClick()
+        screen.cmbSettingName1.Text = "Stk7"
+        screen.cmbsimapp1.Text = "Stk7App"
+        screen.cmbapptype1.Text = "RR"
+        screen.cmbCircle.Text = "Delhi"
+        screen.btnUp.PerformClick()
+        Answer = DialogResult.No
+        screen.btnUp.PerformClick()
+        Answer = DialogResult.Yes
+        Assert.StartsWith("ClientName", Messages.Last())
+        Assert.Equal("Delhi *444# 1", CStr(Scalar("select group_concat(circle, ' ', SmsFormat, ' ', DynamicActive) from recharge_setting.ussdstksetting where UssdApplication='Stk7App'")))
+
+        Exec("update ussdstksetting set SMSFormat='old' where SettingName='Stk7'")
+        screen.btnDwnld.PerformClick()
+        screen.cmbsimapp2.Text = "Stk7App"
+        screen.cmbapptype2.Text = "RR"
+        screen.cmbSettingName2.Text = "Stk7"
+        screen.btnDwn.PerformClick()
+        screen.dgvSetting(0, 0).Value = True
+        screen.btnDownlaodSetting.PerformClick()
+        Assert.Equal("*444#", CStr(Scalar("select SMSFormat from ussdstksetting where SettingName='Stk7'")))
+
+        screen.dgsms.CurrentRowIndex = 0
+        Raise(screen.dgsms, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from ussdstksetting")))
+        Assert.False(UssdStkSettingDictionary.ContainsKey("stk7+stk7app+rr"))
+        screen.Close()
+    End Sub
 End Class
