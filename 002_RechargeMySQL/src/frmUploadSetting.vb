@@ -391,7 +391,7 @@ Public Class frmUploadSetting
                 cn = Application.CommonAppDataRegistry.GetValue("CC")
 
                 If msg = "" Then
-                    cmd = New MySqlCommand("insert into ussdstksetting values(@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12)", con)
+                    cmd = New MySqlCommand("insert into ussdstksetting (ccode, clientname, circle, datee, UssdApplication, AppType, SmsFormat, SmsFrom, PauseSetting, AmtTag, MenuTag, OfferFormat) values(@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12)", con)
                     cmd.Parameters.AddWithValue("@p1", If(cn, ""))
                     cmd.Parameters.AddWithValue("@p2", If(Cc, ""))
                     cmd.Parameters.AddWithValue("@p3", cmbCircle.Text.Trim)

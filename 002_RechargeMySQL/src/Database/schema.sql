@@ -86,7 +86,7 @@ CREATE TABLE reprocess (ChannelId VARCHAR(20), Timeout TINYINT(1), InProcess TIN
   Timeout_Succ TINYINT(1), Timeout_Succ_Time VARCHAR(20), Timeout_Succ_Buffer VARCHAR(20), Timeout_Fail TINYINT(1), Timeout_Fail_Time VARCHAR(20),
   Timeout_Fail_Buffer VARCHAR(20), Active TINYINT(1));
 CREATE TABLE rechargeparam (Name VARCHAR(100), Val VARCHAR(100));
-CREATE TABLE rechargeparamsetting (Channel VARCHAR(20), RR TINYINT(1), STV TINYINT(1), DTH TINYINT(1), PP TINYINT(1), BP TINYINT(1));
+CREATE TABLE rechargeparamsetting (Channel VARCHAR(20), RR TINYINT, STV TINYINT, DTH TINYINT, PP TINYINT, BP TINYINT);
 CREATE TABLE settings (Name VARCHAR(100), Val VARCHAR(500), Extra VARCHAR(100));
 CREATE TABLE mobilecircle (Circle VARCHAR(100), Series VARCHAR(500));
 CREATE TABLE purchasesettings (MobileNo VARCHAR(20), Keyword VARCHAR(255));
