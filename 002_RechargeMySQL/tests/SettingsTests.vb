@@ -269,4 +269,42 @@ Public Class SettingsTests
         Assert.Equal("*3# Menu", CStr(Scalar("select concat(SmsFormat, ' ', MenuTag) from recharge_setting.ussdstksetting where circle='Assam'")))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub ARechargeApiSettingIsSavedCopiedFromItsSettingNameEditedAndDeletedWithItsDictionary()
+        Exec("delete from rechargeapisetting")
+        Exec("insert ignore into globalservice values ('Api7App', 'A7', 0, 0, 0, 0, 0)")
+        Dim screen As New frmRechargeApi
+        screen.Show()
+        screen.cmdadd.PerformClick()
+        screen.cmbSettingName.Text = "Api7"
+        screen.cmbsimapp.Text = "Api7App"
+        screen.cmbapptype.Text = "RR"
+        screen.cmbRechLogic.Text = "CyberPlate"
+        screen.txtUrl.Text = "http://localhost/r?m=<mobileno>&a=<amt>"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("CyberPlate", CType(ApiSettingDictionary("api7+api7app+rr"), DictRechargeApi).Logicc)
+
+        screen.cmdadd.PerformClick()
+        Raise(screen.cmbSettingName, "OnDropDown")
+        screen.cmbSettingName.SelectedItem = "Api7"
+        Assert.Equal("http://localhost/r?m=<mobileno>&a=<amt>", screen.txtUrl.Text)
+        screen.cmbapptype.Text = "STV"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("CyberPlate", CType(ApiSettingDictionary("api7+api7app+stv"), DictRechargeApi).Logicc)
+
+        screen.dgsms.CurrentRowIndex = 1
+        Raise(screen.dgsms, "OnClick")
+        screen.cmdedit.PerformClick()
+        screen.cmbRechLogic.Text = "JoinLogic"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("JoinLogic", CType(ApiSettingDictionary("api7+api7app+stv"), DictRechargeApi).Logicc)
+        Assert.Equal("CyberPlate JoinLogic", CStr(Scalar("select group_concat(Logic order by AppType separator ' ') from rechargeapisetting")))
+
+        screen.dgsms.CurrentRowIndex = 1
+        Raise(screen.dgsms, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal("RR", CStr(Scalar("select group_concat(AppType) from rechargeapisetting")))
+        Assert.False(ApiSettingDictionary.ContainsKey("api7+api7app+stv"))
+        screen.Close()
+    End Sub
 End Class

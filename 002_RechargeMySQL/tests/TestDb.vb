@@ -70,9 +70,9 @@ Public Module TestDb
         End Using
     End Function
 
-    ''' <summary>Raises a control's event as the user's click or leaving the box would, e.g. Raise(grid, "OnClick").</summary>
+    ''' <summary>Raises a control's event as the user's click or leaving the box would, e.g. Raise(grid, "OnClick") or Raise(combo, "OnDropDown").</summary>
     Public Sub Raise(ByVal target As Control, ByVal handler As String)
-        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
     End Sub
 
     Public Sub Exec(ByVal sql As String, ByVal ParamArray values As Object())
