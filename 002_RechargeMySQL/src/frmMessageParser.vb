@@ -193,6 +193,7 @@ Public Class frmMessageParser
             cmd.Parameters.AddWithValue("@Service", cmbsimapp.Text)
             cmd.ExecuteReader()
             MsgBox("Record Deleted", , "Delete Record")
+            MsgParserDictionary.Remove(LCase(cmbsimapp.Text))
             ClearText()
             ShowGrid()
             con1.Close()

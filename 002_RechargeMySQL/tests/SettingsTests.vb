@@ -307,4 +307,34 @@ Public Class SettingsTests
         Assert.False(ApiSettingDictionary.ContainsKey("api7+api7app+stv"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AMessageParserRuleIsSavedOnceThenParsesRepliesUntilItIsEditedLoadedAndDeleted()
+        Exec("delete from messageparser where Service='Parse7'")
+        Exec("insert ignore into globalservice values ('Parse7', 'P7', 0, 0, 0, 0, 0)")
+        Dim screen As New frmMessageParser
+        screen.Show()
+        For Each grammar As String In {"Recharge of <amt> to <mobileno> done", "second"}
+            screen.cmdadd.PerformClick()
+            screen.cmbsimapp.Text = "Parse7"
+            screen.txtSuccessGram.Text = grammar
+            screen.txtFailGram.Text = "Failed for <mobileno>"
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Record Already Exist.", Messages.Last())
+        Assert.StartsWith("success 9876543210 50 ", ObjFunction.ChckDictionary("parse7", "Recharge of 50 to 9876543210 done"))
+
+        screen.cmbsimapp.Text = "Parse7"
+        screen.cmdedit.PerformClick()
+        screen.txtSuccessGram.Text = "Done <mobileno> Rs <amt>"
+        screen.cmdsave.PerformClick()
+        Assert.StartsWith("success 9876543210 60 ", ObjFunction.ChckDictionary("parse7", "Done 9876543210 Rs 60"))
+        Exec("update messageparser set FailGrammer='Rejected <mobileno>' where Service='Parse7'")
+        screen.cmdLoad2Dict.PerformClick()
+        Assert.StartsWith("failed 9876543210 ", ObjFunction.ChckDictionary("parse7", "Rejected 9876543210"))
+
+        screen.cmbsimapp.Text = "Parse7"
+        screen.cmddelete.PerformClick()
+        Assert.Equal("", ObjFunction.ChckDictionary("parse7", "Done 9876543210 Rs 60"))
+        screen.Close()
+    End Sub
 End Class
