@@ -337,4 +337,33 @@ Public Class SettingsTests
         Assert.Equal("", ObjFunction.ChckDictionary("parse7", "Done 9876543210 Rs 60"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AnApiFailTemplateNeedsItsFieldsIsSavedEditedFromTheGridAndDeletedAndParsesReplies()
+        Exec("delete from success_message")
+        Exec("delete from fail_message")
+        Dim screen As New frmApiParser
+        screen.Show()
+        screen.rdbFail.Checked = True
+        screen.cmdadd.PerformClick()
+        screen.txtMsg.Text = "Recharge to <mobileno> of <amt> failed|retry"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Please Enter Sender", Messages.Last())
+        screen.txtSender.Text = "API7"
+        screen.cmbChannel.Text = "Channel2"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Recharge to <mobileno> of <amt> failed&retry", CStr(Scalar("select message from fail_message where sender='API7'")))
+        Assert.Equal("failed 9800000007 30       API7 fail", ObjFunction.Check_Brasatix_Response("Recharge to 9800000007 of 30 failed&retry"))
+
+        screen.dgParser.CurrentCell = screen.dgParser(1, 0)
+        Raise(screen.dgParser, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
+        screen.cmdedit.PerformClick()
+        screen.txtMsg.Text = "Failed <mobileno>"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Failed <mobileno>", CStr(Scalar("select group_concat(message) from fail_message")))
+
+        Raise(screen.dgParser, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from fail_message")))
+        screen.Close()
+    End Sub
 End Class

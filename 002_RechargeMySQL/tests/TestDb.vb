@@ -71,8 +71,8 @@ Public Module TestDb
     End Function
 
     ''' <summary>Raises a control's event as the user's click or leaving the box would, e.g. Raise(grid, "OnClick") or Raise(combo, "OnDropDown").</summary>
-    Public Sub Raise(ByVal target As Control, ByVal handler As String)
-        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    Public Sub Raise(ByVal target As Control, ByVal handler As String, Optional ByVal args As EventArgs = Nothing)
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {If(args, EventArgs.Empty)})
     End Sub
 
     Public Sub Exec(ByVal sql As String, ByVal ParamArray values As Object())
