@@ -366,4 +366,30 @@ Public Class SettingsTests
         Assert.Equal(0L, CLng(Scalar("select count(*) from fail_message")))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AGeneralResponseRouteIsSavedOnceLoadedFromTheGridEditedAndDeleted()
+        Exec("delete from generalresponse")
+        Dim screen As New frmGeneralApiResponseSeeting
+        screen.Show()
+        For Each channel As String In {"5", "6"}
+            screen.cmdadd.PerformClick()
+            screen.txtKeyWord.Text = "Key7"
+            screen.txtChannelNo.Text = channel
+            screen.txtApiFrom.Text = "gateway7"
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Record Already Exist.", Messages.Last())
+        screen.cmdcancel.PerformClick()
+        screen.dgsim.CurrentRowIndex = 0
+        Raise(screen.dgsim, "OnClick")
+        Assert.Equal("5", screen.txtChannelNo.Text)
+        screen.cmdedit.PerformClick()
+        screen.txtChannelNo.Text = "8"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Key7 8 gateway7", CStr(Scalar("select group_concat(concat_ws(' ', keyword, channelno, ApiFrom)) from generalresponse")))
+        Raise(screen.dgsim, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from generalresponse")))
+        screen.Close()
+    End Sub
 End Class
