@@ -392,4 +392,25 @@ Public Class SettingsTests
         Assert.Equal(0L, CLng(Scalar("select count(*) from generalresponse")))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AdvancedSettingsOpenBehindTheMasterPasswordAndSaveTheEditedGridIntoTheDictionary()
+        Exec("delete from globalsettings where KeyName='Adv7'")
+        Exec("insert into globalsettings (KeyName, Val) values ('Adv7', 'before')")
+        Application.CommonAppDataRegistry.SetValue("MasterPword", "master7")
+        Dim screen As New frmAdvCommonSetting
+        screen.Show()
+        screen.txtPword.Text = "wrong"
+        screen.btnEnter.PerformClick()
+        Assert.Equal("Wrong Password", screen.lblWrong.Text)
+        Assert.False(screen.DataGridView1.Visible)
+        screen.txtPword.Text = "master7"
+        screen.btnEnter.PerformClick()
+        Dim row As DataGridViewRow = screen.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("KeyName").Value) = "Adv7")
+        Raise(screen.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(2, row.Index))
+        row.Cells("Val").Value = "after"
+        screen.btnSave.PerformClick()
+        Assert.Equal("after", CStr(Scalar("select Val from globalsettings where KeyName='Adv7'")))
+        Assert.Equal("after", CType(GlobalSettingDict("Adv7"), DictCommonSettings).Vall)
+        screen.Close()
+    End Sub
 End Class
