@@ -413,4 +413,45 @@ Public Class SettingsTests
         Assert.Equal("after", CType(GlobalSettingDict("Adv7"), DictCommonSettings).Vall)
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub BackupSettingsAreSavedArmTheirTimersAndTakeBackUpWritesTheCsvAndPostsToTheServer()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "backup" & Guid.NewGuid().ToString("N"))
+        Dim screen As New frmBackup
+        screen.Show()
+        screen.txtsfile1.Text = "/var/backups/"
+        screen.txtMySql.Text = "mysqldump recharge"
+        screen.btnSave.PerformClick()
+        screen.TabControl1.SelectedTab = screen.TabPage2
+        screen.txtCsv.Text = folder
+        screen.txtCsvMinute.Text = "5"
+        screen.checkActive.Checked = True
+        screen.btnCsv.PerformClick()
+        Assert.True(MainForm.CsvTimer.Enabled)
+        Assert.Equal(300000, MainForm.CsvTimer.Interval)
+        Assert.Equal(folder, CType(GlobalSettingDict("CsvPath"), DictCommonSettings).Vall)
+        screen.cmdBackUp.PerformClick()
+        Assert.Equal("BackUp Completed", Messages.Last())
+        Assert.Single(IO.Directory.GetFiles(folder, "UserInfo *.csv", IO.SearchOption.AllDirectories))
+        screen.checkActive.Checked = False
+        screen.btnCsv.PerformClick()
+        Assert.False(MainForm.CsvTimer.Enabled)
+        screen.TabControl1.SelectedTab = screen.TabPage3
+        Using server As New TestHttpServer
+            screen.txtMultiUrl.Text = server.Url & "users"
+            screen.txtUrlMin.Text = "2"
+            screen.ckhUrlAct.Checked = True
+            screen.Button3.PerformClick()
+            Assert.Equal(120000, MainForm.ServerUploadTimer.Interval)
+            screen.ckhUrlAct.Checked = False
+            screen.Button3.PerformClick()
+            Assert.False(MainForm.ServerUploadTimer.Enabled)
+            screen.btnServerBackUp.PerformClick()
+            Assert.Equal("/users", server.Requests.Single())
+        End Using
+        screen.Close()
+        Dim reopened As New frmBackup
+        reopened.Show()
+        Assert.Equal("/var/backups/ mysqldump recharge", reopened.txtsfile1.Text & " " & reopened.txtMySql.Text)
+        reopened.Close()
+    End Sub
 End Class
