@@ -46,7 +46,11 @@ Public Class frmPortSetting
         cmd.Parameters.AddWithValue("@stopbits", cmbstopbits.Text)
         cmd.Parameters.AddWithValue("@hndshake", cmbhandshake.Text)
         cmd.Parameters.AddWithValue("@comport", txtchannel1.Text)
-        cmd.ExecuteNonQuery()
+        ' A channel without a row yet gets one.
+        If cmd.ExecuteNonQuery() = 0 Then
+            cmd.CommandText = "insert into comportsetting values (@comport,@baudrate,@parity,@databits,@stopbits,@hndshake)"
+            cmd.ExecuteNonQuery()
+        End If
         MsgBox("Record saved", , "Save")
     End Sub
 

@@ -454,4 +454,23 @@ Public Class SettingsTests
         Assert.Equal("/var/backups/ mysqldump recharge", reopened.txtsfile1.Text & " " & reopened.txtMySql.Text)
         reopened.Close()
     End Sub
+    <Fact>
+    Public Sub PortSettingStoresTheChannelsSerialSettingsAndAppliesThemToAll()
+        Exec("delete from comportsetting")
+        Exec("insert into comportsetting values ('Channel2', '115200', '0:Parity.None', '8', '1:StopBits.One', '2:Handshake.RequestToSend')")
+        Dim screen As New frmPortSetting
+        screen.Show()
+        Assert.Equal("115200", screen.cmbbaud.Text)
+        screen.cmbbaud.Text = "9600"
+        screen.cmbparity.Text = "2:Parity.Even"
+        screen.cmdsave.PerformClick()
+        screen.Close()
+        screen = New frmPortSetting
+        screen.Show()
+        Assert.Equal("9600 2:Parity.Even", screen.cmbbaud.Text & " " & screen.cmbparity.Text)
+        screen.cmbdatabits.Text = "7"
+        screen.cmdapply.PerformClick()
+        Assert.Equal("Channel1 9600 7,Channel2 9600 7", CStr(Scalar("select group_concat(concat_ws(' ', Comport, BaudRate, DataBits) order by Comport) from comportsetting")))
+        screen.Close()
+    End Sub
 End Class

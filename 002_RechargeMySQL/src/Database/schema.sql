@@ -39,7 +39,7 @@ CREATE TABLE cominfo (Channel VARCHAR(20) PRIMARY KEY, SimSms VARCHAR(20), SimAp
   Balance VARCHAR(50), InboundCarrier TINYINT(1), Outbound_Carrier TINYINT(1), Rejaction_2digit TINYINT(1), Enable_Addrange TINYINT(1),
   Modem VARCHAR(100), Account VARCHAR(100), Pre_Paid TINYINT(1), AccountPassword VARCHAR(100), Field14 VARCHAR(20), Field15 VARCHAR(20),
   Field16 VARCHAR(20), Field17 VARCHAR(20));
-CREATE TABLE comportsetting (Comport VARCHAR(20) PRIMARY KEY, BaudRate VARCHAR(20), Parity VARCHAR(20), DataBits VARCHAR(20), StopBits VARCHAR(20), HndShake VARCHAR(20));
+CREATE TABLE comportsetting (Comport VARCHAR(20) PRIMARY KEY, BaudRate VARCHAR(20), Parity VARCHAR(50), DataBits VARCHAR(20), StopBits VARCHAR(50), HndShake VARCHAR(50));
 CREATE TABLE portsetting (PortName VARCHAR(20) PRIMARY KEY, HttpPort VARCHAR(10));
 CREATE TABLE ipaddressinfo (ipaddress VARCHAR(50));
 CREATE TABLE backup (Path VARCHAR(500), MySqlCommand VARCHAR(500));
