@@ -39,6 +39,7 @@ Public Class frmMain
         JsonFaillResp = Setting("JsonFaillResp") = "True"
         MessengerSucccResp = Setting("MessengerSucccResp") = "True"
         MessengerFaillResp = Setting("MessengerFaillResp") = "True"
+        CheckIP = Setting("CheckIP") = "True"
         getLimit = InputChannel + Limit - 1
 
         ObjFunction.GetOffer()

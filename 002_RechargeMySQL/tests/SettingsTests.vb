@@ -473,4 +473,31 @@ Public Class SettingsTests
         Assert.Equal("Channel1 9600 7,Channel2 9600 7", CStr(Scalar("select group_concat(concat_ws(' ', Comport, BaudRate, DataBits) order by Comport) from comportsetting")))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AnAllowedIpIsAddedOnceEditedFromTheGridAndDeletedAndCheckIpIsStored()
+        Exec("delete from ipaddressinfo")
+        Dim screen As New frmIPAdress
+        screen.Show()
+        Dim ip As TextBox = CType(screen.Controls.Find("txtip", True).Single(), TextBox)
+        For i As Integer = 1 To 2
+            screen.cmdadd.PerformClick()
+            ip.Text = "10.0.0.7"
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Ip address already Exist", Messages.Last())
+        screen.dgip.CurrentRowIndex = 0
+        Raise(screen.dgip, "OnClick")
+        screen.cmdedit.PerformClick()
+        ip.Text = "10.0.0.8"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("10.0.0.8", CStr(Scalar("select group_concat(ipaddress) from ipaddressinfo")))
+        Raise(screen.dgip, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from ipaddressinfo")))
+        screen.cmdadd.PerformClick()
+        screen.chkip.Checked = Not CheckIP
+        Assert.Equal(CheckIP.ToString(), CStr(Scalar("select Val from globalsettings where KeyName='CheckIP'")))
+        screen.chkip.Checked = False
+        screen.Close()
+    End Sub
 End Class
