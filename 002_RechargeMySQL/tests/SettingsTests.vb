@@ -500,4 +500,40 @@ Public Class SettingsTests
         screen.chkip.Checked = False
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub APreRechargeUssdIsSavedOnceEditedFromTheGridAndDeletedWithItsDictionary()
+        Exec("insert ignore into globalservice values ('Pre7App', 'R7', 0, 0, 0, 0, 0)")
+        PreUssdScreen(New PreUssdSetting, "preussdsetting", PreUssdDict)
+        PreUssdScreen(New frmPreUssdStk, "preussdstksetting", PreUssdDictStk)
+    End Sub
+
+    ''' <summary>PreUssdSetting and frmPreUssdStk have the same fields and steps over their own table and dictionary.</summary>
+    Private Shared Sub PreUssdScreen(ByVal screen As Form, ByVal table As String, ByVal dictionary As Dictionary(Of String, Object))
+        Exec("delete from " & table)
+        screen.Show()
+        Dim c As Func(Of String, Object) = Function(name) screen.Controls.Find(name, True)(0)
+        For Each amount As String In {"10", "20"}
+            c("cmdadd").PerformClick()
+            c("cmbsimapp").Text = "Pre7App"
+            c("cmbapptype").Text = "RR"
+            c("txtsmsformat").Text = "*121#"
+            c("txtRechargeAmt").Text = amount
+            c("chkUssdAct").Checked = True
+            c("cmdsave").PerformClick()
+        Next
+        Assert.Equal("Record Already Exist.", Messages.Last())
+        Assert.Equal("*121# 10 True", String.Join(" ", dictionary("pre7app+rr").UssdFormatt, dictionary("pre7app+rr").RechargeAmtt, dictionary("pre7app+rr").UssdActivee))
+        c("cmdcancel").PerformClick()
+        c("dgsms").CurrentRowIndex = 0
+        Raise(CType(c("dgsms"), Control), "OnClick")
+        c("cmdedit").PerformClick()
+        c("chkUssdAct").Checked = False
+        c("cmdsave").PerformClick()
+        Assert.Equal("False", dictionary("pre7app+rr").UssdActivee)
+        Raise(CType(c("dgsms"), Control), "OnClick")
+        c("cmddelete").PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from " & table)))
+        Assert.False(dictionary.ContainsKey("pre7app+rr"))
+        screen.Close()
+    End Sub
 End Class
