@@ -536,4 +536,34 @@ Public Class SettingsTests
         Assert.False(dictionary.ContainsKey("pre7app+rr"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AQuantumRuleGetsItsDefaultsIsSavedOnceEditedFromTheGridAndDeletedWithItsDictionary()
+        Exec("delete from quantum")
+        Exec("insert ignore into globalservice values ('Qua7App', 'Q7', 0, 0, 0, 0, 0)")
+        Dim screen As New frmQuantum
+        screen.Show()
+        For i As Integer = 1 To 2
+            screen.cmdadd.PerformClick()
+            screen.cmbsimapp.Text = "Qua7App"
+            screen.cmbapptype.Text = "RR"
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Record Already Exist.", Messages.Last())
+        Dim rule As DictCheckQuantum = CType(CheckQuantumDictionary("qua7app+rr"), DictCheckQuantum)
+        Assert.Equal("0 9999 * * 0 0", String.Join(" ", rule.Minn, rule.Maxx, rule.AllowedQuantumm, rule.NotAllowedQuantumm, rule.MinMobb, rule.MaxMobb))
+        screen.cmdcancel.PerformClick()
+        screen.dgsim.CurrentRowIndex = 0
+        Raise(screen.dgsim, "OnClick")
+        screen.cmdedit.PerformClick()
+        screen.txtMinAmt.Text = "10"
+        screen.txtAllwdAmt.Text = "10,20"
+        screen.cmdsave.PerformClick()
+        rule = CType(CheckQuantumDictionary("qua7app+rr"), DictCheckQuantum)
+        Assert.Equal("10 9999 10,20", String.Join(" ", rule.Minn, rule.Maxx, rule.AllowedQuantumm))
+        Raise(screen.dgsim, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from quantum")))
+        Assert.False(CheckQuantumDictionary.ContainsKey("qua7app+rr"))
+        screen.Close()
+    End Sub
 End Class
