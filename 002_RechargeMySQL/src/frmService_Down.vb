@@ -55,9 +55,9 @@ Public Class frmService_Down
                 com.Parameters.AddWithValue("@user", cmbUser.Text)
                 com.ExecuteReader()
                 MsgBox("Record Deleted", MsgBoxStyle.OkOnly, "Delete Record")
-                ' The in-memory key is user, lowercased service and lowercased app type joined by
-                ' "+", e.g. "u1", "Abc", "DTH" gives "u1+abc+dth".
-                Service_Down_Dictionary.Remove(cmbUser.Text & "+" & LCase(GetServiceFromGrid) & "+" & LCase(cmbapptype.Text))
+                ' The in-memory key is the lowercased user, service and app type joined by "+", e.g.
+                ' "U1", "Abc", "DTH" gives "u1+abc+dth", as the recharge check looks it up.
+                Service_Down_Dictionary.Remove(LCase(cmbUser.Text) & "+" & LCase(GetServiceFromGrid) & "+" & LCase(cmbapptype.Text))
                 ClearText()
                 ShowGrid()
                 Mycon.Close()

@@ -566,4 +566,35 @@ Public Class SettingsTests
         Assert.False(CheckQuantumDictionary.ContainsKey("qua7app+rr"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AServiceDownFlagIsSavedForEachCheckedServiceOnceEditedAndDeletedWithItsDictionary()
+        Exec("delete from service_down")
+        Exec("insert ignore into globalservice values ('Down7A', 'D7A', 0, 0, 0, 0, 0), ('Down7B', 'D7B', 0, 0, 0, 0, 0)")
+        AddUser("DownUser7", "9800000077", "admin")
+        Dim screen As New frmService_Down
+        screen.Show()
+        For i As Integer = 1 To 2
+            screen.cmdadd.PerformClick()
+            screen.cmbUser.Text = "DownUser7"
+            screen.cmbapptype.Text = "RR"
+            screen.chkLstsimtool.SetItemChecked(screen.chkLstsimtool.Items.IndexOf("Down7A"), True)
+            screen.chkLstsimtool.SetItemChecked(screen.chkLstsimtool.Items.IndexOf("Down7B"), True)
+            screen.chkSurChrgeAct.Checked = True
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Down7B+RR+DownUser7 Record Already Exist.", Messages.Last())
+        Assert.Equal("True", CType(Service_Down_Dictionary("downuser7+down7b+rr"), DictService_Down).Activee)
+        screen.cmdcancel.PerformClick()
+        screen.dgsms.CurrentRowIndex = 0
+        Raise(screen.dgsms, "OnClick")
+        screen.cmdedit.PerformClick()
+        screen.chkSurChrgeAct.Checked = False
+        screen.cmdsave.PerformClick()
+        Assert.Equal("False", CType(Service_Down_Dictionary("downuser7+down7a+rr"), DictService_Down).Activee)
+        Raise(screen.dgsms, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal("Down7B", CStr(Scalar("select group_concat(Service) from service_down")))
+        Assert.False(Service_Down_Dictionary.ContainsKey("downuser7+down7a+rr"))
+        screen.Close()
+    End Sub
 End Class
