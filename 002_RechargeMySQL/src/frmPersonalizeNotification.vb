@@ -24,6 +24,8 @@ Public Class frmPersonalizeNotification
             ShowGrid()
             EnableText(False)
             EnableButton(True)
+            ' The first focus goes to Add: Mono's DataGrid throws when it takes the focus with no rows.
+            ActiveControl = cmdadd
             flag = False
         Catch ex As Exception
             MsgBox(ex)

@@ -597,4 +597,32 @@ Public Class SettingsTests
         Assert.False(Service_Down_Dictionary.ContainsKey("downuser7+down7a+rr"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub APersonalNotificationIsSavedOnceForADealerEditedToGtalkAndDeletedWithItsDictionary()
+        Exec("delete from personalnotification")
+        AddUser("notify7", "9800000078", "admin")
+        Dim screen As New frmPersonalizeNotification
+        screen.Show()
+        For i As Integer = 1 To 2
+            screen.cmdadd.PerformClick()
+            screen.cmbDealer.Text = "notify7"
+            screen.txtApiSuccess.Text = "http://localhost/ok?m=<mobileno>"
+            screen.txtApiFail.Text = "http://localhost/fail"
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("UserName already Exists.", Messages.Last())
+        Assert.Equal("Api", CType(CheckPersonalNotification("notify7"), DictPersonalNotification).Sourcee)
+        screen.cmdcancel.PerformClick()
+        screen.dguserNdealer.CurrentRowIndex = 0
+        Raise(screen.dguserNdealer, "OnClick")
+        screen.cmdedit.PerformClick()
+        screen.rdbGtalk.Checked = True
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Gtalk", CType(CheckPersonalNotification("notify7"), DictPersonalNotification).Sourcee)
+        Raise(screen.dguserNdealer, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from personalnotification")))
+        Assert.False(CheckPersonalNotification.ContainsKey("notify7"))
+        screen.Close()
+    End Sub
 End Class
