@@ -625,4 +625,34 @@ Public Class SettingsTests
         Assert.False(CheckPersonalNotification.ContainsKey("notify7"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AnOfferIsSavedOnceEditedFromTheGridAndDeletedWithBothItsDictionaries()
+        Exec("delete from offersettings")
+        Exec("insert ignore into globalservice values ('Offer7App', 'O7', 0, 0, 0, 0, 0)")
+        Dim screen As New frmOfferSettings
+        screen.Show()
+        Dim offer As TextBox = CType(screen.Controls.Find("txtoffer", True).Single(), TextBox)
+        For i As Integer = 1 To 2
+            screen.cmdadd.PerformClick()
+            screen.cmbsimapp.Text = "Offer7App"
+            screen.txtshortcode.Text = "OF7"
+            offer.Text = "Rs 49 pack"
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Record Already Exist.", Messages.Last())
+        Assert.Equal("Rs 49 pack", CType(OfferShortCodeDictionary("of7"), DictOfferShortCode).Offerr)
+        screen.cmdcancel.PerformClick()
+        screen.dgsim.CurrentRowIndex = 0
+        Raise(screen.dgsim, "OnClick")
+        screen.cmdedit.PerformClick()
+        offer.Text = "Rs 99 pack"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("Rs 99 pack", CType(OfferSettingDictionary("offer7app"), DictOffer).Offerr)
+        Assert.Equal("Rs 99 pack", CType(OfferShortCodeDictionary("of7"), DictOfferShortCode).Offerr)
+        Raise(screen.dgsim, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from offersettings")))
+        Assert.False(OfferSettingDictionary.ContainsKey("offer7app") OrElse OfferShortCodeDictionary.ContainsKey("of7"))
+        screen.Close()
+    End Sub
 End Class
