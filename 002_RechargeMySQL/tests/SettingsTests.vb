@@ -655,4 +655,19 @@ Public Class SettingsTests
         Assert.False(OfferSettingDictionary.ContainsKey("offer7app") OrElse OfferShortCodeDictionary.ContainsKey("of7"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub BalanceCapsOfTheThreeTiersAreSavedAndShownAgain()
+        Dim screen As New frmBalanceCap
+        screen.Show()
+        screen.txtDistributor.Text = "50000"
+        screen.txtDelaer.Text = "20000"
+        screen.txtUser.Text = "5000"
+        screen.btnSave.PerformClick()
+        screen.Close()
+        Assert.Equal("Dealer 20000.00,Distributor 50000.00,User 5000.00", CStr(Scalar("select group_concat(concat_ws(' ', TypeName, Balance) order by TypeName) from balancecap")))
+        screen = New frmBalanceCap
+        screen.Show()
+        Assert.Equal("50000.00 20000.00 5000.00", String.Join(" ", screen.txtDistributor.Text, screen.txtDelaer.Text, screen.txtUser.Text))
+        screen.Close()
+    End Sub
 End Class

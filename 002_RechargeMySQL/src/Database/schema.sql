@@ -154,6 +154,7 @@ INSERT INTO userinfo (UName, UId, MobileNo, AlternateMob, Pin, City, Email, Type
   VALUES ('admin', '1001', '9000000000', '9000000000', '1234', '*', '*', 'Admin', 'admin', NOW());
 INSERT INTO archive_data VALUES ('CrDr', 0, 0, 30), ('Cr', 0, 0, 30), ('Dr', 0, 0, 30), ('Inbox', 0, 0, 30), ('Recharge', 0, 0, 30);
 INSERT INTO archive_delete VALUES ('CrDr', 0, 90), ('Cr', 0, 90), ('Dr', 0, 90), ('Inbox', 0, 90), ('Recharge', 0, 90);
+INSERT INTO balancecap VALUES ('Distributor', 0), ('Dealer', 0), ('User', 0);
 
 -- The R-offer message settings of frmR_Offer_Message_Setting: per service, the phrases ("||"), grammars ("|") and
 -- sender ids (",") that frmR_Offer_Calculation searches the inbox with.
