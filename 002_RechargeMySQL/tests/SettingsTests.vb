@@ -670,4 +670,47 @@ Public Class SettingsTests
         Assert.Equal("50000.00 20000.00 5000.00", String.Join(" ", screen.txtDistributor.Text, screen.txtDelaer.Text, screen.txtUser.Text))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AMessengerSettingIsSavedOnceCopiedFromItsSettingNameEditedAndDeletedWithItsDictionary()
+        Exec("insert ignore into globalservice values ('Chat7App', 'C7', 0, 0, 0, 0, 0)")
+        MessengerSettingScreen(New frmYahooSetting, "yahoosetting", YahooSettingDictionary)
+        MessengerSettingScreen(New frmFbSetting, "fbsetting", FbSettingDictionary)
+    End Sub
+
+    ''' <summary>frmYahooSetting and frmFbSetting have the same fields and steps over their own table and dictionary.</summary>
+    Private Shared Sub MessengerSettingScreen(ByVal screen As Form, ByVal table As String, ByVal dictionary As Dictionary(Of String, Object))
+        Exec("delete from " & table)
+        screen.Show()
+        Dim c As Func(Of String, Object) = Function(name) screen.Controls.Find(name, True)(0)
+        For i As Integer = 1 To 2
+            c("cmdadd").PerformClick()
+            c("cmbSettingName").Text = "Chat7"
+            c("cmbsimapp").Text = "Chat7App"
+            c("cmbapptype").Text = "RR"
+            c("txtsmsformat").Text = "RC <mobileno> <amt>"
+            c("txtsmsto").Text = "bot7"
+            c("cmdsave").PerformClick()
+        Next
+        Assert.Equal("Record Already Exist.", Messages.Last())
+        Assert.Equal("bot7", dictionary("chat7+chat7app+rr").SMSToo)
+        c("cmdcancel").PerformClick()
+        c("cmdadd").PerformClick()
+        Raise(CType(c("cmbSettingName"), Control), "OnDropDown")
+        c("cmbSettingName").SelectedItem = "Chat7"
+        c("cmbapptype").Text = "STV"
+        c("cmdsave").PerformClick()
+        Assert.Equal("RC <mobileno> <amt>", dictionary("chat7+chat7app+stv").SMSFormatt)
+        c("dgsms").CurrentRowIndex = 1
+        Raise(CType(c("dgsms"), Control), "OnClick")
+        c("cmdedit").PerformClick()
+        c("txtsmsto").Text = "bot8"
+        c("cmdsave").PerformClick()
+        Assert.Equal("bot8", dictionary("chat7+chat7app+stv").SMSToo)
+        c("dgsms").CurrentRowIndex = 1
+        Raise(CType(c("dgsms"), Control), "OnClick")
+        c("cmddelete").PerformClick()
+        Assert.Equal("RR", CStr(Scalar("select group_concat(AppType) from " & table)))
+        Assert.False(dictionary.ContainsKey("chat7+chat7app+stv"))
+        screen.Close()
+    End Sub
 End Class
