@@ -713,4 +713,42 @@ Public Class SettingsTests
         Assert.False(dictionary.ContainsKey("chat7+chat7app+stv"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub ARechargeGatewayAccountIsSavedOnceCopiedFromItsSettingNameEditedAndDeletedWithItsDictionary()
+        Exec("delete from zalnolio")
+        Exec("insert ignore into globalservice values ('Rg7App', 'G7', 0, 0, 0, 0, 0)")
+        Dim screen As New frmZalnoLio
+        screen.Show()
+        For i As Integer = 1 To 2
+            screen.cmdadd.PerformClick()
+            screen.cmbSettingName.Text = "Rg7"
+            screen.cmbsimapp.Text = "Rg7App"
+            screen.cmbapptype.Text = "RR"
+            screen.txtName.Text = "agent7"
+            screen.txtmob.Text = "9800000079"
+            screen.txtPin.Text = "7777"
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Record Already Exist.", Messages.Last())
+        Assert.Equal("agent7", CType(RgSettingDictionary("rg7+rg7app+rr"), DictZalnoLio).RgNamee)
+        screen.cmdcancel.PerformClick()
+        screen.cmdadd.PerformClick()
+        Raise(screen.cmbSettingName, "OnDropDown")
+        screen.cmbSettingName.SelectedItem = "Rg7"
+        Assert.Equal("9800000079", screen.txtmob.Text)
+        screen.cmbapptype.Text = "STV"
+        screen.cmdsave.PerformClick()
+        screen.dgsms.CurrentRowIndex = 1
+        Raise(screen.dgsms, "OnClick")
+        screen.cmdedit.PerformClick()
+        screen.txtPin.Text = "8888"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("8888", CType(RgSettingDictionary("rg7+rg7app+stv"), DictZalnoLio).RgPinn)
+        screen.dgsms.CurrentRowIndex = 1
+        Raise(screen.dgsms, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal("RR", CStr(Scalar("select group_concat(AppType) from zalnolio")))
+        Assert.False(RgSettingDictionary.ContainsKey("rg7+rg7app+stv"))
+        screen.Close()
+    End Sub
 End Class
