@@ -751,4 +751,40 @@ Public Class SettingsTests
         Assert.False(RgSettingDictionary.ContainsKey("rg7+rg7app+stv"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub ASurchargeIsSavedForEachCheckedServiceOnceEditedAndDeletedAndPricesTheSale()
+        Exec("delete from surplus")
+        Exec("insert ignore into globalservice values ('Sur7A', 'S7A', 0, 0, 0, 0, 0), ('Sur7B', 'S7B', 0, 0, 0, 0, 0)")
+        AddUser("SurUser7", "9800000080", "admin")
+        Dim screen As New frmSurPlus
+        screen.Show()
+        For i As Integer = 1 To 2
+            screen.cmdadd.PerformClick()
+            screen.cmbUser.Text = "SurUser7"
+            screen.cmbapptype.Text = "RR"
+            screen.chkLstsimtool.SetItemChecked(screen.chkLstsimtool.Items.IndexOf("Sur7A"), True)
+            screen.chkLstsimtool.SetItemChecked(screen.chkLstsimtool.Items.IndexOf("Sur7B"), True)
+            screen.rdbPer.Checked = True
+            screen.txtComission.Text = "2.5%"
+            screen.chkSurChrgeAct.Checked = True
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.StartsWith("Sur7A+RR+SurUser7 Record Already Exist.", Messages(Messages.Count - 3))
+        Assert.Equal(102.5D, ObjFunction.SurPlus("sur7a", "rr", 100, "SurUser7"))
+        Assert.Equal(0D, ObjFunction.SurPlus("sur7a", "rr", 5, "SurUser7"))
+        screen.cmdcancel.PerformClick()
+        screen.dgsms.CurrentRowIndex = 0
+        Raise(screen.dgsms, "OnClick")
+        screen.cmdedit.PerformClick()
+        screen.rdbFlat.Checked = True
+        screen.txtComission.Text = "5"
+        screen.cmdsave.PerformClick()
+        Assert.Equal(105D, ObjFunction.SurPlus("sur7a", "rr", 100, "SurUser7"))
+        screen.dgsms.CurrentRowIndex = 0
+        Raise(screen.dgsms, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal("Sur7B", CStr(Scalar("select group_concat(Service) from surplus")))
+        Assert.Equal(0D, ObjFunction.SurPlus("sur7a", "rr", 100, "SurUser7"))
+        screen.Close()
+    End Sub
 End Class
