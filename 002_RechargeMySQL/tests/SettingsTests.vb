@@ -787,4 +787,40 @@ Public Class SettingsTests
         Assert.Equal(0D, ObjFunction.SurPlus("sur7a", "rr", 100, "SurUser7"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub DmtSurchargeBandsAreSavedOnceEachEditedAndDeletedAndPriceTheTransfer()
+        Exec("delete from surplus_dmt")
+        Exec("insert ignore into globalservice values ('Dmt7A', 'M7A', 0, 0, 0, 0, 0)")
+        AddUser("DmtUser7", "9800000081", "admin")
+        Dim screen As New frmSurPlus_DMT
+        screen.Show()
+        For Each band As String() In {New String() {"10", "1000", "5"}, New String() {"1001", "5000", "1"}, New String() {"1001", "5000", "2"}}
+            screen.cmdadd.PerformClick()
+            screen.cmbUser.Text = "DmtUser7"
+            screen.cmbapptype.Text = "BP"
+            screen.chkLstsimtool.SetItemChecked(screen.chkLstsimtool.Items.IndexOf("Dmt7A"), True)
+            screen.txtMinAmnt.Text = band(0)
+            screen.txtMaxAmnt.Text = band(1)
+            screen.txtComission.Text = band(2)
+            If band(0) = "10" Then screen.rdbFlat.Checked = True Else screen.rdbPer.Checked = True
+            screen.chkSurChrgeAct.Checked = True
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.StartsWith("Dmt7A+BP+DmtUser7 Record Already Exist.", Messages(Messages.Count - 2))
+        Assert.Equal("True", CType(DMT_SurPlusDictionary("DmtUser7+dmt7a+bp"), DictSurPlus_DMT).Activee)
+        Assert.Equal("505 2020", ObjFunction.DMT_SurPlus("Dmt7A", "BP", 500, "DmtUser7") & " " & ObjFunction.DMT_SurPlus("Dmt7A", "BP", 2000, "DmtUser7"))
+        screen.cmdcancel.PerformClick()
+        screen.dgsms.CurrentRowIndex = 0
+        Raise(screen.dgsms, "OnClick")
+        screen.cmdedit.PerformClick()
+        screen.txtComission.Text = "7"
+        screen.cmdsave.PerformClick()
+        Assert.Equal(507D, ObjFunction.DMT_SurPlus("Dmt7A", "BP", 500, "DmtUser7"))
+        screen.dgsms.CurrentRowIndex = 0
+        Raise(screen.dgsms, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from surplus_dmt")))
+        Assert.False(DMT_SurPlusDictionary.ContainsKey("DmtUser7+dmt7a+bp"))
+        screen.Close()
+    End Sub
 End Class
