@@ -60,7 +60,7 @@ Partial Public Class frmFunction
         LoadRows("select * from GlobalService", GlobalServiceShortNameDict, KeyOf("ShortName"), AddressOf GlobalServiceShortNameRow)
         LoadRows("select * from service_down", Service_Down_Dictionary, KeyOf("user", "service", "apptype"), AddressOf Service_DownRow)
         LoadRows("select * from offer_cross_check_active", Offer_Cross_Check_Active_Dictionary, KeyOf("service"), AddressOf Offer_Cross_Check_ActiveRow)
-        LoadRows("select * from ExtraCommision", ExtraCommDictionary, KeyOf("User", "Service", "AppType"), AddressOf ExtraCommRow)
+        LoadRows("select * from ExtraCommision", ExtraCommDictionary, Function(dr) dr("User").ToString & "+" & LCase(dr("Service").ToString) & "+" & LCase(dr("AppType").ToString), AddressOf ExtraCommRow)
         LoadRows("select * from offer_commission", Offer_Commission_Dictionary, KeyOf("Service"), AddressOf Offer_CommissionRow)
     End Sub
 

@@ -823,4 +823,38 @@ Public Class SettingsTests
         Assert.False(DMT_SurPlusDictionary.ContainsKey("DmtUser7+dmt7a+bp"))
         screen.Close()
     End Sub
+    <Fact>
+    Public Sub AnExtraCommissionIsSavedForEachCheckedServiceOnceEditedAndDeletedUnderTheUsersOwnName()
+        Exec("delete from extracommision")
+        Exec("insert ignore into globalservice values ('Ext7A', 'E7A', 0, 0, 0, 0, 0)")
+        AddUser("ExtUser7", "9800000082", "admin")
+        Dim screen As New frmExtraCommision
+        screen.Show()
+        For i As Integer = 1 To 2
+            screen.cmdadd.PerformClick()
+            screen.cmbUser.Text = "ExtUser7"
+            screen.cmbapptype.Text = "RR"
+            screen.chkLstsimtool.SetItemChecked(screen.chkLstsimtool.Items.IndexOf("Ext7A"), True)
+            screen.rdbPer.Checked = True
+            screen.txtComission.Text = "3"
+            screen.chkSurChrgeAct.Checked = True
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Equal("Ext7A+RR+ExtUser7 Record Already Exist.", Messages(Messages.Count - 2))
+        ObjFunction.LoadAllDictionaries()
+        Dim rule As DictExtraCommision = CType(ExtraCommDictionary("ExtUser7+ext7a+rr"), DictExtraCommision)
+        Assert.Equal("3 * True", String.Join(" ", rule.Commisionn, rule.Quantumm, rule.Activee))
+        screen.cmdcancel.PerformClick()
+        screen.dgsms.CurrentRowIndex = 0
+        Raise(screen.dgsms, "OnClick")
+        screen.cmdedit.PerformClick()
+        screen.txtComission.Text = "4"
+        screen.cmdsave.PerformClick()
+        Assert.Equal("4", CType(ExtraCommDictionary("ExtUser7+ext7a+rr"), DictExtraCommision).Commisionn)
+        Raise(screen.dgsms, "OnClick")
+        screen.cmddelete.PerformClick()
+        Assert.Equal(0L, CLng(Scalar("select count(*) from extracommision")))
+        Assert.False(ExtraCommDictionary.ContainsKey("ExtUser7+ext7a+rr"))
+        screen.Close()
+    End Sub
 End Class
