@@ -94,6 +94,11 @@ Public Class SettingsTests
         screen.cmdsave.PerformClick()
         Assert.Equal("1500 *", CStr(Scalar("select concat(PauseSetting, ' ', Stk) from simsetting where SettingName='Sim7'")))
         Assert.Equal("SEND7", CType(SimSettingDictionary("sim7+sim7app+rr"), DictSimSetting).SenderIDD)
+        screen.cmdadd.PerformClick()
+        Raise(screen.cmbSettingName, "OnDropDown")
+        screen.cmbSettingName.SelectedItem = "Sim7"
+        Assert.Equal("SEND7", sender.Text)
+        screen.cmdcancel.PerformClick()
         screen.dgsim.CurrentRowIndex = 0
         Raise(screen.dgsim, "OnClick")
         screen.cmdedit.PerformClick()
@@ -150,6 +155,11 @@ Public Class SettingsTests
         format.Text = "*123*<mobileno>*<amt>#"
         screen.cmdsave.PerformClick()
         Assert.Equal("*123*<mobileno>*<amt>#", CType(UssdSettingDictionary("ussd7+ussd7app+rr"), DictUssdSetting).SMSFormatt)
+        screen.cmdadd.PerformClick()
+        Raise(screen.cmbSettingName, "OnDropDown")
+        screen.cmbSettingName.SelectedItem = "Ussd7"
+        Assert.Equal("*123*<mobileno>*<amt>#", format.Text)
+        screen.cmdcancel.PerformClick()
 
         screen.btnUpload.PerformClick()
         screen.txtWalkInPword.Text = "CHANGE_ME_UPLOAD_PASSWORD"
@@ -196,6 +206,11 @@ Public Class SettingsTests
         screen.cmdsave.PerformClick()
         Dim saved As DictUssdStkSetting = CType(UssdStkSettingDictionary("stk7+stk7app+rr"), DictUssdStkSetting)
         Assert.Equal("*444# Recharge 1 *", String.Join(" ", saved.SMSFormatt, saved.MenuTagg, saved.DynamicActivee, saved.AllowedAmtt))
+        screen.cmdadd.PerformClick()
+        Raise(screen.cmbSettingName, "OnDropDown")
+        screen.cmbSettingName.SelectedItem = "Stk7"
+        Assert.Equal("*444# Recharge", format.Text & " " & screen.txtMenuTag.Text)
+        screen.cmdcancel.PerformClick()
 
         screen.btnUpload.PerformClick()
         screen.txtWalkInPword.Text = "CHANGE_ME_UPLOAD_PASSWORD"
