@@ -53,6 +53,7 @@ Partial Public Class frmFunction
         LoadRows("select * from ussdstksetting", UssdStkSettingDictionary, KeyOf("settingname", "ussdapplication", "apptype"), AddressOf UssdStkSettingRow)
         LoadRows("select * from Yahoosetting", YahooSettingDictionary, KeyOf("settingname", "smsapplication", "apptype"), AddressOf MessengerSettingRow(Of DictYahooSetting))
         LoadRows("select * from Fbsetting", FbSettingDictionary, KeyOf("settingname", "smsapplication", "apptype"), AddressOf MessengerSettingRow(Of DictFbSetting))
+        LoadRows("select * from smssetting", SmsSettingDictionary, KeyOf("settingname", "smsapplication", "apptype"), AddressOf MessengerSettingRow(Of DictSmsSetting))
         LoadRows("select * from RechargeApiSetting", ApiSettingDictionary, KeyOf("settingname", "smsapplication", "apptype"), AddressOf ApiSettingRow)
         LoadRows("select * from zalnolio", RgSettingDictionary, KeyOf("settingname", "service", "apptype"), AddressOf RgSettingRow)
         LoadRows("select * from Quantum", CheckQuantumDictionary, KeyOf("ServiceApplication", "AppType"), AddressOf QuantumRow)
@@ -222,7 +223,7 @@ Partial Public Class frmFunction
             .RegexActivee = dr(17).ToString}
     End Function
 
-    ''' <summary>Yahoo and Facebook settings share their columns and their Dict fields.</summary>
+    ''' <summary>SMS, Yahoo and Facebook settings share their columns and their Dict fields.</summary>
     Private Function MessengerSettingRow(Of T As New)(ByVal dr As MySqlDataReader) As Object
         Dim row As Object = New T
         row.SettingNamee = dr("settingname").ToString

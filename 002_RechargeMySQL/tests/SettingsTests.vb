@@ -245,24 +245,22 @@ Public Class SettingsTests
     End Sub
     <Fact>
     Public Sub UploadSettingSendsTheSettingsOfEveryRunningChannelToTheCentralTables()
-        Exec("delete from cominfo where Channel in ('Channel30', 'Channel31', 'Channel32')")
-        Exec("insert into cominfo (Channel, SimSms, SimApp, SettingName) values ('Channel30', 'Sim', '(Up7Sim)', 'Up7'), ('Channel31', 'Ussd', '(Up7Ussd RR,Up7Ussd STV)', 'Up7'), ('Channel32', 'UssdStk', '(Up7Stk RR)', 'Up7')")
+        Exec("delete from cominfo where Channel in ('Channel30', 'Channel31', 'Channel32', 'Channel33')")
+        Exec("insert into cominfo (Channel, SimSms, SimApp, SettingName) values ('Channel30', 'Sim', '(Up7Sim)', 'Up7'), ('Channel31', 'Ussd', '(Up7Ussd RR,Up7Ussd STV)', 'Up7'), ('Channel32', 'UssdStk', '(Up7Stk RR)', 'Up7'), ('Channel33', 'Sms', '(Up7Sms RR)', 'Up7')")
         Exec("delete from rechargeparamsetting where Channel='Channel30'")
         Exec("insert into rechargeparamsetting values ('Channel30', 1, 0, 0, 0, 0)")
         Exec("delete from simsetting where SettingName='Up7'")
         Exec("delete from ussdsetting where SettingName='Up7'")
         Exec("delete from ussdstksetting where SettingName='Up7'")
+        Exec("delete from smssetting where SettingName='Up7'")
         Exec("insert into simsetting values ('Up7', 'Up7Sim', 'RR', 'SIMSENDER', '0', '*'), ('Up7', 'Up7Sim', 'STV', 'SIMSENDER', '0', '*')")
         Exec("insert into ussdsetting values ('Up7', 'Up7Ussd', 'RR', '*1#', 'U', '0'), ('Up7', 'Up7Ussd', 'STV', '*2#', 'U', '0')")
+        Exec("insert into smssetting values ('Up7', 'Up7Sms', 'RR', 'R <mobileno>', '5555', 'SMS7')")
         Exec("insert into ussdstksetting values ('Up7', 'Up7Stk', 'RR', '*3#', 'U', '0', 'Amt', 'Menu', '*', 0, '*', '*', '*', '*', '*', '*', '*', 0)")
-        For Each table As String In {"simsetting", "ussdsetting", "ussdstksetting"}
+        For Each table As String In {"simsetting", "ussdsetting", "ussdstksetting", "smssetting"}
             Exec("delete from recharge_setting." & table & " where AppType in ('RR', 'STV') and circle='Assam'")
         Next
-        For Each type As String In {"RR", "STV"}
-            ObjFunction.UpdateSimSettingDict("Up7Sim", type, "Up7")
-            ObjFunction.UpdateUssdSettingDict("Up7Ussd", type, "Up7")
-        Next
-        ObjFunction.UpdateUssdStkSettingDict("Up7Stk", "RR", "Up7")
+        ObjFunction.LoadAllDictionaries()
         Dim screen As New frmUploadSetting
         screen.Show()
         screen.txtWalkInPword.Text = "wrong"
@@ -271,17 +269,18 @@ Public Class SettingsTests
         screen.txtWalkInPword.Text = "CHANGE_ME"
         screen.btnWalkInEnter.PerformClick()
         screen.cmbCircle.Text = "Assam"
-        For channel As Integer = 30 To 32
+        For channel As Integer = 30 To 33
             thread_flag(channel) = True
         Next
         screen.btnUpload.PerformClick()
-        For channel As Integer = 30 To 32
+        For channel As Integer = 30 To 33
             thread_flag(channel) = False
         Next
-        Assert.Equal("Setting Uploaded of " & vbNewLine & "Channel30" & vbNewLine & "Channel31" & vbNewLine & "Channel31" & vbNewLine & "Channel32" & vbNewLine, Messages.Last())
+        Assert.Equal("Setting Uploaded of " & vbNewLine & "Channel30" & vbNewLine & "Channel31" & vbNewLine & "Channel31" & vbNewLine & "Channel32" & vbNewLine & "Channel33" & vbNewLine, Messages.Last())
         Assert.Equal("Up7Sim RR SIMSENDER", CStr(Scalar("select group_concat(SimApplication, ' ', AppType, ' ', SenderId) from recharge_setting.simsetting where circle='Assam'")))
         Assert.Equal("*1# *2#", CStr(Scalar("select group_concat(SmsFormat order by AppType separator ' ') from recharge_setting.ussdsetting where circle='Assam'")))
         Assert.Equal("*3# Menu", CStr(Scalar("select concat(SmsFormat, ' ', MenuTag) from recharge_setting.ussdstksetting where circle='Assam'")))
+        Assert.Equal("5555 SMS7", CStr(Scalar("select concat(SmsTo, ' ', SmsFrom) from recharge_setting.smssetting where circle='Assam'")))
         screen.Close()
     End Sub
     <Fact>
