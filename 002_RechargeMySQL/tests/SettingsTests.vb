@@ -110,13 +110,7 @@ Public Class SettingsTests
         screen.txtWalkInPword.Text = "wrong"
         screen.btnWalkInEnter.PerformClick()
         Assert.Equal("Wrong Password", screen.lblWalkInWrong.Text)
-        screen.txtWalkInPword.Text = "<upload-password>"
-        screen.btnWalkInEnter.PerformClick()
-        screen.cmbSettingName1.Text = "Sim7"
-        screen.cmbsimapp1.Text = "Sim7App"
-        screen.cmbapptype1.Text = "Rr"
-        screen.cmbCircle.Text = "Delhi"
-        screen.btnUp.PerformClick()
+        Upload(screen, "<upload-password>", "Sim7", "Sim7App", "Rr")
         Assert.Equal("Record Uploaded", Messages.Last())
         Answer = DialogResult.No
         screen.btnUp.PerformClick()
@@ -124,13 +118,7 @@ Public Class SettingsTests
         Assert.Equal("Delhi SEND8", CStr(Scalar("select group_concat(circle, ' ', SenderId) from recharge_setting.simsetting where SimApplication='Sim7App'")))
 
         Exec("update simsetting set SenderID='OLD' where SettingName='Sim7'")
-        screen.btnDwnld.PerformClick()
-        screen.cmbsimapp2.Text = "Sim7App"
-        screen.cmbapptype2.Text = "Rr"
-        screen.cmbSettingName2.Text = "Sim7"
-        screen.btnDwn.PerformClick()
-        screen.dgvSetting(0, 0).Value = True
-        screen.btnDownlaodSetting.PerformClick()
+        Download(screen, "Sim7", "Sim7App", "Rr")
         Assert.Equal("Setting Downloaded", Messages.Last())
         Assert.Equal("SEND8", CStr(Scalar("select SenderID from simsetting where SettingName='Sim7'")))
 
@@ -161,24 +149,11 @@ Public Class SettingsTests
         Assert.Equal("*123*<mobileno>*<amt>#", format.Text)
         screen.cmdcancel.PerformClick()
 
-        screen.btnUpload.PerformClick()
-        screen.txtWalkInPword.Text = "CHANGE_ME_UPLOAD_PASSWORD"
-        screen.btnWalkInEnter.PerformClick()
-        screen.cmbSettingName1.Text = "Ussd7"
-        screen.cmbsimapp1.Text = "Ussd7App"
-        screen.cmbapptype1.Text = "RR"
-        screen.cmbCircle.Text = "Delhi"
-        screen.btnUp.PerformClick()
+        Upload(screen, "CHANGE_ME_UPLOAD_PASSWORD", "Ussd7", "Ussd7App", "RR")
         Assert.Equal("Delhi *123*<mobileno>*<amt>#", CStr(Scalar("select group_concat(circle, ' ', SmsFormat) from recharge_setting.ussdsetting where UssdApplication='Ussd7App'")))
 
         Exec("update ussdsetting set SMSFormat='old' where SettingName='Ussd7'")
-        screen.btnDwnld.PerformClick()
-        screen.cmbsimapp2.Text = "Ussd7App"
-        screen.cmbapptype2.Text = "RR"
-        screen.cmbSettingName2.Text = "Ussd7"
-        screen.btnDwn.PerformClick()
-        screen.dgvSetting(0, 0).Value = True
-        screen.btnDownlaodSetting.PerformClick()
+        Download(screen, "Ussd7", "Ussd7App", "RR")
         Assert.Equal("*123*<mobileno>*<amt>#", CStr(Scalar("select SMSFormat from ussdsetting where SettingName='Ussd7'")))
 
         screen.dgsms.CurrentRowIndex = 0
@@ -212,14 +187,7 @@ Public Class SettingsTests
         Assert.Equal("*444# Recharge", format.Text & " " & screen.txtMenuTag.Text)
         screen.cmdcancel.PerformClick()
 
-        screen.btnUpload.PerformClick()
-        screen.txtWalkInPword.Text = "CHANGE_ME_UPLOAD_PASSWORD"
-        screen.btnWalkInEnter.PerformClick()
-        screen.cmbSettingName1.Text = "Stk7"
-        screen.cmbsimapp1.Text = "Stk7App"
-        screen.cmbapptype1.Text = "RR"
-        screen.cmbCircle.Text = "Delhi"
-        screen.btnUp.PerformClick()
+        Upload(screen, "CHANGE_ME_UPLOAD_PASSWORD", "Stk7", "Stk7App", "RR")
         Answer = DialogResult.No
         screen.btnUp.PerformClick()
         Answer = DialogResult.Yes
@@ -227,13 +195,7 @@ Public Class SettingsTests
         Assert.Equal("Delhi *444# 1", CStr(Scalar("select group_concat(circle, ' ', SmsFormat, ' ', DynamicActive) from recharge_setting.ussdstksetting where UssdApplication='Stk7App'")))
 
         Exec("update ussdstksetting set SMSFormat='old' where SettingName='Stk7'")
-        screen.btnDwnld.PerformClick()
-        screen.cmbsimapp2.Text = "Stk7App"
-        screen.cmbapptype2.Text = "RR"
-        screen.cmbSettingName2.Text = "Stk7"
-        screen.btnDwn.PerformClick()
-        screen.dgvSetting(0, 0).Value = True
-        screen.btnDownlaodSetting.PerformClick()
+        Download(screen, "Stk7", "Stk7App", "RR")
         Assert.Equal("*444#", CStr(Scalar("select SMSFormat from ussdstksetting where SettingName='Stk7'")))
 
         screen.dgsms.CurrentRowIndex = 0
@@ -243,6 +205,31 @@ Public Class SettingsTests
         Assert.False(UssdStkSettingDictionary.ContainsKey("stk7+stk7app+rr"))
         screen.Close()
     End Sub
+    ''' <summary>The SIM, USSD and USSD-STK screens' upload panel: behind its password, the chosen setting goes to the central table.</summary>
+    Private Shared Sub Upload(ByVal screen As Form, ByVal password As String, ByVal setting As String, ByVal app As String, ByVal type As String)
+        Dim c As Func(Of String, Object) = Function(name) screen.Controls.Find(name, True)(0)
+        c("btnUpload").PerformClick()
+        c("txtWalkInPword").Text = password
+        c("btnWalkInEnter").PerformClick()
+        c("cmbSettingName1").Text = setting
+        c("cmbsimapp1").Text = app
+        c("cmbapptype1").Text = type
+        c("cmbCircle").Text = "Delhi"
+        c("btnUp").PerformClick()
+    End Sub
+
+    ''' <summary>The same screens' download panel: the newest central row of the application and type is ticked and written onto the local setting.</summary>
+    Private Shared Sub Download(ByVal screen As Form, ByVal setting As String, ByVal app As String, ByVal type As String)
+        Dim c As Func(Of String, Object) = Function(name) screen.Controls.Find(name, True)(0)
+        c("btnDwnld").PerformClick()
+        c("cmbsimapp2").Text = app
+        c("cmbapptype2").Text = type
+        c("cmbSettingName2").Text = setting
+        c("btnDwn").PerformClick()
+        c("dgvSetting")(0, 0).Value = True
+        c("btnDownlaodSetting").PerformClick()
+    End Sub
+
     <Fact>
     Public Sub UploadSettingSendsTheSettingsOfEveryRunningChannelToTheCentralTables()
         Exec("delete from cominfo where Channel in ('Channel30', 'Channel31', 'Channel32', 'Channel33')")
