@@ -110,12 +110,18 @@ Public Class SettingsTests
         screen.txtWalkInPword.Text = "wrong"
         screen.btnWalkInEnter.PerformClick()
         Assert.Equal("Wrong Password", screen.lblWalkInWrong.Text)
+        Dim about As New frmAboutUs1
+        about.Show()
+        about.txtCC.Text = "CC7"
+        about.txtCName.Text = "Shop Seven"
+        about.btnSave.PerformClick()
+        about.Close()
         Upload(screen, "<upload-password>", "Sim7", "Sim7App", "Rr")
         Assert.Equal("Record Uploaded", Messages.Last())
         Answer = DialogResult.No
         screen.btnUp.PerformClick()
         Answer = DialogResult.Yes
-        Assert.Equal("Delhi SEND8", CStr(Scalar("select group_concat(circle, ' ', SenderId) from recharge_setting.simsetting where SimApplication='Sim7App'")))
+        Assert.Equal("CC7 Shop Seven Delhi SEND8", CStr(Scalar("select group_concat(concat_ws(' ', ccode, clientname, circle, SenderId)) from recharge_setting.simsetting where SimApplication='Sim7App'")))
 
         Exec("update simsetting set SenderID='OLD' where SettingName='Sim7'")
         Download(screen, "Sim7", "Sim7App", "Rr")
