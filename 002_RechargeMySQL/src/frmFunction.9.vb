@@ -72,8 +72,11 @@ Partial Public Class frmFunction
         LoadRows("select * from offer_commission where Service=@p0", Offer_Commission_Dictionary, KeyOf("Service"), AddressOf Offer_CommissionRow, service)
     End Sub
 
+    ''' <summary>Loads the whole table into a new dictionary, which then takes GlobalSettingDict's place.</summary>
     Sub ChckGlobalSettings()
-        LoadRows("select * from GlobalSettings", GlobalSettingDict, Function(dr) dr("KeyName").ToString, AddressOf GlobalSettingRow)
+        Dim fresh As New Dictionary(Of String, Object)
+        LoadRows("select * from GlobalSettings", fresh, Function(dr) dr("KeyName").ToString, AddressOf GlobalSettingRow)
+        GlobalSettingDict = fresh
     End Sub
 
     Sub UpdateChckGlobalSettings(ByVal key As String)
@@ -360,7 +363,7 @@ Partial Public Class frmFunction
     Function ExtraCommision(ByVal Service As String, ByVal AppType As String, ByVal Amt As Integer, ByVal UserName As String)
         Dim Pdt As Object
         Try
-            Dim key As String = LCase(UserName & "+" & Service & "+" & AppType)
+            Dim key As String = UserName & "+" & LCase(Service) & "+" & LCase(AppType)
             If ExtraCommDictionary.ContainsKey(key) Then
                 Pdt = ExtraCommDictionary.Item(key)
                 If Convert.ToBoolean(Pdt.Activee) AndAlso (Pdt.Quantumm = "*" OrElse Pdt.Quantumm.ToString.Split(",").Contains(Amt.ToString)) Then

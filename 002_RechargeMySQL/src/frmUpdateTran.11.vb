@@ -58,6 +58,11 @@ Partial Public Class frmUpdateTran
                             cmd.Parameters.AddWithValue("@chnl", chnl)
                             cmd.ExecuteNonQuery()
                         End Using
+                        Using cmd As New MySqlCommand("update rechargetable set ChannelBalance = (select Balance from ChannelBalance where ChannelId = @chnl) where autono=@autono", con)
+                            cmd.Parameters.AddWithValue("@chnl", chnl)
+                            cmd.Parameters.AddWithValue("@autono", no)
+                            cmd.ExecuteNonQuery()
+                        End Using
                     End If
                     If notify Then
                         Try

@@ -23,6 +23,11 @@ Public Class ChatTests
     <Fact>
     Public Sub TheFacebookInAccountLogsInCarriesANoticeAndLogsOut()
         MainForm.txtFbId.Text = "shopfb"
+        MainForm.txtFbPwd.Text = ""
+        MainForm.btnFbConnect.PerformClick()
+        Assert.True(Eventually(Function() FbLog.Contains("login failed for shopfb")))
+        MainForm.btnFbDisconnect.PerformClick()
+        Assert.True(Eventually(Function() Not FbConnectIn))
         MainForm.txtFbPwd.Text = "secret"
         MainForm.btnFbConnect.PerformClick()
         Assert.True(Eventually(Function() FbIn))
@@ -56,10 +61,15 @@ Public Class ChatTests
     Public Sub AYahooChannelAccountsReplyLandsInTheInbox()
         Dim channel As Integer = InputChannel + 9
         Exec("delete from cominfo where Channel=@p0", "Channel" & channel)
-        Exec("insert into cominfo (Channel, SimSms, SimApp, SettingName, Account, AccountPassword) values (@p0, 'Yahoo', 'airtel', 's1', 'provider1', 'pw1')", "Channel" & channel)
+        Exec("insert into cominfo (Channel, SimSms, SimApp, SettingName, Account, AccountPassword) values (@p0, 'Yahoo', 'airtel', 's1', 'provider1', '')", "Channel" & channel)
         MainForm.LoadChannels()
         MainForm.TabControl1.SelectedTab = MainForm.TabChannels
         MainForm.dgvChannels.CurrentCell = MainForm.dgvChannels.Rows(9).Cells(0)
+        MainForm.btnStart.PerformClick()
+        Assert.True(Eventually(Function() YahooSignIn(channel) = "Loggin Failed"))
+        MainForm.btnStop.PerformClick()
+        Assert.True(Eventually(Function() Not YahooConnect(channel)))
+        Exec("update cominfo set AccountPassword='pw1' where Channel=@p0", "Channel" & channel)
         MainForm.btnStart.PerformClick()
         Assert.True(Eventually(Function() YahooOut(channel)))
         File.AppendAllText(Beside("yahoojarfile", "inbox.txt"), "AIRTEL Recharge of Rs 30 for 9833333333 is successful" & vbLf)

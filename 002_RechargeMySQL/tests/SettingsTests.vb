@@ -401,8 +401,9 @@ Public Class SettingsTests
     End Sub
     <Fact>
     Public Sub AdvancedSettingsOpenBehindTheMasterPasswordAndSaveTheEditedGridIntoTheDictionary()
-        Exec("delete from globalsettings where KeyName='Adv7'")
-        Exec("insert into globalsettings (KeyName, Val) values ('Adv7', 'before')")
+        Exec("delete from globalsettings where KeyName like 'Adv7%'")
+        Exec("insert into globalsettings (KeyName, Val) values ('Adv7', 'before'), ('Adv7gone', 'x')")
+        ObjFunction.ChckGlobalSettings()
         Application.CommonAppDataRegistry.SetValue("MasterPword", "master7")
         Dim screen As New frmAdvCommonSetting
         screen.Show()
@@ -415,9 +416,14 @@ Public Class SettingsTests
         Dim row As DataGridViewRow = screen.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("KeyName").Value) = "Adv7")
         Raise(screen.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(2, row.Index))
         row.Cells("Val").Value = "after"
+        screen.DataGridView1.ClearSelection()
+        screen.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("KeyName").Value) = "Adv7gone").Selected = True
+        Raise(screen.DataGridView1, "OnKeyDown", New KeyEventArgs(Keys.Delete))
         screen.btnSave.PerformClick()
         Assert.Equal("after", CStr(Scalar("select Val from globalsettings where KeyName='Adv7'")))
         Assert.Equal("after", CType(GlobalSettingDict("Adv7"), DictCommonSettings).Vall)
+        Assert.Equal(0L, CLng(Scalar("select count(*) from globalsettings where KeyName='Adv7gone'")))
+        Assert.False(GlobalSettingDict.ContainsKey("Adv7gone"))
         screen.Close()
     End Sub
     <Fact>
@@ -858,6 +864,7 @@ Public Class SettingsTests
         screen.txtComission.Text = "4"
         screen.cmdsave.PerformClick()
         Assert.Equal("4", CType(ExtraCommDictionary("ExtUser7+ext7a+rr"), DictExtraCommision).Commisionn)
+        Assert.Equal(96D, CDec(ObjFunction.ExtraCommision("Ext7A", "RR", 100, "ExtUser7")))
         Raise(screen.dgsms, "OnClick")
         screen.cmddelete.PerformClick()
         Assert.Equal(0L, CLng(Scalar("select count(*) from extracommision")))

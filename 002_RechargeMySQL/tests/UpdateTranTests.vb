@@ -142,6 +142,7 @@ Public Class UpdateTranTests
         Assert.Equal("Success", Status(no))
         Assert.Equal(975D, Balance())
         Assert.Equal(4975D, CDec(Scalar("select Balance from channelbalance where ChannelId=@p0", channel)))
+        Assert.Equal(4975D, CDec(Scalar("select ChannelBalance from rechargetable where AutoNo=@p0", no)))
         Assert.True(Notified(no))
     End Sub
 
