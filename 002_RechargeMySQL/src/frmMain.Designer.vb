@@ -16,6 +16,7 @@ Partial Class frmMain
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.TabChannels = New System.Windows.Forms.TabPage()
         Me.dgvChannels = New System.Windows.Forms.DataGridView()
+        Me.txtChannelLog = New System.Windows.Forms.TextBox()
         Me.PanelChannel = New System.Windows.Forms.FlowLayoutPanel()
         Me.btnStart = New System.Windows.Forms.Button()
         Me.btnStop = New System.Windows.Forms.Button()
@@ -71,6 +72,7 @@ Partial Class frmMain
         'TabChannels
         '
         Me.TabChannels.Controls.Add(Me.dgvChannels)
+        Me.TabChannels.Controls.Add(Me.txtChannelLog)
         Me.TabChannels.Controls.Add(Me.PanelChannel)
         Me.TabChannels.Name = "TabChannels"
         Me.TabChannels.Text = "Channels"
@@ -80,6 +82,12 @@ Partial Class frmMain
         Me.dgvChannels.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgvChannels.MultiSelect = False
         Me.dgvChannels.Name = "dgvChannels"
+        Me.txtChannelLog.Dock = System.Windows.Forms.DockStyle.Right
+        Me.txtChannelLog.Width = 320
+        Me.txtChannelLog.Multiline = True
+        Me.txtChannelLog.ReadOnly = True
+        Me.txtChannelLog.ScrollBars = System.Windows.Forms.ScrollBars.Both
+        Me.txtChannelLog.Name = "txtChannelLog"
         Me.PanelChannel.Dock = System.Windows.Forms.DockStyle.Top
         Me.PanelChannel.Height = 34
         Me.PanelChannel.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnStart, Me.btnStop, Me.btnRechargeInfo, Me.btnPending, Me.btnTimeout, Me.cmbWalkInService, Me.cmbWalkInUser, Me.cmbPaymentUser})
@@ -187,6 +195,7 @@ Partial Class frmMain
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents TabChannels As System.Windows.Forms.TabPage
     Friend WithEvents dgvChannels As System.Windows.Forms.DataGridView
+    Friend WithEvents txtChannelLog As System.Windows.Forms.TextBox
     Friend WithEvents PanelChannel As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents btnStart As System.Windows.Forms.Button
     Friend WithEvents btnStop As System.Windows.Forms.Button

@@ -321,6 +321,11 @@ Public Class frmMain
     Private Sub LogTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles LogTimer.Tick
         Dim text As String = ErrorLogTab & NotifyLog & HttpLog & GtalkLog & YahooLog & FbLog
         If txtLogView.Text <> text Then txtLogView.Text = text
+        If dgvChannels.CurrentRow IsNot Nothing Then
+            Dim n As Integer = CInt(Val(dgvChannels.CurrentRow.Cells("Channel").Value.ToString.Replace("Channel", "")))
+            text = txtlog(n) & txtRechLog(n)
+            If txtChannelLog.Text <> text Then txtChannelLog.Text = text
+        End If
         If YahooIn Then lblStatusYahooIn.Text = "Logged In" Else If Not YahooConnectIn And lblStatusYahooIn.Text <> "" Then lblStatusYahooIn.Text = "Logged Out"
         If FbIn Then lblStatusFbIn.Text = "Logged In" Else If Not FbConnectIn And lblStatusFbIn.Text = "Logged In" Then lblStatusFbIn.Text = "Logged Out"
     End Sub

@@ -59,6 +59,36 @@ Public Class ChannelTests
         MainForm.btnStop.PerformClick()
     End Sub
 
+    Private Function ChannelLogShows(ByVal text As String) As Boolean
+        For i As Integer = 1 To 100
+            Application.DoEvents()
+            If MainForm.txtChannelLog.Text.Contains(text) Then Return True
+            Threading.Thread.Sleep(100)
+        Next
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub TheSelectedChannelsLogShowsItsStartAndTheSmsBalanceReply()
+        Exec("update cominfo set SimApp='airtel(Bal)' where Channel=@p0", "Channel" & channel)
+        Exec("delete from smssetting where SettingName='s1'")
+        Exec("insert into smssetting values ('s1', 'airtel', 'Bal', 'BAL', '121', '')")
+        ' Sms Balance offers the services of the channels started in this run: only this one.
+        Array.Clear(balancecheck_operator, 0, balancecheck_operator.Length)
+        MainForm.btnStart.PerformClick()
+        Assert.True(ChannelLogShows("Channel" & channel & " started on " & port))
+        ObjSmsBalance = New frmSmsBalance
+        ObjSmsBalance.Show()
+        CType(ObjSmsBalance.Controls("smsCmdBalance0"), Button).PerformClick()
+        Assert.True(ChannelLogShows("Command :BAL"))
+        Assert.True(ChannelLogShows("+CMGS:"))
+        MainForm.btnStop.PerformClick()
+        Exec("delete from cominfo where Channel=@p0", "Channel" & (channel + 1))
+        MainForm.dgvChannels.CurrentCell = MainForm.dgvChannels.Rows(8).Cells(0)
+        MainForm.btnStart.PerformClick()
+        Assert.True(ChannelLogShows("No cominfo row for Channel" & (channel + 1)))
+    End Sub
+
     <Fact>
     Public Sub CheckDetailReturnsTheModemsIdentificationOrNothing()
         Assert.Equal("Modem stand-in", MainForm.CheckDetail(CStr(channel), port, "Channel" & channel))
