@@ -206,6 +206,7 @@ Public Class Notification
                                                     Dim receiveStream As Stream = res.GetResponseStream()
                                                     Dim sr As New StreamReader(receiveStream)
                                                     RspofApi = sr.ReadToEnd
+                                                    res.Close()
                                                     RspofApi = Trim(RspofApi)
                                                     Dim edate As Date = System.DateTime.Now
                                                     Dim totaltime As TimeSpan = edate - ReqTime
@@ -251,6 +252,7 @@ Public Class Notification
                                                         Dim receiveStream As Stream = res.GetResponseStream()
                                                         Dim sr As New StreamReader(receiveStream)
                                                         RspofApi = sr.ReadToEnd
+                                                        res.Close()
                                                         RspofApi = Trim(RspofApi)
                                                         Dim edate As Date = System.DateTime.Now
                                                         Dim totaltime As TimeSpan = edate - ReqTime
@@ -565,6 +567,7 @@ Public Class Notification
                                                         Dim receiveStream As Stream = res.GetResponseStream()
                                                         Dim sr As New StreamReader(receiveStream)
                                                         RspofApi = sr.ReadToEnd
+                                                        res.Close()
                                                         RspofApi = Trim(RspofApi)
                                                         Dim edate As Date = System.DateTime.Now
                                                         Dim totaltime As TimeSpan = edate - ReqTime
@@ -949,6 +952,7 @@ Public Class Notification
                                                             Dim receiveStream As Stream = res.GetResponseStream()
                                                             Dim sr As New StreamReader(receiveStream)
                                                             RspofApi = sr.ReadToEnd
+                                                            res.Close()
                                                             RspofApi = Trim(RspofApi)
                                                             Dim edate As Date = System.DateTime.Now
                                                             Dim totaltime As TimeSpan = edate - ReqTime

@@ -267,7 +267,7 @@ Public Class frmComplain
                 End If
                 SrchComInfo = SrchComInfo + " complaindetail.complaintdate between @dtfrom and @dtto "
                 SrchParams("@dtfrom") = txtdtfrom.Text
-                SrchParams("@dtto") = txtdtto.Text
+                SrchParams("@dtto") = DateAdd(DateInterval.Day, 1, CDate(txtdtto.Text)).ToString("yyyy-MM-dd")
                 flag = True
             End If
 

@@ -285,7 +285,7 @@ Public Class frmCouponEntryDetails
             End If
             If Trim(txtVno.Text) <> "" Then
                 If flag = True Then query = query & " and " : expquery = expquery & " and "
-                query = query & " Vno = @vno "
+                query = query & " VoucherNo = @vno "
                 queryParams("@vno") = Trim(txtVno.Text)
                 expquery = expquery & " Vno = '" & Trim(txtVno.Text) & "' "
                 flag = True

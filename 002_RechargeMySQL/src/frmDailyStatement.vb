@@ -671,7 +671,7 @@ Public Class frmDailyStatement
     Private Sub WriteText()
 
         Dim StreamToWrite As New StreamWriter(filename)
-        StreamToWrite.WriteLine("Date/Time,Remark,PaymentBy,Debit,Credit,Balance,Type,Against,RechargeId")
+        StreamToWrite.WriteLine("DateWise,OpenBalance,Recharge(-),PayMent(+),Payment(-),Revert(+),Revert(-),Refund(+),Refund(-),CloseBalance")
         Using conn As New MySqlConnection(ConStr)
 
             Using cmd As New MySqlCommand(query, conn)

@@ -241,8 +241,8 @@ Public Class frmPurchaseReport
                 End If
             Next
 
-            str = a(0)
-            For i = 1 To dr.FieldCount - 1
+            str = a(1)
+            For i = 2 To dr.FieldCount - 1
                 str &= "," & a(i)
             Next
             tw.WriteLine(str)
@@ -269,12 +269,12 @@ Public Class frmPurchaseReport
 
             Dim com As MySqlCommand = New MySqlCommand((query), frmcon1)
             Dim dr As MySqlDataReader = com.ExecuteReader
-            ' Data starts at row 2; fields 0 to 4 go to columns A to E (Chr(65) is "A"), so the
-            ' first cell written is "A2".
+            ' Data starts at row 2; fields 1 to 5 (after AutoNo) go to columns A to E (Chr(65) is
+            ' "A"), so the first cell written is "A2".
             k = 2
             While dr.Read
                 j = 65
-                For i = 0 To 4
+                For i = 1 To 5
                     xlsheet.Range(Chr(j) & k).Value = dr(i)
                     j += 1
                 Next

@@ -217,8 +217,10 @@ Public Class frmSurPlus_DMT
                             ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text.ToString, Service, cmbapptype.Text.ToString)
                         End If
                     Else
-                        com = New MySqlCommand("update SurPlus_DMT set Flat=@flat,Perc=@per,Commision=@comm,MinValuee=@minval,MaxValuee=@maxval,Active=@active where service=@service and apptype=@apptype and user=@user and minvaluee=@minval and maxvaluee=@maxval", frmcon1)
+                        com = New MySqlCommand("update SurPlus_DMT set Flat=@flat,Perc=@per,Commision=@comm,MinValuee=@minval,MaxValuee=@maxval,Active=@active where service=@service and apptype=@apptype and user=@user and minvaluee=@oldmin and maxvaluee=@oldmax", frmcon1)
                         AddSurPlusParameters(com, Service, flat, per)
+                        com.Parameters.AddWithValue("@oldmin", dgsms.Item(pos, 6))
+                        com.Parameters.AddWithValue("@oldmax", dgsms.Item(pos, 7))
                         com.ExecuteNonQuery()
                         ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text.ToString, Service, cmbapptype.Text.ToString)
                     End If
@@ -235,8 +237,10 @@ Public Class frmSurPlus_DMT
                         ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text.ToString, ApplicableServices, cmbapptype.Text.ToString)
                     End If
                 Else
-                    com = New MySqlCommand("update SurPlus_DMT set Flat=@flat,Perc=@per,Commision=@comm,MinValuee=@minval,MaxValuee=@maxval,Active=@active where service=@service and apptype=@apptype and user=@user and minvaluee=@minval and maxvaluee=@maxval", frmcon1)
+                    com = New MySqlCommand("update SurPlus_DMT set Flat=@flat,Perc=@per,Commision=@comm,MinValuee=@minval,MaxValuee=@maxval,Active=@active where service=@service and apptype=@apptype and user=@user and minvaluee=@oldmin and maxvaluee=@oldmax", frmcon1)
                     AddSurPlusParameters(com, ApplicableServices, flat, per)
+                    com.Parameters.AddWithValue("@oldmin", dgsms.Item(pos, 6))
+                    com.Parameters.AddWithValue("@oldmax", dgsms.Item(pos, 7))
                     com.ExecuteNonQuery()
                     ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text.ToString, ApplicableServices, cmbapptype.Text.ToString)
                 End If
@@ -283,9 +287,10 @@ Public Class frmSurPlus_DMT
                 If con1.State = ConnectionState.Closed Then
                     con1.Open()
                 End If
-                ' Deletes every row for this service, application type and user, whatever its
-                ' amount range.
-                com = New MySqlCommand("delete from SurPlus_DMT where service=@service and apptype=@apptype and user=@user", con1)
+                ' Deletes the band picked in the grid: its service, application type, user and stored range.
+                com = New MySqlCommand("delete from SurPlus_DMT where service=@service and apptype=@apptype and user=@user and minvaluee=@oldmin and maxvaluee=@oldmax", con1)
+                com.Parameters.AddWithValue("@oldmin", dgsms.Item(pos, 6))
+                com.Parameters.AddWithValue("@oldmax", dgsms.Item(pos, 7))
                 com.Parameters.AddWithValue("@service", GetServiceFromGrid)
                 com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                 com.Parameters.AddWithValue("@user", cmbUser.Text)

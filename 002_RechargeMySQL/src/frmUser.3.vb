@@ -17,7 +17,7 @@ Partial Public Class frmUser
         txtemail.Clear()
         txtlimit.Clear()
         txtFailAttempt.Clear()
-        cmbTypeName.Text = ""
+        cmbTypeName.SelectedIndex = -1
         cmbParent.Text = ""
         txtBalanceCap.Clear()
         txtbalance.Clear()
@@ -208,6 +208,7 @@ Partial Public Class frmUser
         Dim cmd As MySqlCommand
         Dim rsult As MySqlDataReader
         Dim uname, mob As Object
+        SrchFlag = False
         cmd = New MySqlCommand("select * from userinfo where uname=@uname or mobileno=@mobileno ", frmcon1)
         cmd.Parameters.AddWithValue("@uname", txtuser.Text)
         cmd.Parameters.AddWithValue("@mobileno", txtmobile.Text)
@@ -221,9 +222,6 @@ Partial Public Class frmUser
             mob = ""
             uname = rsult.Item("UName")
             mob = rsult.Item("MobileNo")
-            ' SrchFlag is assigned only when a row matches. With no match it keeps the value it
-            ' already had when cmdsave reads it.
-            SrchFlag = False
             If txtuser.Text = uname And txtmobile.Text = mob Then
                 MsgBox("UserName and MobileNo already Exists.")
                 SrchFlag = True

@@ -12,7 +12,7 @@ Partial Public Class frmUser
     ''' </summary>
     Private Sub cmdsearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
         flag = False
-        query = "select UName,Uid,MobileNo,AlternateMob,City,Email,Limits,FailAttempt,TypeName,Parent,CreatedDate,Balance,BalanceCap,IsActive,DoAccounting,AllowedService,Sms,GprsApp,GprsWeb,Json,Api,Gtalk,NotAllowedService,DMT_Balance,DMT_BalanceCap,DMT_Active,Address,Company,Aadhaar,Panno,GstNo from UserInfo where "
+        query = "select UName,Uid,MobileNo,AlternateMob,City,Email,Limits,FailAttempt,TypeName,Parent,CreatedDate,Balance,BalanceCap,IsActive,DoAccounting,AllowedService,Sms,GprsApp,GprsWeb,Json,Api,Gtalk,NotAllowedService,DMT_Active,Address,Company,Aadhaar,Panno,GstNo from UserInfo where "
 
         If txtsrchmob.Text <> "" Then
             If flag Then query = query & " and "
@@ -107,7 +107,7 @@ Partial Public Class frmUser
         Dim cmd As MySqlCommand
         Dim dr As MySqlDataReader
 
-        s.WriteLine("UserName,UserId,MobileNo,AlternateMobileNo,PIN,City,Email,Limits,FailAttempt,TypeName,Parent,CreatedDate,Balance,BalanceCap,IsActive,DoAccounting,AllowedService,Sms,GprsApp,GprsWeb,Json,Api,Gtalk,NotAllowedService,Json_Key,GprsApp_Key,Desktop_Key,DMT_Active,Address,Company,Aadhaar,Panno,GstNo")
+        s.WriteLine("UserName,UserId,MobileNo,AlternateMobileNo,City,Email,Limits,FailAttempt,TypeName,Parent,CreatedDate,Balance,BalanceCap,IsActive,DoAccounting,AllowedService,Sms,GprsApp,GprsWeb,Json,Api,Gtalk,NotAllowedService,DMT_Active,Address,Company,Aadhaar,Panno,GstNo")
         ' Runs the stored query again, so the file holds the rows of the last search or reset, not
         ' what is typed in the boxes now.
         cmd = New MySqlCommand(query, frmcon1)

@@ -38,15 +38,20 @@ Public Class AccountingTests
     Public Sub AUserAddedOnTheUserScreenGetsANewIdAndReachesTheUserDictionary()
         Dim screen As New frmUser
         screen.Show()
-        screen.cmdadd.PerformClick()
-        Field(screen, "txtuser").Text = "newshop"
-        Field(screen, "txtmobile").Text = "9101010101"
-        Field(screen, "txtpin").Text = "4321"
-        Field(screen, "txtcity").Text = "Pune"
-        Field(screen, "txtemail").Text = "*"
-        screen.cmbTypeName.Text = "Dealer"
-        screen.cmbParent.Text = "admin"
-        screen.cmdsave.PerformClick()
+        ' Three Adds, each picking Dealer from the list: one refused for the admin's mobile, then two saved.
+        For Each user In {("refused", "9000000000"), ("newshop", "9101010101"), ("newshop2", "9101010102")}
+            screen.cmdadd.PerformClick()
+            Field(screen, "txtuser").Text = user.Item1
+            Field(screen, "txtmobile").Text = user.Item2
+            Field(screen, "txtpin").Text = "4321"
+            Field(screen, "txtcity").Text = "Pune"
+            Field(screen, "txtemail").Text = "*"
+            screen.cmbTypeName.SelectedItem = "Dealer"
+            screen.cmbParent.Text = "admin"
+            screen.cmdsave.PerformClick()
+        Next
+        Assert.Contains("MobileNo already Exists.", Messages)
+        Assert.Equal("Dealer Dealer", String.Join(" ", Scalar("select TypeName from userinfo where UName='newshop'"), Scalar("select TypeName from userinfo where UName='newshop2'")))
         Dim uid As String = CStr(Scalar("select UId from userinfo where UName='newshop'"))
         Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where UId=@p0 and UName<>'newshop'", uid)))
         Assert.Equal("newshop", UserDetailDictionary("9101010101").UserNamee)
@@ -189,12 +194,19 @@ Public Class AccountingTests
     <Fact>
     Public Sub TheUserScreenSearchesByMobileAndItsAdvanceSettingUpdatesEveryUserUnderTheAdmin()
         AddUser("srchuser", "9102020206", "admin", 0)
+        Exec("update userinfo set Address='Main Road', Company='Shop7' where UName='srchuser'")
         Dim screen As New frmUser
         screen.Show()
         screen.btnsrch.PerformClick()
         screen.txtsrchmob.Text = "9102020206"
         screen.cmdsearch.PerformClick()
         Assert.Equal({"srchuser"}, CType(screen.dguser.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+        PickUser(screen, "srchuser")
+        Assert.Equal("Main Road Shop7", Field(screen, "txtAddress").Text & " " & Field(screen, "txtCompany").Text)
+        FileToChoose = IO.Path.Combine(IO.Path.GetTempPath(), "users" & Guid.NewGuid().ToString("N") & ".csv")
+        screen.btnexport.PerformClick()
+        Dim lines As String() = IO.File.ReadAllLines(FileToChoose)
+        Assert.Equal(lines(0).Split(","c).Length, lines(1).Split(","c).Length)
         screen.btnAdvanceSetting.PerformClick()
         screen.cmbadvAdmin.SelectedItem = "admin"
         Field(screen, "txtAdvLimit").Text = "77"

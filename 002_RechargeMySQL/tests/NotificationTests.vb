@@ -31,8 +31,10 @@ Public Class NotificationTests
             Setting("NotifyVia", "api")
             Setting("API2", callback.Url & "ok?tx=<txid>&mob=<mob>&amt=<amt>&op=<optxid>")
             Try
-                Recharge(901, "Success", "api", "admin")
-                Assert.Equal("received", Notified(901))
+                For Each autoNo As Integer In {901, 9012, 9013, 9014, 9015}
+                    Recharge(autoNo, "Success", "api", "admin")
+                    Assert.Equal("received", Notified(autoNo))
+                Next
                 Assert.Equal("/ok?tx=901&mob=9877777777&amt=20&op=OP1", callback.Requests.Single(Function(r) r.Contains("tx=901&")))
             Finally
                 Setting("NotifyVia", "Sms")

@@ -89,7 +89,7 @@ Public Class ReportTests
         screen.cmdsearch.PerformClick()
         Assert.Equal("Enter Details for Proper Search.", Messages.Last())
         screen.txtdtfrom.Text = "2020-10-10"
-        screen.txtdtto.Text = "2020-10-11"
+        screen.txtdtto.Text = "2020-10-10"
         screen.cmbservice.Text = "airtel"
         screen.cmdsearch.PerformClick()
         Assert.Equal({"1923"}, screen.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(1).Text).ToArray())
@@ -130,6 +130,12 @@ Public Class ReportTests
         screen.deletetool.PerformClick()
         Assert.Equal(0L, CLng(Scalar("select count(*) from couponentry where AutoNo=1932")))
         Assert.Equal(0, screen.lsvinbox.Items.Count)
+        screen.serachtool.PerformClick()
+        screen.txtdtfrom.Text = "2020-09-09"
+        screen.txtdtto.Text = "2020-09-10"
+        screen.txtVno.Text = "V33"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal({"1933"}, screen.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(1).Text).ToArray())
         screen.Close()
     End Sub
     <Fact>
@@ -218,6 +224,11 @@ Public Class ReportTests
         screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
         screen.cmdsearch.PerformClick()
         Assert.Equal({"1961"}, screen.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(1).Text).ToArray())
+        FileToChoose = IO.Path.Combine(IO.Path.GetTempPath(), "purchase" & Guid.NewGuid().ToString("N") & ".xlsx")
+        screen.exporttool.PerformClick()
+        Using stream As New IO.FileStream(FileToChoose, IO.FileMode.Open, IO.FileAccess.Read)
+            Assert.Equal("9800000061", NPOI.SS.UserModel.WorkbookFactory.Create(stream).GetSheetAt(0).GetRow(1).GetCell(0).StringCellValue)
+        End Using
         screen.Close()
     End Sub
     Private Shared Function Rows(ByVal list As ListView) As String()
@@ -391,6 +402,8 @@ Public Class ReportTests
         Control(screen, "exporttool").PerformClick()
         screen.Close()
         Assert.Equal("Export Completed", Messages.Last())
-        Assert.Contains("61", IO.File.ReadAllLines(FileToChoose).Skip(1).Single())
+        Dim lines As String() = IO.File.ReadAllLines(FileToChoose)
+        Assert.Contains("61", lines.Skip(1).Single())
+        Assert.Equal(lines(0).Split(","c).Length, lines(1).Split(","c).Length)
     End Sub
 End Class

@@ -827,12 +827,13 @@ Public Class SettingsTests
         Raise(screen.dgsms, "OnClick")
         screen.cmdedit.PerformClick()
         screen.txtComission.Text = "7"
+        screen.txtMaxAmnt.Text = "900"
         screen.cmdsave.PerformClick()
-        Assert.Equal(507D, ObjFunction.DMT_SurPlus("Dmt7A", "BP", 500, "DmtUser7"))
+        Assert.Equal("507 0", ObjFunction.DMT_SurPlus("Dmt7A", "BP", 500, "DmtUser7") & " " & ObjFunction.DMT_SurPlus("Dmt7A", "BP", 950, "DmtUser7"))
         screen.dgsms.CurrentRowIndex = 0
         Raise(screen.dgsms, "OnClick")
         screen.cmddelete.PerformClick()
-        Assert.Equal(0L, CLng(Scalar("select count(*) from surplus_dmt")))
+        Assert.Equal("0 2020", ObjFunction.DMT_SurPlus("Dmt7A", "BP", 500, "DmtUser7") & " " & ObjFunction.DMT_SurPlus("Dmt7A", "BP", 2000, "DmtUser7"))
         Assert.False(DMT_SurPlusDictionary.ContainsKey("DmtUser7+dmt7a+bp"))
         screen.Close()
     End Sub

@@ -24,6 +24,7 @@ Public Class TestHttpServer
                 Dim context As HttpListenerContext = listener.GetContext()
                 Requests.Enqueue(Uri.UnescapeDataString(context.Request.Url.PathAndQuery))
                 Dim body As Byte() = Text.Encoding.UTF8.GetBytes(Reply)
+                context.Response.ContentLength64 = body.Length
                 context.Response.OutputStream.Write(body, 0, body.Length)
                 context.Response.Close()
             Loop
