@@ -90,7 +90,7 @@ Public Class frmPersonalizeNotification
     Public Sub ClearText()
         txtApiSuccess.Clear()
         txtApiFail.Clear()
-        cmbDealer.Text = ""
+        cmbDealer.SelectedIndex = -1
     End Sub
     Public Sub EnableText(ByVal enable As Boolean)
         ' With Gtalk selected, both message boxes stay disabled whatever enable is.

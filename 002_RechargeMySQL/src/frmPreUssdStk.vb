@@ -62,11 +62,9 @@ Public Class frmPreUssdStk
                 da1 = New MySqlDataAdapter("select Service from GlobalService", frmcon1)
             End If
 
-            ' The grid is bound to the empty table first; the Fill below adds the rows to that
-            ' bound table.
-            dgsms.DataSource = dt
             da1.Fill(ds)
             da2.Fill(dt)
+            dgsms.DataSource = dt
             lblcount.Text = dt.Rows.Count & " Records"
 
 

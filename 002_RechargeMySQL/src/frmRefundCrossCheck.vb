@@ -33,7 +33,7 @@ Public Class frmRefundCrossCheck
 
         txtDtTo.Clear()
         txtDtFrom.Focus()
-        cmbcredittype.Text = ""
+        cmbcredittype.SelectedIndex = -1
     End Sub
     Private Sub serachtool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles serachtool.Click
         DpFrom.Value = Now
@@ -44,8 +44,9 @@ Public Class frmRefundCrossCheck
         txtDtFrom.Focus()
         txtAmount.Clear()
         txtRechargeId.Clear()
-        cmbcredittype.Text = ""
+        cmbcredittype.SelectedIndex = -1
         Panel3.Visible = True
+        Panel3.BringToFront()
     End Sub
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
         If txtDtFrom.Text = "" Or txtDtTo.Text = "" Then
@@ -156,7 +157,7 @@ Public Class frmRefundCrossCheck
 
         txtDtTo.Clear()
         txtDtFrom.Focus()
-        cmbcredittype.Text = ""
+        cmbcredittype.SelectedIndex = -1
     End Sub
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click
         ' Reruns the last search with the query and parameters it left behind.

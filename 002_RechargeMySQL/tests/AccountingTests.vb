@@ -107,12 +107,28 @@ Public Class AccountingTests
         ObjFunction.CreditWithBalance("doublerf", "Refund", "", 35, "refund", 1803)
         Dim screen As New frmRefundCrossCheck
         screen.Show()
+        screen.serachtool.PerformClick()
+        For i As Integer = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+        ' The search panel is what the screen shows there, not the list behind it.
+        Dim shot As New Drawing.Bitmap(1, 1)
+        Drawing.Graphics.FromImage(shot).CopyFromScreen(screen.Panel3.PointToScreen(New Drawing.Point(5, 5)), Drawing.Point.Empty, New Drawing.Size(1, 1))
+        Assert.Equal(screen.Panel3.BackColor.ToArgb(), shot.GetPixel(0, 0).ToArgb())
         screen.txtDtFrom.Text = Now.ToString("yyyy-MM-dd")
         screen.txtDtTo.Text = Now.ToString("yyyy-MM-dd")
         screen.cmdsearch.PerformClick()
         Assert.Equal("Enter CreditType to Search.", Messages.Last())
-        screen.cmbcredittype.Text = "Refund"
-        screen.cmdsearch.PerformClick()
+        Dim refusals As Integer = Messages.Count
+        For i As Integer = 1 To 2
+            screen.serachtool.PerformClick()
+            screen.txtDtFrom.Text = Now.ToString("yyyy-MM-dd")
+            screen.txtDtTo.Text = Now.ToString("yyyy-MM-dd")
+            screen.cmbcredittype.SelectedItem = "Refund"
+            screen.cmdsearch.PerformClick()
+        Next
+        Assert.Equal(refusals, Messages.Count)
         screen.lsvinbox.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(9).Text = "1803").Checked = True
         screen.cmdRevert.PerformClick()
         Assert.Equal(1L, CLng(Scalar("select count(*) from debitdetail where RechargeId=1803")))

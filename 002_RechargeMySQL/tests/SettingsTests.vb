@@ -525,15 +525,17 @@ Public Class SettingsTests
         Exec("delete from " & table)
         screen.Show()
         Dim c As Func(Of String, Object) = Function(name) screen.Controls.Find(name, True)(0)
-        For Each amount As String In {"10", "20"}
-            c("cmdadd").PerformClick()
-            c("cmbsimapp").Text = "Pre7App"
-            c("cmbapptype").Text = "RR"
-            c("txtsmsformat").Text = "*121#"
-            c("txtRechargeAmt").Text = amount
-            c("chkUssdAct").Checked = True
-            c("cmdsave").PerformClick()
-        Next
+        Dim add = Sub(appType As String, amount As String)
+                      c("cmdadd").PerformClick()
+                      c("cmbsimapp").Text = "Pre7App"
+                      c("cmbapptype").Text = appType
+                      c("txtsmsformat").Text = "*121#"
+                      c("txtRechargeAmt").Text = amount
+                      c("chkUssdAct").Checked = True
+                      c("cmdsave").PerformClick()
+                  End Sub
+        add("RR", "10")
+        add("RR", "20")
         Assert.Equal("Record Already Exist.", Messages.Last())
         Assert.Equal("*121# 10 True", String.Join(" ", dictionary("pre7app+rr").UssdFormatt, dictionary("pre7app+rr").RechargeAmtt, dictionary("pre7app+rr").UssdActivee))
         c("cmdcancel").PerformClick()
@@ -543,10 +545,12 @@ Public Class SettingsTests
         c("chkUssdAct").Checked = False
         c("cmdsave").PerformClick()
         Assert.Equal("False", dictionary("pre7app+rr").UssdActivee)
+        add("STV", "30")
+        c("dgsms").CurrentRowIndex = 1
         Raise(CType(c("dgsms"), Control), "OnClick")
         c("cmddelete").PerformClick()
-        Assert.Equal(0L, CLng(Scalar("select count(*) from " & table)))
-        Assert.False(dictionary.ContainsKey("pre7app+rr"))
+        Assert.Equal("RR", CStr(Scalar("select group_concat(AppType) from " & table)))
+        Assert.False(dictionary.ContainsKey("pre7app+stv"))
         screen.Close()
     End Sub
     <Fact>
@@ -618,7 +622,7 @@ Public Class SettingsTests
         screen.Show()
         For i As Integer = 1 To 2
             screen.cmdadd.PerformClick()
-            screen.cmbDealer.Text = "notify7"
+            screen.cmbDealer.SelectedItem = "notify7"
             screen.txtApiSuccess.Text = "http://localhost/ok?m=<mobileno>"
             screen.txtApiFail.Text = "http://localhost/fail"
             screen.cmdsave.PerformClick()
