@@ -27,7 +27,7 @@ Public Class NotificationTests
 
     <Fact>
     Public Sub ApiCallbackGoesToApi2ForSuccess()
-        Using callback As New TestHttpServer With {.Reply = "received"}
+        Using callback As New TestHttpServer With {.Reply = "received", .KeepAlive = True}
             Setting("NotifyVia", "api")
             Setting("API2", callback.Url & "ok?tx=<txid>&mob=<mob>&amt=<amt>&op=<optxid>")
             Try

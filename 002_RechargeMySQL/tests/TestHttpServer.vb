@@ -7,6 +7,8 @@ Public Class TestHttpServer
     Private ReadOnly listener As New HttpListener
     Public ReadOnly Url As String
     Public Reply As String = "OK"
+    ''' <summary>Answers with a Content-Length, so the client's connection stays open for its next request.</summary>
+    Public KeepAlive As Boolean
     Public ReadOnly Requests As New Concurrent.ConcurrentQueue(Of String)
 
     Public Sub New()
@@ -24,7 +26,7 @@ Public Class TestHttpServer
                 Dim context As HttpListenerContext = listener.GetContext()
                 Requests.Enqueue(Uri.UnescapeDataString(context.Request.Url.PathAndQuery))
                 Dim body As Byte() = Text.Encoding.UTF8.GetBytes(Reply)
-                context.Response.ContentLength64 = body.Length
+                If KeepAlive Then context.Response.ContentLength64 = body.Length
                 context.Response.OutputStream.Write(body, 0, body.Length)
                 context.Response.Close()
             Loop
