@@ -152,8 +152,8 @@ namespace GateWayLogic.Logic
                 {
                     WebRequest request = WebRequest.Create(url);
                     request.Method = "GET";
-                    // A non-success HTTP status throws, and the caller then sees only "Remote
-                    // Server not Connected", not the provider's own reply.
+                    // A non-success HTTP status throws, and the caller then sees "Remote Server
+                    // not Connected" with the exception message, not the provider's own reply.
                     HttpWebResponse response = (HttpWebResponse)request.GetResponse();
 
                     //Get the stream associated with the response.
@@ -172,7 +172,7 @@ namespace GateWayLogic.Logic
             catch (Exception ex)
             {
                 RechargeResponseDTO trnsResponse = new RechargeResponseDTO();
-                trnsResponse.ResponseText = "Remote Server not Connected";
+                trnsResponse.ResponseText = "Remote Server not Connected: " + ex.Message;
                 trnsResponse.RequestUrl = url;
                 return trnsResponse;
             }
