@@ -49,10 +49,10 @@ namespace GateWayLogic.Logic
             }
             catch (Exception ex)
             {
-                // Any exception, including an HTTP error status, gives this fixed text with no
-                // request address.
+                // Any exception, including an HTTP error status, gives this text with the
+                // exception's message and no request address.
                 RechargeResponseDTO response1 = new RechargeResponseDTO();
-                response1.ResponseText = "Remote Server not Connected";
+                response1.ResponseText = "Remote Server not Connected: " + ex.Message;
                 return response1;
             }
         }

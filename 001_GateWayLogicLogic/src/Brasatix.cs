@@ -54,13 +54,13 @@ namespace GateWayLogic.Logic
                 RechargeResponseDTO response = new RechargeResponseDTO();
                 // Type "6" never sends anything and returns an empty response. Any other type not
                 // matched above still reaches WebRequest.Create with an empty address, which
-                // throws, so the caller gets the fixed not-connected reply.
+                // throws, so the caller gets the not-connected reply.
                 if (objrchg.RechargeType != "6")
                 {
                     WebRequest request = WebRequest.Create(sendingUrl);
                     request.Method = "GET";
 
-                    // An HTTP error status also throws here and ends in the fixed not-connected
+                    // An HTTP error status also throws here and ends in the not-connected
                     // reply, so the provider's error body is never returned.
                     HttpWebResponse wResponse = (HttpWebResponse)request.GetResponse();
                     Stream dataStream = wResponse.GetResponseStream();
@@ -77,11 +77,11 @@ namespace GateWayLogic.Logic
             }
             catch (Exception ex)
             {
-                // Every failure, including a bad address or a timeout, returns this fixed text, so
-                // the caller cannot tell an unreachable provider from any other exception.
+                // Every failure, including a bad address or a timeout, returns this text with the
+                // exception's message, so the caller can tell an unreachable provider from a timeout.
                 RechargeResponseDTO response1 = new RechargeResponseDTO();
                 response1.RequestUrl = sendingUrl;
-                response1.ResponseText = "Remote Server not Connected";
+                response1.ResponseText = "Remote Server not Connected: " + ex.Message;
                 return response1;
             }
         }

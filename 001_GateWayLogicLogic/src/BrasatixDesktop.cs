@@ -55,8 +55,8 @@ namespace GateWayLogic.Logic
                     WebRequest request = WebRequest.Create(sendingUrl);
                     request.Method = "GET";
 
-                    // A non-success HTTP status throws here, so the caller sees the fixed
-                    // not-connected text instead of the provider's reply.
+                    // A non-success HTTP status throws here, so the caller sees the not-connected
+                    // text and the exception's message instead of the provider's reply.
                     HttpWebResponse wResponse = (HttpWebResponse)request.GetResponse();
                     Stream dataStream = wResponse.GetResponseStream();
                     StreamReader reader = new StreamReader(dataStream);
@@ -72,11 +72,11 @@ namespace GateWayLogic.Logic
             }
             catch (Exception ex)
             {
-                // This fixed text is returned for every exception type, including errors that
-                // happen before any request is sent.
+                // This text and the exception's message are returned for every exception type,
+                // including errors that happen before any request is sent.
                 RechargeResponseDTO response1 = new RechargeResponseDTO();
                 response1.RequestUrl = sendingUrl;
-                response1.ResponseText = "Remote Server not Connected";
+                response1.ResponseText = "Remote Server not Connected: " + ex.Message;
                 return response1;
             }
         }

@@ -100,7 +100,7 @@ namespace GateWayLogic.Logic
             {
                 RechargeResponseDTO response1 = new RechargeResponseDTO();
                 response1.RequestUrl = sendingUrl;
-                response1.ResponseText = "Remote Server not Connected";
+                response1.ResponseText = "Remote Server not Connected: " + ex.Message;
                 return response1;
             }
         }

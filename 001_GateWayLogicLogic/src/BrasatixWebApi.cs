@@ -67,10 +67,10 @@ namespace GateWayLogic.Logic
             }
             catch (Exception ex)
             {
-                // Any exception, including an HTTP error status, is reported with this same fixed
-                // text.
+                // Any exception, including an HTTP error status, is reported with this same text
+                // and the exception's message.
                 RechargeResponseDTO response1 = new RechargeResponseDTO();
-                response1.ResponseText = "Remote Server not Connected";
+                response1.ResponseText = "Remote Server not Connected: " + ex.Message;
                 response1.RequestUrl = sendingUrl;
                 return response1;
             }

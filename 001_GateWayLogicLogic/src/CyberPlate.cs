@@ -53,7 +53,7 @@ namespace GateWayLogic.Logic
             catch (Exception e)
             {
                 RechargeResponseDTO trnsResponse = new RechargeResponseDTO();
-                // Unlike the other adapters, the exception's own message is returned, so timeouts
+                // Unlike the other adapters, only the exception's own message is returned, so timeouts
                 // and HTTP errors can be told apart.
                 trnsResponse.ResponseText = e.Message.ToString();
                 trnsResponse.RequestUrl = url;

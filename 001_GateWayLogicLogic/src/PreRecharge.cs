@@ -284,7 +284,7 @@ namespace GateWayLogic.Logic
                     WebRequest request = WebRequest.Create(url);
                     request.Method = "GET";
                     // A non-success HTTP status makes GetResponse throw a WebException, which the
-                    // catch block turns into the generic "Remote Server not Connected" text.
+                    // catch block turns into the "Remote Server not Connected" text with its message.
                     HttpWebResponse response = (HttpWebResponse)request.GetResponse();
 
                     //Get the stream associated with the response.
@@ -305,7 +305,7 @@ namespace GateWayLogic.Logic
             catch (Exception ex)
             {
                 RechargeResponseDTO trnsResponse = new RechargeResponseDTO();
-                trnsResponse.ResponseText = "Remote Server not Connected";
+                trnsResponse.ResponseText = "Remote Server not Connected: " + ex.Message;
                 trnsResponse.RequestUrl = url;
                 return trnsResponse;
             }

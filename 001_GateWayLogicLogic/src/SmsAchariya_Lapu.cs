@@ -20,7 +20,7 @@ namespace GateWayLogic.Logic
         /// <summary>
         /// Always returns a DTO. Unsupported pairs return only a message and make no call. Any
         /// exception, including a null ServiceName or an HTTP error status, becomes "Remote Server
-        /// not Connected".
+        /// not Connected" and its message.
         /// </summary>
         public DTO.RechargeResponseDTO doRecharge(DTO.RechargeAndGatewayDTO objrchg)
         {
@@ -254,7 +254,7 @@ namespace GateWayLogic.Logic
             catch (Exception ex)
             {
                 RechargeResponseDTO rdto = new RechargeResponseDTO();
-                rdto.ResponseText = "Remote Server not Connected";
+                rdto.ResponseText = "Remote Server not Connected: " + ex.Message;
                 // Returns the attempted address for tracing a failed call.
                 rdto.RequestUrl = RequestURL;
                 return rdto;

@@ -22,7 +22,7 @@ namespace GateWayLogic.Logic
         /// <summary>
         /// Always returns a DTO and never throws. Unsupported type or service pairs return only a
         /// ResponseText and make no network call. Any exception, including a null ServiceName or a
-        /// non-success HTTP status, becomes "Remote Server not Connected".
+        /// non-success HTTP status, becomes "Remote Server not Connected" and its message.
         /// </summary>
         public DTO.RechargeResponseDTO doRecharge(DTO.RechargeAndGatewayDTO objrchg)
         {
@@ -262,7 +262,7 @@ namespace GateWayLogic.Logic
             catch (Exception ex)
             {
                 RechargeResponseDTO rdto = new RechargeResponseDTO();
-                rdto.ResponseText = "Remote Server not Connected";
+                rdto.ResponseText = "Remote Server not Connected: " + ex.Message;
                 // Records the address that was attempted, so a failed call can still be traced.
                 rdto.RequestUrl = RequestURL;
                 return rdto;

@@ -54,16 +54,17 @@ namespace GateWayLogic.Tests
         }
 
         [Fact]
-        public void ATypeWithNoBranchOrAnUnreachableProviderGetsTheFixedFailureAndTypeSixSendsNothing()
+        public void ATypeWithNoBranchOrAnUnreachableProviderGetsTheFailureWithItsReasonAndTypeSixSendsNothing()
         {
             using (var provider = new Provider())
             {
-                Assert.Equal("Remote Server not Connected", new Brasatix().doRecharge(Dto(provider.Url + "api?", "9")).ResponseText);
+                Assert.Matches("^Remote Server not Connected: .", new Brasatix().doRecharge(Dto(provider.Url + "api?", "9")).ResponseText);
                 var sixth = new Brasatix().doRecharge(Dto(provider.Url + "api?", "6"));
                 Assert.Null(sixth.ResponseText);
                 Assert.Equal(0, provider.Requests);
             }
-            Assert.Equal("Remote Server not Connected", new Brasatix().doRecharge(Dto("http://127.0.0.1:1/api?", "1")).ResponseText);
+            foreach (IdoRecharge connector in new IdoRecharge[] { new Bonrixtest(), new Brasatix(), new BrasatixDesktop(), new BrasatixWebApi(), new BrasatixLanbedex(), new PreRecharge(), new ecxpress(), new smsachariya(), new SmsAchariya_Lapu() })
+                Assert.Matches("^Remote Server not Connected: .", connector.doRecharge(Dto("http://127.0.0.1:1/api?", "1")).ResponseText);
         }
     }
 }
