@@ -40,10 +40,9 @@ namespace GateWayLogic.Logic
 
                         //Pipes the stream to a higher level stream reader with the required encoding format. 
                         StreamReader readStream = new StreamReader(receiveStream);
-                        string tid = readStream.ReadToEnd();
+                        trnsResponse.ResponseText = readStream.ReadToEnd();
                         readStream.Close();
                         receiveStream.Close();
-                        trnsResponse.ResponseText = tid;
                     }
                     
                 }
@@ -55,7 +54,7 @@ namespace GateWayLogic.Logic
                 RechargeResponseDTO trnsResponse = new RechargeResponseDTO();
                 // Unlike the other adapters, only the exception's own message is returned, so timeouts
                 // and HTTP errors can be told apart.
-                trnsResponse.ResponseText = e.Message.ToString();
+                trnsResponse.ResponseText = e.Message;
                 trnsResponse.RequestUrl = url;
                 return trnsResponse;
             }

@@ -174,9 +174,7 @@ namespace GateWayLogic.Logic
                 System.Net.WebResponse response1 = request1.GetResponse();
                 stream1 = response1.GetResponseStream();
                 System.IO.StreamReader reader1 = new System.IO.StreamReader(stream1);
-                string reqresptmp = reader1.ReadToEnd();
-
-                RR1.ResponseText = reqresptmp;
+                RR1.ResponseText = reader1.ReadToEnd();
                 reader1.Close();
                 stream1.Close();
                 response1.Close();
@@ -188,7 +186,7 @@ namespace GateWayLogic.Logic
                 // Any failure, including one raised while mapping an operator, is reported as a
                 // new response. A half-filled RR1 is never returned.
                 RR1 = new DTO.RechargeResponseDTO();
-                string strErrorMsg = ex.Message.ToString();
+                string strErrorMsg = ex.Message;
                 // The status is chosen by matching English exception text, so this depends on the
                 // runtime's message language. Only a connection refusal is reported as FAILED. A
                 // timeout or any other error is reported as PENDING, because the gateway may

@@ -294,10 +294,9 @@ namespace GateWayLogic.Logic
                     StreamReader readStream = new StreamReader(receiveStream);
                     // The whole reply body is passed back unparsed; whatever reads ResponseText
                     // has to interpret the provider's format.
-                    string tid = readStream.ReadToEnd();
+                    trnsResponse.ResponseText = readStream.ReadToEnd();
                     readStream.Close();
                     receiveStream.Close();
-                    trnsResponse.ResponseText = tid;
                    
                 }
                 return trnsResponse;

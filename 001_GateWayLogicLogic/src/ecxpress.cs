@@ -161,10 +161,9 @@ namespace GateWayLogic.Logic
 
                     //Pipes the stream to a higher level stream reader with the required encoding format. 
                     StreamReader readStream = new StreamReader(receiveStream);
-                    string tid = readStream.ReadToEnd();
+                    trnsResponse.ResponseText = readStream.ReadToEnd();
                     readStream.Close();
                     receiveStream.Close();
-                    trnsResponse.ResponseText = tid;
                    
                 }
                 return trnsResponse;
