@@ -13,16 +13,16 @@ if [ -n "$need" ]; then
 fi
 export DISPLAY=${DISPLAY:-:99} MONO_IOMAP=all
 xdpyinfo >/dev/null 2>&1 || pgrep -x Xvfb >/dev/null || { Xvfb "$DISPLAY" -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; }
-bash 002_RechargeMySQL/setup-db.sh recharge || exit 1
-bash 002_RechargeMySQL/setup-db.sh recharge_test fresh || exit 1
+bash RechargeMySQL/setup-db.sh recharge || exit 1
+bash RechargeMySQL/setup-db.sh recharge_test fresh || exit 1
 gcc -shared -fPIC -o stubs/PtyShim/ptyshim.so stubs/PtyShim/ptyshim.c -ldl || exit 1
 export LD_PRELOAD=$PWD/stubs/PtyShim/ptyshim.so
 dotnet build RechargeServer.slnx -nologo -v q 2>&1 | grep -E "error|Build succeeded" | sort -u
 [ "${PIPESTATUS[0]}" = 0 ] || { echo "0 passed, 1 failed"; exit 1; }
-bash stubs/ChatBridge/build.sh 002_RechargeMySQL/src/bin/Debug 002_RechargeMySQL/tests/bin/Debug || exit 1
+bash stubs/ChatBridge/build.sh RechargeMySQL/src/bin/Debug RechargeMySQL/tests/bin/Debug || exit 1
 runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472 -maxdepth 0)
 passed=0; failed=0
-for dir in 002_RechargeMySQL/tests/bin/Debug 001_GateWayLogicLogic/tests/bin/Debug; do
+for dir in RechargeMySQL/tests/bin/Debug GateWayLogic/tests/bin/Debug; do
   cp "$runner"/* "$dir"/
   dll=$(ls "$dir"/*.Tests.dll)
   rm -f "$dir/results.xml"
