@@ -70,6 +70,7 @@ Public Class FbRead
                         End If
 
                     ElseIf output.Contains("logout") Then
+                        Ping_runProcessFb.Dispose()
                         Ping_runProcessFb = Nothing
                         Ping_runStartInfoFb = Nothing
                         ' Ends this loop after the current pass.
