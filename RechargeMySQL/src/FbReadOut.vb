@@ -71,9 +71,9 @@ Public Class FbReadOut
 
 
                     ElseIf output.Contains("logout") Then
+                        FbConnect(i) = False
                         ObjRunProcessOutFb(i) = Nothing
                         ObjRunStarInFoFb(i) = Nothing
-                        FbConnect(i) = False
                     ElseIf output.Contains("failed") Or output.Contains("not-authorized") Then
                         FbSignIn(i) = "Loggin Failed"
                         txtlog(i) = txtlog(i).Insert(0, "Error In Loggin OutGoing Fb : " & output & vbNewLine)
