@@ -21,6 +21,7 @@ Public Class FbWrite
                     thr_FbRead = Nothing
                     ObjFbWrite = Nothing
                     thr_FbWrite = Nothing
+                    Ping_runProcessFb.Close()
                     Ping_runProcessFb = Nothing
                     Ping_runStartInfoFb = Nothing
                 Else
