@@ -113,6 +113,8 @@ Partial Public Class MyHandler
                     End If
                 End If
             End If
+        Else
+            MSG = "UnAuthorized Access."
         End If
         Return MSG
     End Function
@@ -272,7 +274,7 @@ Partial Public Class MyHandler
         If Msg.Contains("+") Then
             msgg = Msg.Substring(0, Msg.IndexOf("+"))
         End If
-        If LCase(Msg) = "bal" Then
+        If LCase(Msg) = "bal" Or LCase(msgg) = "bal" Then
             Dim getpin() As String = Msg.Split("+")
             If (getpin.Length > 1) Then
                 op = Msg.Replace(getpin(0), "bal")
@@ -297,7 +299,7 @@ Partial Public Class MyHandler
             op = Msg.Replace(d3, "chgpin")
             Dim getMob() As String = op.Split("+")
             op = getMob(0) + "+" + pin + "+" + getMob(1)
-        ElseIf LCase(Msg) = "last" Then
+        ElseIf LCase(Msg) = "last" Or LCase(msgg) = "last" Then
             Dim getpin() As String = Msg.Split("+")
             If (getpin.Length > 1) Then
                 op = Msg.Replace(getpin(0), "last")
@@ -309,17 +311,17 @@ Partial Public Class MyHandler
             Dim d3 As String = Msg.Substring(0, Msg.IndexOf("+"))
             op = Msg.Replace(d3, "tfr")
             Dim getMob() As String = op.Split("+")
-            op = getMob(0) + "+" + getMob(2) + "+" + getMob(1) + "+" + pin
+            If getMob.Length > 2 Then op = getMob(0) + "+" + getMob(2) + "+" + getMob(1) + "+" + pin Else op = ""
         ElseIf LCase(msgg) = "ret" Then
             Dim d3 As String = Msg.Substring(0, Msg.IndexOf("+"))
             op = Msg.Replace(d3, "ret")
             Dim getMob() As String = op.Split("+")
-            op = getMob(0) + "+" + getMob(2) + "+" + getMob(1) + "+" + pin
+            If getMob.Length > 2 Then op = getMob(0) + "+" + getMob(2) + "+" + getMob(1) + "+" + pin Else op = ""
         ElseIf LCase(msgg) = "reg" Then
             Dim d3 As String = Msg.Substring(0, Msg.IndexOf("+"))
             op = Msg.Replace(d3, "reg")
             Dim getMob() As String = op.Split("+")
-            op = getMob(0) + "+" + getMob(2) + "+" + getMob(1) + "+" + pin
+            If getMob.Length > 2 Then op = getMob(0) + "+" + getMob(2) + "+" + getMob(1) + "+" + pin Else op = ""
         ElseIf LCase(Msg).Contains("cr") Then
             Dim getpin() As String = Msg.Split("+")
             If (getpin.Length > 1) Then
