@@ -42,7 +42,7 @@ Partial Public Class MyHandler
             End If
         ElseIf LCase(Msg).Contains("cr") Then
             If Msg.Length > 2 Then
-                newmsg = Msg.Replace("cr", "status+")
+                newmsg = Replace(Msg, "cr", "status+", 1, -1, CompareMethod.Text)
                 newmsg = newmsg + "+" + pin
             Else
                 newmsg = Msg.Replace(Msg, "last+" + pin)
@@ -117,7 +117,7 @@ Partial Public Class MyHandler
         Dim HexChar As String
         Dim HexStr As String = ""
         While Data.Length > 0
-            HexChar = Hex(Asc(Data.Substring(0, 1).ToString()))
+            HexChar = Hex(Asc(Data.Substring(0, 1).ToString())).PadLeft(2, "0"c)
             Data = Data.Substring(1, Data.Length - 1)
             HexStr += HexChar
         End While
@@ -208,15 +208,20 @@ Partial Public Class MyHandler
                             Using mcon As New MySqlConnection(ConStr1)
                                 mcon.Open()
 
-                                Using cmdd As New MySqlCommand("update rechargetable set status='Failed' where autono=" & autono & "", mcon)
-                                    cmdd.ExecuteNonQuery()
+                                Dim FailRows As Integer = 0
+                                Using cmdd As New MySqlCommand("update rechargetable set status='Failed' where autono=" & autono & " and status='Timeout'", mcon)
+                                    FailRows = cmdd.ExecuteNonQuery()
                                 End Using
 
-                                Using getcmd As New MySqlCommand("update ChannelBalance set Balance = Balance + " & amount & " where ChannelId = @ChannelId", mcon)
-                                    getcmd.Parameters.AddWithValue("@ChannelId", GetGenChnnl)
-                                    getcmd.ExecuteNonQuery()
-                                End Using
-                                ObjFunction.CreditDebitWithBalance("Dr", AppNumber, "Refund", "", amount, MobileNo + "*" + Service + "*" + amount.ToString, autono)
+                                If FailRows > 0 AndAlso ExecuteLoop Then
+                                    Using getcmd As New MySqlCommand("update ChannelBalance set Balance = Balance + " & amount & " where ChannelId = @ChannelId", mcon)
+                                        getcmd.Parameters.AddWithValue("@ChannelId", GetGenChnnl)
+                                        getcmd.ExecuteNonQuery()
+                                    End Using
+                                End If
+                                If FailRows > 0 Then
+                                    ObjFunction.CreditDebitWithBalance("Dr", AppNumber, "Refund", "", amount, MobileNo + "*" + Service + "*" + amount.ToString, autono)
+                                End If
 
                                 Try
                                     Using cmdnotify As New MySqlCommand("insert into notify values (" & autono & ", false, '' )", mcon)
