@@ -155,7 +155,7 @@ Partial Public Class MyHandler
 
         Using conns As New MySqlConnection(ConStr1)
 
-            Dim cmd As New MySqlCommand("select Username,Amount,RechargeMobileno,Service,Channel from rechargetable where autono=" & autono & "", conns)
+            Dim cmd As New MySqlCommand("select Username,Amount,RechargeMobileno,Service,Channel,status from rechargetable where autono=" & autono & "", conns)
             cmd.CommandTimeout = 14400
             conns.Open()
 
@@ -165,6 +165,7 @@ Partial Public Class MyHandler
                     Amount = reader("Amount")
                     Rechargeno = reader("RechargeMobileno")
                     Service = reader("Service")
+                    Dim curStatus As String = LCase(reader("status").ToString)
                     If status = "" Then
                         'For Timeout 
                         Using coninss As New MySqlConnection(ConStr1)
@@ -179,7 +180,7 @@ Partial Public Class MyHandler
                             End Using
                             ObjFunction.CreditDebitWithBalance("Cr", user, "Recharge", "", Amount, Rechargeno & "*" & Service & "*" & Amount, autono)
                         End Using
-                    Else
+                    ElseIf Not (status = "Failed" AndAlso (curStatus = "failed" OrElse curStatus = "success")) Then
 
                         'For Failed
                         If status = "Failed" Then
@@ -346,9 +347,9 @@ Partial Public Class MyHandler
                         GParUser = obj1Parent.Parentt
 
                         '' Check By Parent
-                        If Service_Down_Dictionary.ContainsKey(LCase(GParUser) & "+" & LCase(Services) & "+" & LCase(stype)) Then
+                        If Service_Down_Dictionary.ContainsKey(LCase(obj1Parent.UserNamee) & "+" & LCase(Services) & "+" & LCase(stype)) Then
 
-                            dts = DirectCast(Service_Down_Dictionary(LCase(GParUser) & "+" & LCase(Services) & "+" & LCase(stype)), DictService_Down)
+                            dts = DirectCast(Service_Down_Dictionary(LCase(obj1Parent.UserNamee) & "+" & LCase(Services) & "+" & LCase(stype)), DictService_Down)
                             DownChk = dts.Activee.ToString
 
                             If DownChk = "True" Then
@@ -384,13 +385,14 @@ Partial Public Class MyHandler
             Dim requeststream As Stream = request.GetRequestStream()
             requeststream.Write(requestbytes, 0, requestbytes.Length)
             requeststream.Close()
-            Dim response As WebResponse = request.GetResponse
-            Dim responseStream As Stream = response.GetResponseStream()
-            Dim responseStreamStreamReader As StreamReader = New StreamReader(responseStream)
-            ret = responseStreamStreamReader.ReadToEnd()
-            responseStreamStreamReader.Close()
-            responseStream.Close()
-            response.Close()
+            Using response As WebResponse = request.GetResponse
+                Dim responseStream As Stream = response.GetResponseStream()
+                Dim responseStreamStreamReader As StreamReader = New StreamReader(responseStream)
+                ret = responseStreamStreamReader.ReadToEnd()
+                responseStreamStreamReader.Close()
+                responseStream.Close()
+                response.Close()
+            End Using
 
         Catch ex As Exception
             ErrorLogTab = ErrorLogTab.Insert(0, "Error in Sending SenSms " & ex.Message.ToString)
