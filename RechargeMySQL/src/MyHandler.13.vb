@@ -25,10 +25,13 @@ Partial Public Class MyHandler
             UrlName = url
             Try
                 Dim req As System.Net.WebRequest = System.Net.WebRequest.Create(UrlName)
-                Dim response As System.Net.WebResponse = req.GetResponse()
-                Dim stream As System.IO.Stream = response.GetResponseStream()
-                Dim street As New System.IO.StreamReader(stream)
-                str = street.ReadToEnd()
+                Using response As System.Net.WebResponse = req.GetResponse()
+                    Using stream As System.IO.Stream = response.GetResponseStream()
+                        Using street As New System.IO.StreamReader(stream)
+                            str = street.ReadToEnd()
+                        End Using
+                    End Using
+                End Using
                 str = Trim(str)
             Catch ex As Exception
                 str = ex.Message & " " & UrlName & "..3"
@@ -235,6 +238,8 @@ Partial Public Class MyHandler
                                 ObjFunction.ParentPinNotification(mno, Nwmob, NewPin)
                                 ObjFunction.ChildPinNotification(Nwmob, NewPin)
                                 msg = "New Pin will be send by SMS."
+                            Else
+                                msg = "Invalid MobileNo."
                             End If
                         Else
                             msg = "User Is not Parent Of Yours."
@@ -248,6 +253,7 @@ Partial Public Class MyHandler
             End If
         Catch ex As Exception
             ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Gprs_ChangPin " & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
+            msg = "Pin reset could not be completed. Your pin may have changed; please contact support."
         End Try
         Return msg
     End Function
