@@ -39,6 +39,9 @@ Partial Public Class MyHandler
                     Debitdetailview = "select  * from Debitdetail where username=@username order by autono desc limit 10"
                 ElseIf LCase(GetSource) = "sms" Or LCase(GetSource) = "gtalk" Or LCase(GetSource) = "yahoo" Or LCase(GetSource) = "fb" Then
                     Debitdetailview = "select * from Debitdetail where username=@username order by autono desc limit 3"
+                Else
+                    sta = "Invalid Source."
+                    Return sta
                 End If
 
                 Using vcon As New MySqlConnection(ConStr)
@@ -49,13 +52,13 @@ Partial Public Class MyHandler
                         Using dr As MySqlDataReader = vcmd.ExecuteReader
                             While dr.Read
                                 If mode = "old" Then
-                                    Amount = CStr(dr("Amount"))
-                                    CurrentBalance = CStr(dr("CurrentBalance"))
-                                    DebitType = CStr(dr("DebitType"))
-                                    CreditToUser = CStr(dr("CreditToUser"))
-                                    PaymentType = CStr(dr("PaymentType"))
-                                    CreatedDate = CStr(dr("CreatedDate"))
-                                    Remark = CStr(dr("Remark"))
+                                    Amount = Convert.ToString(dr("Amount"))
+                                    CurrentBalance = Convert.ToString(dr("CurrentBalance"))
+                                    DebitType = Convert.ToString(dr("DebitType"))
+                                    CreditToUser = Convert.ToString(dr("CreditToUser"))
+                                    PaymentType = Convert.ToString(dr("PaymentType"))
+                                    CreatedDate = Convert.ToString(dr("CreatedDate"))
+                                    Remark = Convert.ToString(dr("Remark"))
                                     sta = sta & Amount & "," & CurrentBalance & "," & DebitType & "," & CreditToUser & "," & PaymentType & "," & CreatedDate & "," & Remark & "</br>"
                                 Else
                                     da.Add(New With {.TfrAmnt = dr("Amount"), .CurBal = dr("CurrentBalance"), .DrType = dr("DebitType"), .CreditFrm = dr("CreditToUser"), .PaymentType = dr("PaymentType"), .CrDate = dr("CreatedDate"), .Remark = dr("Remark")})
@@ -136,6 +139,9 @@ Partial Public Class MyHandler
                         TypeNameparent = "Dealer"
                     ElseIf TypeName = "Dealer" Then
                         TypeNameparent = "User"
+                    Else
+                        Os = "You cannot create User."
+                        Return Os
                     End If
 
                     If TypeName = "Dealer" Then
