@@ -231,7 +231,11 @@ Partial Public Class MyHandler
 
                     ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Error Tfr Json :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
-                    Status = "Try After SomeTime."
+                    If ischeck = True Then
+                        Status = " Your Rs " & AmntTfr & " Payment Transfer Is Succesfull."
+                    Else
+                        Status = "Try After SomeTime."
+                    End If
                 End Try
                 Return Status
             Else
@@ -240,6 +244,7 @@ Partial Public Class MyHandler
             End If
         Catch ex As Exception
             ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Tfr " & ex.Message.ToString & ex.StackTrace.ToString & vbCrLf)
+            Status = "Try After SomeTime."
         End Try
         Return Status
     End Function
