@@ -49,7 +49,7 @@ Partial Public Class MyHandler
                 MnmAln = FetchLimit.Vall
 
                 ' Convert.ToInt32 throws on a non-integer amount such as "10.5". That goes to the
-                ' outer catch, which returns Ret without setting a message.
+                ' outer catch, which returns a general error message.
                 If Convert.ToInt32(AmntRvt) < Convert.ToInt32(MnmAln) Then
                     Ret = " Sorry you cannot Revert your amount Less then " & MnmAln & "."
                     Return Ret
@@ -228,8 +228,12 @@ Partial Public Class MyHandler
                                                                         Cmd003.Parameters.AddWithValue("@IpAddress", UrlIpAddress)
                                                                         Cmd003.Parameters.AddWithValue("@CreatedDate", Convert.ToDateTime(Now).ToString("yyyy-MM-dd HH:mm:ss"))
                                                                         Cmd003.Parameters.AddWithValue("@AuthKey", Auth_Key)
-                                                                        Con001.Open()
-                                                                        Cmd003.ExecuteNonQuery()
+                                                                        Try
+                                                                            Con001.Open()
+                                                                            Cmd003.ExecuteNonQuery()
+                                                                        Catch exLedger As Exception
+                                                                            ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & "Error Ret Ledger :" & exLedger.Message & exLedger.StackTrace.ToString & vbNewLine)
+                                                                        End Try
                                                                     End Using
                                                                 End Using
 
@@ -312,9 +316,9 @@ Partial Public Class MyHandler
                 Return Ret
             End If
         Catch ex As Exception
-            ' This catch keeps Ret unchanged, so the caller gets whatever message was set before
-            ' the failure.
+            ' This catch logs the failure and returns a general error message.
             ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Ret " & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
+            Ret = "Try After SomeTime."
             Return Ret
         End Try
     End Function
