@@ -148,7 +148,7 @@ Partial Public Class MyHandler
                 Command = Msg.Replace(Msg, "last" & "+" & flagCommand)
             End If
         ElseIf LCase(action) = "34" Then
-            Command = Msg.Replace(action, "tfr")
+            Command = "tfr" & Msg.Substring(action.Length)
             MsgArr = Command.Split("+")
             If MsgArr.Length > 3 Then
 
@@ -157,7 +157,7 @@ Partial Public Class MyHandler
                 Command = Command & "+" & flagCommand
             End If
         ElseIf LCase(action) = "35" Then
-            Command = Msg.Replace(action, "ret")
+            Command = "ret" & Msg.Substring(action.Length)
             MsgArr = Command.Split("+")
             If MsgArr.Length > 3 Then
 
@@ -166,7 +166,7 @@ Partial Public Class MyHandler
                 Command = Command & "+" & flagCommand
             End If
         ElseIf LCase(action) = "36" Then
-            Command = Msg.Replace(action, "reg")
+            Command = "reg" & Msg.Substring(action.Length)
             MsgArr = Command.Split("+")
             If MsgArr.Length > 3 Then
 
@@ -237,17 +237,17 @@ Partial Public Class MyHandler
             MsgArr2 = Msg.Split("+")
             MsgArr2(0) = MsgArr2(0).Replace(MsgArr2(0), "tfr")
             ' Fields beyond the third are discarded, so "9+98765+100+1111" becomes
-            ' "tfr+98765+100+PIN". With fewer than three fields, indexing throws
-            ' IndexOutOfRangeException. The reversal and registration codes behave the same way.
-            Command = MsgArr2(0) & "+" & MsgArr2(1) & "+" & MsgArr2(2) & "+" & flagCommand
+            ' "tfr+98765+100+PIN". With fewer than three fields, no command is built. The
+            ' reversal and registration codes behave the same way.
+            If MsgArr2.Length > 2 Then Command = MsgArr2(0) & "+" & MsgArr2(1) & "+" & MsgArr2(2) & "+" & flagCommand
         ElseIf LCase(action) = "0" Then
             MsgArr3 = Msg.Split("+")
             MsgArr3(0) = MsgArr3(0).Replace(MsgArr3(0), "ret")
-            Command = MsgArr3(0) & "+" & MsgArr3(1) & "+" & MsgArr3(2) & "+" & flagCommand
+            If MsgArr3.Length > 2 Then Command = MsgArr3(0) & "+" & MsgArr3(1) & "+" & MsgArr3(2) & "+" & flagCommand
         ElseIf LCase(action) = "5" Then
             MsgArr4 = Msg.Split("+")
             MsgArr4(0) = MsgArr4(0).Replace(MsgArr4(0), "reg")
-            Command = MsgArr4(0) & "+" & MsgArr4(1) & "+" & MsgArr4(2) & "+" & flagCommand
+            If MsgArr4.Length > 2 Then Command = MsgArr4(0) & "+" & MsgArr4(1) & "+" & MsgArr4(2) & "+" & flagCommand
         ElseIf LCase(action) = "6" Then
             MsgArr5 = Msg.Split("+")
             MsgArr5(0) = MsgArr5(0).Replace(MsgArr5(0), "status")
@@ -287,7 +287,7 @@ Partial Public Class MyHandler
                 Command = Msg.Replace(Msg, "bal" & "+" & flagCommand)
             End If
         ElseIf LCase(action) = "101" Then
-            Command = Msg.Replace(action, "tfr")
+            Command = "tfr" & Msg.Substring(action.Length)
             MsgArr = Command.Split("+")
             If MsgArr.Length > 3 Then
 
@@ -296,7 +296,7 @@ Partial Public Class MyHandler
                 Command = Command & "+" & flagCommand
             End If
         ElseIf LCase(action) = "102" Then
-            Command = Msg.Replace(action, "ret")
+            Command = "ret" & Msg.Substring(action.Length)
             MsgArr = Command.Split("+")
             If MsgArr.Length > 3 Then
 
@@ -305,7 +305,7 @@ Partial Public Class MyHandler
                 Command = Command & "+" & flagCommand
             End If
         ElseIf LCase(action) = "103" Then
-            Command = Msg.Replace(action, "reg")
+            Command = "reg" & Msg.Substring(action.Length)
             MsgArr = Command.Split("+")
             If MsgArr.Length > 3 Then
 
@@ -328,7 +328,7 @@ Partial Public Class MyHandler
                 Command = Command & "+" & MsgArr(1) & "+" & flagCommand
             Else
                 ' No PIN is appended here, so "105+TX1" becomes "status+TX1".
-                Command = Msg.Replace(action, "status")
+                Command = "status" & Msg.Substring(action.Length)
             End If
         End If
         Return Command
@@ -432,7 +432,7 @@ Partial Public Class MyHandler
     ''' </summary>
     Function TorviLiaSmsFormat(ByVal Msg As String, ByVal mob As String)
         Msg = Msg.Replace(" ", "+").Trim()
-        Dim MsgArr() As String = Nothing
+        Dim MsgArr() As String = Msg.Split("+")
         Dim flagCommand As String = ""
         Dim CommandString As String = ""
         Dim MsgA() As String = Nothing
@@ -443,16 +443,14 @@ Partial Public Class MyHandler
             CommandString = ""
             Return CommandString
         End If
-        ' MsgArr stays Nothing when there is no separator. Any message without "bal" then throws
-        ' NullReferenceException at the first keyword comparison.
+        ' When there is no separator, MsgArr holds the whole message as its only field.
         If Msg.Contains("+") Then
             MsgArr = Msg.Split("+")
         End If
 
-        ' LCase is applied to the Boolean result, not to the message, so this match is
-        ' case-sensitive: "BAL" does not match. Any message containing "bal" is treated as a
-        ' balance request.
-        If LCase(Msg.Contains("bal")) Then
+        ' LCase is applied to the message, so this match ignores case: "BAL" also matches. Any
+        ' message containing "bal" is treated as a balance request.
+        If LCase(Msg).Contains("bal") Then
             MsgA = Msg.Split("+")
             If MsgA.Length > 1 Then
                 CommandString = Msg.Replace(MsgArr(0), "bal")
@@ -531,13 +529,13 @@ Partial Public Class MyHandler
 #End Region
 #Region "Epay"
     ''' <summary>
-    ''' Maps the Epay layout, where spaces separate the fields. A message with no separator and
-    ''' without "bal" or "cr" throws NullReferenceException when MsgArr is indexed.
+    ''' Maps the Epay layout, where spaces separate the fields. A message with no separator is
+    ''' read as a single field.
     ''' </summary>
     Function EpaySmsFormat(ByVal Msg As String, ByVal mob As String)
         Msg = Msg.Replace(" ", "+").Trim()
         Dim MsgArr() As String
-        MsgArr = Nothing
+        MsgArr = Msg.Split("+")
         Dim flagCommand As String = ""
         Dim CommandString As String = ""
         flagCommand = ""
