@@ -67,8 +67,8 @@ Partial Class MyHandler
 
         ElseIf LCase(strFind) = "chkbal" Then
 
-            ' This needs a "+" in Msg. If strFind came from the "." path, IndexOf returns -1 and
-            ' Substring throws.
+            ' Dots become "+" first, so "chkbal.9876" parses like "chkbal+9876".
+            Msg = Msg.Replace(".", "+")
             peice = Msg.Substring(0, Msg.IndexOf("+"))
             NewMsg = Msg.Replace(peice, "chkbal")
             spitremarks5 = NewMsg.Split("+")
@@ -218,6 +218,7 @@ Partial Class MyHandler
 
         ElseIf LCase(strFind) = "chkbal" Then
 
+            Msg = Msg.Replace(".", "+")
             peice = Msg.Substring(0, Msg.IndexOf("+"))
             NewMsg = Msg.Replace(peice, "chkbal")
             spitremarks5 = NewMsg.Split("+")
@@ -352,8 +353,8 @@ Partial Class MyHandler
         End If
         ' Msg is lower-cased once here, so every later comparison and the output are lower case.
         Msg = LCase(Msg)
-        ' Messages shorter than two characters throw here, before any branch runs.
-        oldNo = Msg.Substring(0, 2)
+        ' Messages shorter than two characters keep their whole text here.
+        oldNo = Msg.Substring(0, Math.Min(2, Msg.Length))
 
         If LCase(Msg) = "cb" Then
             OpType = Msg.Replace(Msg, "bal+" & pin)
@@ -455,7 +456,7 @@ Partial Class MyHandler
                 OpType = OpType & "+" & pin
             End If
         ElseIf LCase(oldNo) = "sb" Then
-            Msg = Msg.Replace(LCase(oldNo), "chkbal+")
+            Msg = "chkbal+" & Msg.Substring(oldNo.Length).Trim()
             OpType = Msg & "+" & pin
         ElseIf LCase(oldNo) = "spt" Then
             ' The second and third words swap places, so "spt 100 9876" gives "tfr+9876+100+1234".
@@ -500,6 +501,8 @@ Partial Class MyHandler
 
         If LCase(Msg) = "cb" Then
             OpType = Msg.Replace(Msg, "bal+" & pin)
+        ElseIf Msg.Length < 2 Then
+            OpType = ""
         ElseIf LCase(Msg.Substring(0, 2)) = "cr" Then
             If (Msg.Length > 2) Then
                 OpType = Msg.Replace("cr", "status+")
