@@ -40,9 +40,9 @@ Partial Public Class MyHandler
         Dim i As Object
         If LCase(Msg) = "cb" Then
             fmsg = Msg.Replace(Msg, "bal" & "+" & pin)
-        ElseIf LCase(Msg.Contains("bal")) Then   'bal service
+        ElseIf LCase(sercode) <> "sc" AndAlso Msg.Contains("bal") Then   'bal service
             fmsg = Msg & "+" & pin
-        ElseIf LCase(Msg).Contains("cr") Then
+        ElseIf LCase(sercode) <> "sc" AndAlso LCase(Msg).Contains("cr") Then
             ' "cr123" becomes "status+123+<pin>", and a bare "cr" becomes "last3+<pin>".
             If Msg.Length > 2 Then
                 fmsg = Msg.Replace("cr", "status" & "+")
@@ -53,7 +53,7 @@ Partial Public Class MyHandler
             End If
 
         ElseIf LCase(sercode) = "sb" Then
-            Msg = Msg.Replace(LCase(sercode), "chkbal+")
+            Msg = "chkbal+" & Msg.Substring(sercode.Length).Trim()
             fmsg = Msg & "+" & pin
         ElseIf LCase(sercode) = "st" Then
             i = Msg.LastIndexOf("a")
