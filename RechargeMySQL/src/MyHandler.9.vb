@@ -77,7 +77,7 @@ Partial Public Class MyHandler
             SerName = "vodafone"
         ElseIf LCase(Ser) = "td" Or LCase(Ser) = "std" Then
             SerName = "docomo"
-        ElseIf LCase(Ser) = "bt" Or LCase(Ser) = "sbs" Then
+        ElseIf LCase(Ser) = "sbs" Then
             SerName = "bsnl"
         ElseIf LCase(Ser) = "rl" Then
             SerName = "reliance"
@@ -189,7 +189,7 @@ Partial Public Class MyHandler
                         con.Open()
                         Using dr1 As MySqlDataReader = cmd.ExecuteReader()
                             While dr1.Read()
-                                msg += "<option value= " & dr1("MobileNo") & ">" & dr1("MobileNo") & "(" & dr1("UName") & ") </option>"
+                                msg += "<option value= " & dr1("MobileNo") & ">" & dr1("MobileNo") & "(" & HttpUtility.HtmlEncode(dr1("UName").ToString) & ") </option>"
                             End While
                         End Using
                     End Using
@@ -270,7 +270,7 @@ Partial Public Class MyHandler
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, " dr1 Closed in GetSrchRecharge" & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, " dr1 Closed in GetSrchRecharge. " & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
         End Try
 
         Return jarray
