@@ -102,6 +102,8 @@ Partial Public Class MyHandler
 
         Dim checkingformat() As String = SmsFormat.Split(New [Char]() {"+"c, " "c})
         checkingformat(0) = checkingformat(0).ToLower
+        Dim RestFormat As String = SmsFormat.Substring(checkingformat(0).Length)
+        SmsFormat = checkingformat(0)
         If checkingformat(0) = "a" Then
             FirstchkValue = SmsFormat.Replace("a", "rr+AIRTEL")
         ElseIf checkingformat(0) = "ac" Then
@@ -150,6 +152,7 @@ Partial Public Class MyHandler
         Else
             FirstchkValue = "Invalid"
         End If
+        If FirstchkValue <> "Invalid" Then FirstchkValue &= RestFormat
         Return FirstchkValue
 
     End Function
@@ -166,6 +169,8 @@ Partial Public Class MyHandler
 
         Dim checkingformat() As String = SmsFormat.Split(New [Char]() {"."c, " "c})
         checkingformat(0) = checkingformat(0).ToLower
+        Dim RestFormat As String = SmsFormat.Substring(checkingformat(0).Length)
+        SmsFormat = checkingformat(0)
         If checkingformat(0) = "1" Then
             FirstchkValue = SmsFormat.Replace("1", "AIRTEL")
         ElseIf checkingformat(0) = "11" Then
@@ -227,6 +232,7 @@ Partial Public Class MyHandler
         Else
             FirstchkValue = "Invalid"
         End If
+        If FirstchkValue <> "Invalid" Then FirstchkValue &= RestFormat
         Return FirstchkValue
 
     End Function
@@ -288,7 +294,7 @@ Partial Public Class MyHandler
             Else
                 Arrformat = Arrformat + "+" + pinn
             End If
-        ElseIf LCase(Msg).Contains("-") And LCase(Msg).StartsWith("add") Then
+        ElseIf LCase(Msg).Contains("-") And LCase(Msg).StartsWith("add") And Msg.Contains("+") Then
             ' A dashed "add" message is routed to "ret", not "tfr", because this test runs before
             ' the plain "add" keyword check. Dashes are stripped after the parts are counted, so
             ' "add+98765-43210+500" gives "ret+9876543210+500+1234".
@@ -382,8 +388,8 @@ Partial Public Class MyHandler
 
 
             End If
-        ElseIf LCase(Msg).StartsWith("tfr") Then
-            ' tfr is matched by prefix, so any message starting with "tfr" lands here. reg and ret
+        ElseIf LCase(Msg).StartsWith("tfr") And Msg.Contains("+") Then
+            ' tfr is matched by prefix, so any message starting with "tfr" and holding a '+' lands here. reg and ret
             ' need an exact first token before the '+'.
             longampelmsg = Msg.Substring(0, Msg.IndexOf("+"))
             Arrformat = Msg.Replace(longampelmsg, "tfr")
@@ -466,7 +472,7 @@ Partial Public Class MyHandler
             Else
                 Arrformat = Arrformat + "+" + pinn
             End If
-        ElseIf LCase(Msg).Contains("-") And LCase(Msg).StartsWith("add") Then
+        ElseIf LCase(Msg).Contains("-") And LCase(Msg).StartsWith("add") And Msg.Contains("+") Then
             longampelmsg = Msg.Substring(0, Msg.IndexOf("+"))
             Arrformat = Msg.Replace(longampelmsg, "ret")
 
