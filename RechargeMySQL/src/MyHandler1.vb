@@ -5,7 +5,7 @@ Imports System.Security.Cryptography
 Public Class MyHandler1
     Inherits RedCorona.Net.SubstitutingFileReader
     Function CheckSource(ByVal Mobile As String, ByVal source As String)
-        Dim str As String = ""
+        Dim str As String = "False"
         Dim source1 As Integer = 0
         Dim obj As New DictUserDetail
         If UserDetailDictionary.ContainsKey(Mobile) Then
@@ -72,7 +72,7 @@ Public Class MyHandler1
                         Con.Open()
                         Using dr As MySql.Data.MySqlClient.MySqlDataReader = cmd.ExecuteReader
                             While dr.Read
-                                Option_Lst += "<option value= " & dr("MobileNo") & ">" & dr("MobileNo") & "(" & dr("UName") & ") </option>"
+                                Option_Lst += "<option value= " & dr("MobileNo") & ">" & dr("MobileNo") & "(" & HttpUtility.HtmlEncode(dr("UName").ToString) & ") </option>"
                             End While
                         End Using
                     End Using
@@ -81,6 +81,7 @@ Public Class MyHandler1
         Catch ex As Exception
 
 
+            If str <> "" Then Throw
         End Try
         Return Option_Lst
     End Function
@@ -123,6 +124,7 @@ Public Class MyHandler1
         Catch ex As Exception
 
 
+            If str <> "" Then Throw
         End Try
         Return BankList
 
@@ -180,6 +182,7 @@ Public Class MyHandler1
                 End Using
             End Using
         Catch ex As Exception
+            Throw
         End Try
         Return ItemList
     End Function
@@ -337,6 +340,8 @@ Public Class MyHandler1
                     End If
                 End If
             End If
+        Else
+            Message = "UnAuthorized Access."
         End If
         Return Message
     End Function
