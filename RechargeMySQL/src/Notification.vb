@@ -159,6 +159,7 @@ Public Class Notification
                                         ' exact text "Api" or "Gtalk" selects a branch. Str and
                                         ' Sourcee, by contrast, are lower-cased before comparison.
                                         If PrsnlSourcee = "Api" Then
+                                            RspofApi = ""
                                             ' Status matching ignores case, so "SUCCESS" and
                                             ' "success" both take this branch.
                                             If LCase(Str) = LCase("Success") Then
@@ -202,11 +203,12 @@ Public Class Notification
                                                     ' HTTP statuses. In that case the body is not read
                                                     ' here, and the catch stores the exception message
                                                     ' instead.
-                                                    Dim res As WebResponse = req.GetResponse()
-                                                    Dim receiveStream As Stream = res.GetResponseStream()
-                                                    Dim sr As New StreamReader(receiveStream)
-                                                    RspofApi = sr.ReadToEnd
-                                                    res.Close()
+                                                    Using res As WebResponse = req.GetResponse()
+                                                        Dim receiveStream As Stream = res.GetResponseStream()
+                                                        Using sr As New StreamReader(receiveStream)
+                                                            RspofApi = sr.ReadToEnd
+                                                        End Using
+                                                    End Using
                                                     RspofApi = Trim(RspofApi)
                                                     Dim edate As Date = System.DateTime.Now
                                                     Dim totaltime As TimeSpan = edate - ReqTime
@@ -248,11 +250,12 @@ Public Class Notification
                                                         NotifyLog = NotifyLog.Insert(0, ReqTime & " Request for Personal Notification Failed : " & WebReq & vbNewLine)
                                                         Dim req As WebRequest = WebRequest.Create(WebReq)
                                                         req.Timeout = Thrd1
-                                                        Dim res As WebResponse = req.GetResponse()
-                                                        Dim receiveStream As Stream = res.GetResponseStream()
-                                                        Dim sr As New StreamReader(receiveStream)
-                                                        RspofApi = sr.ReadToEnd
-                                                        res.Close()
+                                                        Using res As WebResponse = req.GetResponse()
+                                                            Dim receiveStream As Stream = res.GetResponseStream()
+                                                            Using sr As New StreamReader(receiveStream)
+                                                                RspofApi = sr.ReadToEnd
+                                                            End Using
+                                                        End Using
                                                         RspofApi = Trim(RspofApi)
                                                         Dim edate As Date = System.DateTime.Now
                                                         Dim totaltime As TimeSpan = edate - ReqTime
@@ -540,6 +543,11 @@ Public Class Notification
                                                     ' (Acquiresource). Failure callbacks use API1
                                                     ' (ApiVall). Replace leaves the setting's own text
                                                     ' untouched for the next row.
+                                                    prsnlmobileno = ""
+                                                    If NotifyUserDetailDictionary.ContainsKey(NotifyUser) = True Then
+                                                        MbnoEmailAddsrs = NotifyUserDetailDictionary.Item(NotifyUser)
+                                                        prsnlmobileno = MbnoEmailAddsrs.Mobilenoo
+                                                    End If
                                                     WebReq = Acquiresource
                                                     WebReq = WebReq.Replace("<mytxid>", myTxId) 'client trid
                                                     WebReq = WebReq.Replace("<optxid>", opNote) 'tx id
@@ -563,11 +571,12 @@ Public Class Notification
                                                         NotifyLog = NotifyLog.Insert(0, ReqTime & " Request for Success API : " & WebReq & vbNewLine)
                                                         Dim req As WebRequest = WebRequest.Create(WebReq)
                                                         req.Timeout = Thrd1
-                                                        Dim res As WebResponse = req.GetResponse()
-                                                        Dim receiveStream As Stream = res.GetResponseStream()
-                                                        Dim sr As New StreamReader(receiveStream)
-                                                        RspofApi = sr.ReadToEnd
-                                                        res.Close()
+                                                        Using res As WebResponse = req.GetResponse()
+                                                            Dim receiveStream As Stream = res.GetResponseStream()
+                                                            Using sr As New StreamReader(receiveStream)
+                                                                RspofApi = sr.ReadToEnd
+                                                            End Using
+                                                        End Using
                                                         RspofApi = Trim(RspofApi)
                                                         Dim edate As Date = System.DateTime.Now
                                                         Dim totaltime As TimeSpan = edate - ReqTime
@@ -614,8 +623,8 @@ Public Class Notification
                                                     End Try
 
                                                 ' Per-source delivery. Rows whose user has no
-                                                ' contact entry skip sending and the Notify update
-                                                ' alike.
+                                                ' contact entry skip sending and are marked read
+                                                ' with a fixed response.
                                                 Case Else
                                                     PrsnlNtfctnUsrCont1 = NotifyUserDetailDictionary.Count
                                                     If NotifyUserDetailDictionary.ContainsKey(NotifyUser) = True Then
@@ -909,6 +918,15 @@ Public Class Notification
                                                             End If
                                                             NotifyLog = NotifyLog.Insert(0, "Exception SMS not updated Success: " & ex.Message & vbNewLine)
                                                         End Try
+                                                    Else
+                                                        Using CoNnEcT As New MySqlConnection(ConStr)
+                                                            Using cOmmAnD As New MySqlCommand("Update Notify set ReadMsg = True, Response = @Response where AutoNo = @AutoNo", CoNnEcT)
+                                                                cOmmAnD.Parameters.AddWithValue("@Response", "Could not send because contact details are not found.")
+                                                                cOmmAnD.Parameters.AddWithValue("@AutoNo", AutoNo)
+                                                                CoNnEcT.Open()
+                                                                cOmmAnD.ExecuteNonQuery()
+                                                            End Using
+                                                        End Using
                                                     End If
                                             End Select
 
@@ -931,6 +949,11 @@ Public Class Notification
                                                         End Using
                                                         ' Failure callbacks use setting API1 (ApiVall),
                                                         ' while success callbacks use API2.
+                                                        prsnlmobileno = ""
+                                                        If NotifyUserDetailDictionary.ContainsKey(NotifyUser) = True Then
+                                                            MbnoEmailAddsrs = NotifyUserDetailDictionary.Item(NotifyUser)
+                                                            prsnlmobileno = MbnoEmailAddsrs.Mobilenoo
+                                                        End If
                                                         WebReq = ApiVall
                                                         WebReq = WebReq.Replace("<mytxid>", myTxId) 'client trid
                                                         WebReq = WebReq.Replace("<optxid>", opNote) 'tx id
@@ -948,11 +971,12 @@ Public Class Notification
                                                             NotifyLog = NotifyLog.Insert(0, ReqTime & " Request For Failed API : " & WebReq & vbNewLine)
                                                             Dim req As WebRequest = WebRequest.Create(WebReq)
                                                             req.Timeout = Thrd1
-                                                            Dim res As WebResponse = req.GetResponse()
-                                                            Dim receiveStream As Stream = res.GetResponseStream()
-                                                            Dim sr As New StreamReader(receiveStream)
-                                                            RspofApi = sr.ReadToEnd
-                                                            res.Close()
+                                                            Using res As WebResponse = req.GetResponse()
+                                                                Dim receiveStream As Stream = res.GetResponseStream()
+                                                                Using sr As New StreamReader(receiveStream)
+                                                                    RspofApi = sr.ReadToEnd
+                                                                End Using
+                                                            End Using
                                                             RspofApi = Trim(RspofApi)
                                                             Dim edate As Date = System.DateTime.Now
                                                             Dim totaltime As TimeSpan = edate - ReqTime
@@ -1230,6 +1254,15 @@ Public Class Notification
                                                                 End If
                                                                 NotifyLog = NotifyLog.Insert(0, "Exception SMS not updated Failed: " & ex.Message & vbNewLine)
                                                             End Try
+                                                        Else
+                                                            Using CoNnEcT As New MySqlConnection(ConStr)
+                                                                Using cOmmAnD As New MySqlCommand("Update Notify set ReadMsg = True, Response = @Response where AutoNo = @AutoNo", CoNnEcT)
+                                                                    cOmmAnD.Parameters.AddWithValue("@Response", "Could not send because contact details are not found.")
+                                                                    cOmmAnD.Parameters.AddWithValue("@AutoNo", AutoNo)
+                                                                    CoNnEcT.Open()
+                                                                    cOmmAnD.ExecuteNonQuery()
+                                                                End Using
+                                                            End Using
                                                         End If
                                                 End Select
                                             End If

@@ -50,6 +50,9 @@ Public Class NotificationTests
             Recharge(902, "Failed", "sms", "smsretailer")
             Assert.Equal("gateway ok", Notified(902))
             Assert.StartsWith("/send?to=9166666666&text=airtel 9877777777 Rs 20 FAILED", gateway.Requests.Single(Function(r) r.Contains("to=9166666666&")))
+            ' A user with no contact entry: the row is marked read, so it does not hold up the rows after it.
+            Recharge(9021, "Success", "sms", "nocontactuser")
+            Assert.Equal("Could not send because contact details are not found.", Notified(9021))
         End Using
     End Sub
 
