@@ -187,7 +187,7 @@ Public Class PreUssdSetting
             cmd = New MySqlCommand("delete from PreUssdSetting where ussdapplication=@app and apptype=@apptype ", cn)
             cmd.Parameters.AddWithValue("@app", cmbsimapp.Text)
             cmd.Parameters.AddWithValue("@apptype", cmbapptype.Text)
-            cmd.ExecuteReader()
+            cmd.ExecuteNonQuery()
             MsgBox("Record Deleted", , "Delete Record")
             ' Cache key is lower-cased application, "+", lower-cased type; for example "SIM1" and
             ' "PP" give "sim1+pp".
@@ -196,6 +196,7 @@ Public Class PreUssdSetting
             Call ShowGrid()
             cn.Close()
         Catch ex As Exception
+            If cn IsNot Nothing Then cn.Close()
             MsgBox(ex.Message, , "Error in Delete")
         End Try
     End Sub
