@@ -11,6 +11,7 @@ Public Class ProcessQueueOutFb
     End Sub
     Sub ProcessQueueOut()
         While FbConnect(i)
+            Dim Head As String = Nothing
             Try
                 ' The thread-manage flag is set only once sign-in reports "LoggIn"; it is never
                 ' cleared here.
@@ -23,6 +24,7 @@ Public Class ProcessQueueOutFb
                         Dim NumMsisdn As String
                         InvokReqQue = ""
                         InvokReqQue = ArrayListRequestQueueOutFb(i)(0)
+                        Head = InvokReqQue
                         Dim Req() As String = InvokReqQue.Split("|")
                         ' Field 2 is the sender and field 0 is the text. "12345@host" gives
                         ' "12345". With no "@" Substring throws, and the outer handler drops the
@@ -47,6 +49,8 @@ Public Class ProcessQueueOutFb
                                 sqlcmd1.Parameters.AddWithValue("@Date", Convert.ToDateTime(Now).ToString("yyyy-MM-dd HH:mm:ss"))
                                 sqlcmd1.Parameters.AddWithValue("@Channel", "Channel" & i)
                                 sqlcmd1.ExecuteNonQuery()
+                            Else
+                                Exit While
                             End If
                         Catch ex As Exception
                             txtlog(i) = txtlog(i).Insert(0, "Error in Receiving Fb Message: " & ex.Message & ex.StackTrace & Now & vbCrLf)
@@ -54,6 +58,7 @@ Public Class ProcessQueueOutFb
                         ' This runs after both success and failure, so a failed insert is not
                         ' retried.
                         ArrayListRequestQueueOutFb(i).Remove(InvokReqQue)
+                        Head = Nothing
                         Thread.Sleep(1000)
                     End While
                 Else
@@ -61,8 +66,10 @@ Public Class ProcessQueueOutFb
                 End If
                 Thread.Sleep(1000)
             Catch ex As Exception
-                ' Any error outside the insert block discards the head of the queue.
-                ArrayListRequestQueueOutFb(i).RemoveAt(0)
+                ' An error while reading a queued message outside the insert block discards that message.
+                If Head IsNot Nothing Then
+                    ArrayListRequestQueueOutFb(i).Remove(Head)
+                End If
                 txtlog(i) = txtlog(i).Insert(0, " Error in FbOut: " & ex.Message.ToString & ex.StackTrace.ToString & vbCrLf)
             End Try
         End While
