@@ -15,6 +15,7 @@ Public Class ProcessQueueOutYahoo
     ''' </summary>
     Sub ProcessQueueOut()
         While YahooConnect(i)
+            Dim HeadEntry As String = Nothing
             Try
                 If YahooSignIn(i) = "LoggIn" Then
                     YahooOutQueueThreadManage(i) = "True"
@@ -27,6 +28,7 @@ Public Class ProcessQueueOutYahoo
                         Dim NumMsisdn As String
                         InvokReqQue = ""
                         InvokReqQue = ArrayListRequestQueueOut(i)(0)
+                        HeadEntry = InvokReqQue
                         Dim Req() As String = InvokReqQue.Split("|")
                         NumMsisdn = Req(0)
                         YahooID = Req(2)
@@ -114,7 +116,7 @@ Public Class ProcessQueueOutYahoo
             Catch ex As Exception
                 ' Errors outside the per-message try, such as an entry with fewer than three
                 ' fields, drop the head entry so the loop can move on.
-                ArrayListRequestQueueOut(i).RemoveAt(0)
+                If HeadEntry IsNot Nothing Then ArrayListRequestQueueOut(i).Remove(HeadEntry)
                 txtlog(i) = txtlog(i).Insert(0, " Error in YahooOut: " & ex.Message.ToString & ex.StackTrace.ToString & vbCrLf)
             End Try
         End While
