@@ -24,9 +24,9 @@ Public Class WebSocChnnl
     End Sub
 
     Private Sub webSocMessageReceived(sender As Object, msg As MessageReceivedEventArgs)
-        While thread_flag(i)
+        If thread_flag(i) Then
             ErrorLogTab = ErrorLogTab.Insert(0, " WebSocket Msg-->" & msg.Message & "--->" & DateTime.Now & vbNewLine)
-        End While
+        End If
 
     End Sub
 
@@ -40,7 +40,6 @@ Public Class WebSocChnnl
             ErrorLogTab = ErrorLogTab.Insert(0, " WebSocket Connecting-->" & DateTime.Now & vbNewLine)
         ElseIf (ObjWebSoc(i).State = WebSocket4Net.WebSocketState.Open) Then
             ErrorLogTab = ErrorLogTab.Insert(0, " WebSocket Open-->" & DateTime.Now & vbNewLine)
-            ObjWebSoc(i).Send("1,2,3,4")
         ElseIf (ObjWebSoc(i).State = WebSocket4Net.WebSocketState.Closing) Then
             ErrorLogTab = ErrorLogTab.Insert(0, " WebSocket Closing-->" & DateTime.Now & vbNewLine)
         ElseIf (ObjWebSoc(i).State = WebSocket4Net.WebSocketState.Closed) Then
