@@ -57,14 +57,16 @@ Public Class YahooReadOut
                         a = output.Split(" ")
                         messtr = output
                         messtr = messtr.Substring(9)
-                        messtr = Trim(messtr.Replace(a(2), ""))
+                        Dim senderPos As Integer = messtr.IndexOf(a(2))
+                        If senderPos >= 0 Then messtr = messtr.Remove(senderPos, a(2).Length)
+                        messtr = Trim(messtr)
                         ' Queued as "sender||text".
                         ArrayListRequestQueueOut(i).Add(a(2) & "||" & messtr)
                     ElseIf output.Contains("Logout") Then
-                        ObjRunProcessOut(i) = Nothing
-                        obJRunStarInfo(i) = Nothing
                         ' Clearing this flag ends this loop and the writer loop for the same slot.
                         YahooConnect(i) = False
+                        ObjRunProcessOut(i) = Nothing
+                        obJRunStarInfo(i) = Nothing
                     ElseIf output.Contains("Login Failed") Or output.Contains("not-authorized") Or output.Contains("Invalid username") Then
                         YahooSignIn(i) = "Loggin Failed"
                         txtlog(i) = txtlog(i).Insert(0, "Error In Loggin OutGoing Yahoo : " & output & vbNewLine)
