@@ -21,6 +21,7 @@ Public Class YahooWrite
                     thr_YahooRead = Nothing
                     ObjYahooWrite = Nothing
                     thr_YahooWrite = Nothing
+                    Ping_runProcess.Dispose()
                     Ping_runProcess = Nothing
                     Ping_runStartInfo = Nothing
                     ' The shared references are cleared first, then the loop stops. Polling every
