@@ -23,6 +23,7 @@ Public Class YahooWriteOut
                     SentOut(i) = False
                     WIdOut(i) = ""
                     WMessageOut(i) = ""
+                    ObjRunProcessOut(i).Close()
                     ObjRunProcessOut(i) = Nothing
                     obJRunStarInfo(i) = Nothing
                     ' Ending this flag also stops that slot's reader loop.
