@@ -8,6 +8,7 @@ Public Class frmAddAdminBal
         Dim cmd2 As New MySqlCommand("select UName,balance from userinfo where TypeName='Admin' ", frmcon1)
         ' This reader stays open on frmcon1 until the end, so the insert runs on frmcon2.
         Dim reader2 As MySqlDataReader = cmd2.ExecuteReader
+        Try
 
         If reader2.Read Then
             username = reader2("UName")
@@ -31,6 +32,8 @@ Public Class frmAddAdminBal
             ObjFunction.CreditWithBalance(username, "Balance", "", CDec(txtbal.Text), "", 0)
             MsgBox("Balance Added")
         End If
+        Finally
         reader2.Close()
+        End Try
     End Sub
 End Class
