@@ -72,7 +72,7 @@ Public Class frmAdvCommonSetting
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         pass = ""
         pass = Application.CommonAppDataRegistry.GetValue("MasterPword")
-        If pass = txtPword.Text Then
+        If pass IsNot Nothing AndAlso pass = txtPword.Text Then
             Panellbl.Visible = False
             DataGridView1.Visible = True
             RefreshGrid()
