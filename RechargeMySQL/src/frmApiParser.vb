@@ -139,6 +139,7 @@ Public Class frmApiParser
                 End If
             End If
 
+            Try
             Using su As New MySqlConnection(ConStr)
                 Using cu As New MySqlCommand(ss, su)
                     ' Every "|" in the message is stored as "&", and the text is trimmed.
@@ -149,6 +150,10 @@ Public Class frmApiParser
                     cu.ExecuteNonQuery()
                 End Using
             End Using
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+                Exit Sub
+            End Try
             MsgBox("Record Saved", , "Save Record.")
 
             EnableText(False)
@@ -169,13 +174,19 @@ Public Class frmApiParser
             Else
                 ss = "delete from fail_message where id=" & Idd & ""
             End If
+            Try
             Using su As New MySqlConnection(ConStr)
                 Using cu As New MySqlCommand(ss, su)
                     su.Open()
                     cu.ExecuteNonQuery()
                 End Using
             End Using
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+                Exit Sub
+            End Try
             MsgBox("Record Deleted", , "Delete Record")
+            Idd = 0
 
             EnableText(False)
             EnableButton(True)
@@ -207,6 +218,7 @@ Public Class frmApiParser
         Else
             query = "select * from fail_message order by id"
         End If
+        Idd = 0
         ShowGrid()
     End Sub
 
@@ -214,6 +226,10 @@ Public Class frmApiParser
     ''' The fields are not cleared, so the row last loaded from the grid is what gets edited.
     ''' </summary>
     Private Sub cmdedit_Click(sender As Object, e As EventArgs) Handles cmdedit.Click
+        If Idd = 0 Then
+            MsgBox("Select Record To Edit")
+            Exit Sub
+        End If
         context = "edit"
         EnableText(True)
         EnableButton(False)
