@@ -98,10 +98,15 @@ Public Class frmArchive_Delete_Db
             End If
             dr.Close()
         Catch ex As Exception
-            ' Only a missing archive_data table is reported. Any other error here is dropped, and
-            ' the form keeps whatever was loaded before it.
+            If dr IsNot Nothing AndAlso dr.IsClosed = False Then
+                dr.Close()
+            End If
+            ' A missing archive_data table gets its own message. Any other error shows its text,
+            ' and the form keeps whatever was loaded before it.
             If ex.Message.ToString.Contains("archive_data' doesn't exist") = True Then
                 MsgBox("archive_data Table Doesn't Exist")
+            Else
+                MsgBox(ex.Message.ToString)
             End If
         End Try
     End Sub
@@ -328,6 +333,7 @@ Public Class frmArchive_Delete_Db
                     com = New MySqlCommand("CREATE TABLE archived_crdrdetail LIKE crdrdetail", frmcon)
                     com.ExecuteNonQuery()
                 End Try
+                Dim runNow As DateTime = ServerNow()
                 'Insert In CrDrArchive
                 Try
                     ' DATE() truncates to midnight, so the cutoff is the start of the day N days
@@ -335,7 +341,8 @@ Public Class frmArchive_Delete_Db
                     ' 00:00:00. A row from day 3 at 09:00 is kept; one from day 3 at 00:00:00 or
                     ' earlier is copied. INSERT IGNORE skips rows whose key is already in the
                     ' archive, so a second run over the same range does not fail on duplicates.
-                    com = New MySqlCommand("INSERT IGNORE INTO archived_crdrdetail(AutoNo,UserName,PaymentType,CreditType,Amount,CrName,DrName,CrOBal,CrCBal,DrObal,DrCBal,Source,IpAddress,CreatedDate,Auth_Key) SELECT AutoNo,UserName,PaymentType,CreditType,Amount,CrName,DrName,CrOBal,CrCBal,DrObal,DrCBal,Source,IpAddress,CreatedDate,Auth_Key FROM crdrdetail WHERE CreatedDate <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY))", frmcon)
+                    com = New MySqlCommand("INSERT IGNORE INTO archived_crdrdetail(AutoNo,UserName,PaymentType,CreditType,Amount,CrName,DrName,CrOBal,CrCBal,DrObal,DrCBal,Source,IpAddress,CreatedDate,Auth_Key) SELECT AutoNo,UserName,PaymentType,CreditType,Amount,CrName,DrName,CrOBal,CrCBal,DrObal,DrCBal,Source,IpAddress,CreatedDate,Auth_Key FROM crdrdetail WHERE CreatedDate <= DATE(DATE_ADD(@now,INTERVAL -@days DAY))", frmcon)
+                    com.Parameters.AddWithValue("@now", runNow)
                     ' CInt throws on empty or non-numeric text, and the catch below reports it.
                     ' Zero days puts the cutoff at the start of today. A negative value moves it
                     ' forward: -1 gives the start of tomorrow, which matches every existing row.
@@ -345,12 +352,14 @@ Public Class frmArchive_Delete_Db
                     com.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Error While CrDrArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    Exit Sub
                 End Try
                 'Delete from CrDr
                 Try
                     ' The WHERE clause must stay identical to the copy above so the rows removed
                     ' are the rows archived. The copy runs on frmcon and this delete on frmcon2.
-                    com1 = New MySqlCommand("delete from crdrdetail where CreatedDate <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY)) ", frmcon2)
+                    com1 = New MySqlCommand("delete from crdrdetail where CreatedDate <= DATE(DATE_ADD(@now,INTERVAL -@days DAY)) ", frmcon2)
+                    com1.Parameters.AddWithValue("@now", runNow)
                     com1.Parameters.AddWithValue("@days", CInt(txtCrDr.Text))
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
@@ -389,18 +398,22 @@ Public Class frmArchive_Delete_Db
                     com = New MySqlCommand("CREATE TABLE archived_creditdetail LIKE creditdetail", frmcon)
                     com.ExecuteNonQuery()
                 End Try
+                Dim runNow As DateTime = ServerNow()
                 'Insert In CrArchive
                 Try
-                    com = New MySqlCommand("INSERT IGNORE INTO archived_creditdetail(AutoNo,UserName,PaymentType,CreditType,DebitFromUser,Amount,CurrentBalance,Remark,RechargeId,CreatedByUser,CreatedDate) SELECT AutoNo,UserName,PaymentType,CreditType,DebitFromUser,Amount,CurrentBalance,Remark,RechargeId,CreatedByUser,CreatedDate FROM creditdetail WHERE CreatedDate <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY))", frmcon)
+                    com = New MySqlCommand("INSERT IGNORE INTO archived_creditdetail(AutoNo,UserName,PaymentType,CreditType,DebitFromUser,Amount,CurrentBalance,Remark,RechargeId,CreatedByUser,CreatedDate) SELECT AutoNo,UserName,PaymentType,CreditType,DebitFromUser,Amount,CurrentBalance,Remark,RechargeId,CreatedByUser,CreatedDate FROM creditdetail WHERE CreatedDate <= DATE(DATE_ADD(@now,INTERVAL -@days DAY))", frmcon)
+                    com.Parameters.AddWithValue("@now", runNow)
                     com.Parameters.AddWithValue("@days", CInt(txtCr.Text))
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Error While CrArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    Exit Sub
                 End Try
                 'Delete from Cr
                 Try
-                    com1 = New MySqlCommand("delete from creditdetail where CreatedDate <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY)) ", frmcon2)
+                    com1 = New MySqlCommand("delete from creditdetail where CreatedDate <= DATE(DATE_ADD(@now,INTERVAL -@days DAY)) ", frmcon2)
+                    com1.Parameters.AddWithValue("@now", runNow)
                     com1.Parameters.AddWithValue("@days", CInt(txtCr.Text))
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
@@ -439,18 +452,22 @@ Public Class frmArchive_Delete_Db
                     com = New MySqlCommand("CREATE TABLE archived_debitdetail LIKE debitdetail", frmcon)
                     com.ExecuteNonQuery()
                 End Try
+                Dim runNow As DateTime = ServerNow()
                 'Insert In DrArchive
                 Try
-                    com = New MySqlCommand("INSERT IGNORE INTO archived_debitdetail(AutoNo,UserName,PaymentType,DebitType,CreditToUser,Amount,CurrentBalance,Remark,RechargeId,CreatedByUser,CreatedDate) SELECT AutoNo,UserName,PaymentType,DebitType,CreditToUser,Amount,CurrentBalance,Remark,RechargeId,CreatedByUser,CreatedDate FROM debitdetail WHERE CreatedDate <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY))", frmcon)
+                    com = New MySqlCommand("INSERT IGNORE INTO archived_debitdetail(AutoNo,UserName,PaymentType,DebitType,CreditToUser,Amount,CurrentBalance,Remark,RechargeId,CreatedByUser,CreatedDate) SELECT AutoNo,UserName,PaymentType,DebitType,CreditToUser,Amount,CurrentBalance,Remark,RechargeId,CreatedByUser,CreatedDate FROM debitdetail WHERE CreatedDate <= DATE(DATE_ADD(@now,INTERVAL -@days DAY))", frmcon)
+                    com.Parameters.AddWithValue("@now", runNow)
                     com.Parameters.AddWithValue("@days", CInt(txtDr.Text))
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Error While DrArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    Exit Sub
                 End Try
                 'Delete from Dr
                 Try
-                    com1 = New MySqlCommand("delete from debitdetail where CreatedDate <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY)) ", frmcon2)
+                    com1 = New MySqlCommand("delete from debitdetail where CreatedDate <= DATE(DATE_ADD(@now,INTERVAL -@days DAY)) ", frmcon2)
+                    com1.Parameters.AddWithValue("@now", runNow)
                     com1.Parameters.AddWithValue("@days", CInt(txtDr.Text))
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
@@ -489,18 +506,22 @@ Public Class frmArchive_Delete_Db
                     com = New MySqlCommand("CREATE TABLE archived_received LIKE received", frmcon)
                     com.ExecuteNonQuery()
                 End Try
+                Dim runNow As DateTime = ServerNow()
                 'Insert In InboxArchive
                 Try
-                    com = New MySqlCommand("INSERT IGNORE INTO archived_received(AutoNo,MobileNo,Message,CreatedDtTime,Channel,ReadMsg) SELECT AutoNo,MobileNo,Message,CreatedDtTime,Channel,ReadMsg FROM received WHERE CreatedDtTime <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY))", frmcon)
+                    com = New MySqlCommand("INSERT IGNORE INTO archived_received(AutoNo,MobileNo,Message,CreatedDtTime,Channel,ReadMsg) SELECT AutoNo,MobileNo,Message,CreatedDtTime,Channel,ReadMsg FROM received WHERE CreatedDtTime <= DATE(DATE_ADD(@now,INTERVAL -@days DAY))", frmcon)
+                    com.Parameters.AddWithValue("@now", runNow)
                     com.Parameters.AddWithValue("@days", CInt(txtInb.Text))
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Error While InboxArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    Exit Sub
                 End Try
                 'Delete from Inbox
                 Try
-                    com1 = New MySqlCommand("delete from received where CreatedDtTime <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY)) ", frmcon2)
+                    com1 = New MySqlCommand("delete from received where CreatedDtTime <= DATE(DATE_ADD(@now,INTERVAL -@days DAY)) ", frmcon2)
+                    com1.Parameters.AddWithValue("@now", runNow)
                     com1.Parameters.AddWithValue("@days", CInt(txtInb.Text))
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
@@ -573,18 +594,22 @@ Public Class frmArchive_Delete_Db
                     com = New MySqlCommand("CREATE TABLE archived_rechargetable LIKE rechargetable", frmcon)
                     com.ExecuteNonQuery()
                 End Try
+                Dim runNow As DateTime = ServerNow()
                 'Insert In RechargeArchive
                 Try
-                    com = New MySqlCommand("INSERT IGNORE INTO archived_rechargetable(AutoNo,SimOrSMS,SendSMS,SMSTo,Service,SerType,Amount,Channel,STATUS,ChannelBalance,SimBalance,RequestDuration,ResponseDuration,ProcessTime,SimTransID,TransID,ClientTransID,SMSText,SMSFrom,CURTIME,Username,RechargeMobileno,ReProcess_Count,Source,IpAddress,Auth_Key) SELECT AutoNo,SimOrSMS,SendSMS,SMSTo,Service,SerType,Amount,Channel,STATUS,ChannelBalance,SimBalance,RequestDuration,ResponseDuration,ProcessTime,SimTransID,TransID,ClientTransID,SMSText,SMSFrom,CURTIME,Username,RechargeMobileno,ReProcess_Count,Source,IpAddress,Auth_Key FROM rechargetable WHERE CURTIME <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY))", frmcon)
+                    com = New MySqlCommand("INSERT IGNORE INTO archived_rechargetable(AutoNo,SimOrSMS,SendSMS,SMSTo,Service,SerType,Amount,Channel,STATUS,ChannelBalance,SimBalance,RequestDuration,ResponseDuration,ProcessTime,SimTransID,TransID,ClientTransID,SMSText,SMSFrom,CURTIME,Username,RechargeMobileno,ReProcess_Count,Source,IpAddress,Auth_Key) SELECT AutoNo,SimOrSMS,SendSMS,SMSTo,Service,SerType,Amount,Channel,STATUS,ChannelBalance,SimBalance,RequestDuration,ResponseDuration,ProcessTime,SimTransID,TransID,ClientTransID,SMSText,SMSFrom,CURTIME,Username,RechargeMobileno,ReProcess_Count,Source,IpAddress,Auth_Key FROM rechargetable WHERE CURTIME <= DATE(DATE_ADD(@now,INTERVAL -@days DAY))", frmcon)
+                    com.Parameters.AddWithValue("@now", runNow)
                     com.Parameters.AddWithValue("@days", CInt(txtRec.Text))
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Error While RechargeArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    Exit Sub
                 End Try
                 'Delete from Recharge
                 Try
-                    com1 = New MySqlCommand("delete from rechargetable where curtime <= DATE(DATE_ADD(NOW(),INTERVAL -@days DAY)) ", frmcon2)
+                    com1 = New MySqlCommand("delete from rechargetable where curtime <= DATE(DATE_ADD(@now,INTERVAL -@days DAY)) ", frmcon2)
+                    com1.Parameters.AddWithValue("@now", runNow)
                     com1.Parameters.AddWithValue("@days", CInt(txtRec.Text))
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
@@ -607,8 +632,8 @@ Public Class frmArchive_Delete_Db
         Catch ex As Exception
             MsgBox("Error While RechargeArchive Main." & ex.Message.ToString & ex.StackTrace.ToString)
         End Try
-        ' Notify is called outside the outer Try, so it still runs when archiving or deleting
-        ' recharge rows raised an error. Only the Exit Sub above stops it.
+        ' Notify is called outside the outer Try, so it still runs when deleting recharge rows
+        ' raised an error. Only an Exit Sub above stops it.
         Notify()
     End Sub
 
@@ -640,6 +665,7 @@ Public Class frmArchive_Delete_Db
                         com.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Error While NotifyArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                        Exit Sub
                     End Try
                     'Delete from Notify
                     Try
@@ -669,6 +695,12 @@ Public Class frmArchive_Delete_Db
         End Try
         ProgressBar1.Value = ProgressBar1.Value + 10
     End Sub
+
+    Private Function ServerNow() As DateTime
+        Using c As New MySqlCommand("SELECT NOW()", frmcon)
+            Return Convert.ToDateTime(c.ExecuteScalar())
+        End Using
+    End Function
 
     Private Sub btnPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPanel.Click
         ' Panel1 covers the whole form and sits in front of the other controls, so the settings
