@@ -160,9 +160,10 @@ Public Class frmBalanceTallyiVew
 
                 criuname = rs11.Item("UName")
 
-                ' This runs on frmcon2 because the reader on frmcon1 is still open. Dates are
-                ' compared inclusively, from the last snapshot's day through today.
-                cmd2 = New MySqlCommand("SELECT sum(Amount) AS Amt FROM CreditDetail WHERE UserName='admin' and CreditType='Balance'  and  DATE_FORMAT(CreatedDate, '%Y-%m-%d') BETWEEN '" & Convert.ToDateTime(lastday).ToString("yyyy-MM-dd") & "' AND  '" & Convert.ToDateTime(Now()).ToString("yyyy-MM-dd") & "'", frmcon2)
+                ' This runs on frmcon2 because the reader on frmcon1 is still open. Credits are
+                ' counted from just after the last snapshot's time through today.
+                cmd2 = New MySqlCommand("SELECT sum(Amount) AS Amt FROM CreditDetail WHERE UserName=@uname and CreditType='Balance'  and  CreatedDate > '" & Convert.ToDateTime(lastday).ToString("yyyy-MM-dd HH:mm:ss") & "' AND  DATE_FORMAT(CreatedDate, '%Y-%m-%d') <= '" & Convert.ToDateTime(Now()).ToString("yyyy-MM-dd") & "'", frmcon2)
+                cmd2.Parameters.AddWithValue("@uname", criuname)
                 rs = cmd2.ExecuteReader
                 If rs.Read Then
                     If IsDBNull(rs.Item("Amt")) Then

@@ -138,12 +138,16 @@ Public Class AccountingTests
 
     <Fact>
     Public Sub BalanceTallyTakesASnapshotAndDeletesIt()
-        Dim before As Long = CLng(Scalar("select count(*) from baltally"))
+        Exec("insert into creditdetail (AutoNo, UserName, CreditType, Amount, RechargeId, CreatedDate) values (@p0, 'admin', 'Balance', 300, 0, now())", FindNextNo("creditdetail"))
         Dim screen As New frmBalanceTallyiVew
         screen.Show()
         screen.btnChck.PerformClick()
+        Dim before As Long = CLng(Scalar("select count(*) from baltally"))
+        screen.btnChck.PerformClick()
         Assert.Equal(before + 1, CLng(Scalar("select count(*) from baltally")))
         Dim newest As Integer = CInt(Scalar("select max(AutoNo) from baltally"))
+        ' The credit went into the earlier snapshot of the same day, so the newest one counts none.
+        Assert.Equal(0L, CLng(Scalar("select NewBal from baltally where AutoNo=@p0", newest)))
         Assert.Equal(CLng(Scalar("select sum(Balance) from userinfo")), CLng(Scalar("select UnusedBal from baltally where AutoNo=@p0", newest)))
         screen.alltool.PerformClick()
         CheckRow(screen.lsvinbox, newest)
