@@ -102,6 +102,10 @@ Public Class frmBank
             Else
                 ' ID comes from the last grid click made in browse mode; it stays 0 until a row
                 ' has been clicked.
+                If ID = 0 Then
+                    MsgBox("Please select a record")
+                    Exit Sub
+                End If
                 cmd = New MySqlCommand("update bankdetails set Banker= @Banker,BankName=@BankName,IFSCCode=@IFSCCode,AccountNo=@AccountNo where Id=" & ID & " ", con1)
                 cmd.Parameters.AddWithValue("@Banker", txtBanker.Text)
                 cmd.Parameters.AddWithValue("@BankName", txtBank.Text)
@@ -124,6 +128,9 @@ Public Class frmBank
         ' Add or Edit is not overwritten.
         If cmdsave.Enabled = False Then
             pos = dgbank.CurrentRowIndex
+            If pos < 0 Then
+                Exit Sub
+            End If
             ' Columns are read by position, so select * must return Id, Banker, BankName,
             ' IFSCCode, AccountNo in that order.
             ID = dgbank.Item(pos, 0)
@@ -135,9 +142,14 @@ Public Class frmBank
     End Sub
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
         Try
-            ' Deletes the row whose Id was last loaded from the grid; ID is not reset afterwards.
+            ' Deletes the row whose Id was last loaded from the grid; ID is reset afterwards.
+            If ID = 0 Then
+                MsgBox("Please select a record")
+                Exit Sub
+            End If
             Dim cmd As New MySqlCommand("delete from BankDetails where Id=" & ID & "", con1)
             cmd.ExecuteNonQuery()
+            ID = 0
             MsgBox("Record Deleted", , "Delete Record")
             ClearText()
             ShowGrid()
@@ -153,5 +165,9 @@ Public Class frmBank
     End Sub
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
+    End Sub
+    Private Sub frmBank_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        con.Close()
+        con1.Close()
     End Sub
 End Class
