@@ -297,18 +297,21 @@ Public Class frmComplain
                 SrchParams("@mobile") = Trim(txtMob.Text)
                 flag = True
             End If
-            ' This clause sets no flag because only the join follows it. A filter added after this
-            ' one would have to set flag.
+            ' This clause sets flag too, so the join that follows is joined with " and ".
             If cmbsertype.Text <> "" Then
                 If flag = True Then
                     SrchComInfo = SrchComInfo + " and "
                 End If
                 SrchComInfo = SrchComInfo + " rechargetable.sertype = @sertype "
                 SrchParams("@sertype") = cmbsertype.Text
+                flag = True
             End If
-            ' The join condition goes last, after " and ", so an earlier condition must already be
-            ' in the where clause. Search results have no LIMIT.
-            SrchComInfo = SrchComInfo + " and complaindetail.rechargeid = RechargeTable.AutoNo Order By  " + "complaindetail.AutoNo desc"
+            ' The join condition goes last, after " and " when an earlier condition is already in
+            ' the where clause. Search results have no LIMIT.
+            If flag = True Then
+                SrchComInfo = SrchComInfo + " and "
+            End If
+            SrchComInfo = SrchComInfo + " complaindetail.rechargeid = RechargeTable.AutoNo Order By  " + "complaindetail.AutoNo desc"
             
             ReadFolder()
             Panel1.Hide()
@@ -372,6 +375,8 @@ Public Class frmComplain
         txtdtto.Clear()
         cmbsertype.Text = ""
         cmbservice.Text = ""
+        cmbStatus.Text = ""
+        txtMob.Clear()
         txtdtfrom.Focus()
     End Sub
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click
