@@ -248,9 +248,12 @@ Public Class frmCouponEntryDetails
     End Sub
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
         If txtdtfrom.Text = "" And txtdtto.Text = "" And cmbsertype.Text = "" And _
-            cmbservice.Text = "" And cmbStatus.Text = "" Then
+            cmbservice.Text = "" And cmbStatus.Text = "" And Trim(txtVno.Text) = "" Then
             MsgBox("Enter Details for Proper Search.", , "Enter Details") : Exit Sub
         Else
+            If txtdtfrom.Text <> "" And txtdtto.Text <> "" And Not (IsDate(txtdtfrom.Text) And IsDate(txtdtto.Text)) Then
+                MsgBox("Enter valid dates for Proper Search.", , "Enter Details") : Exit Sub
+            End If
             ' flag records whether a condition has been written yet, so " and " goes only between
             ' conditions. The type condition below leaves flag unset because nothing follows it.
             flag = False
@@ -298,6 +301,7 @@ Public Class frmCouponEntryDetails
             End If
             ' There is no leading space before order by. Each condition above must keep its
             ' trailing space, or the words run together.
+            If flag = False And cmbsertype.Text = "" Then query = query & " 1=1 "
             query = query & "order by autono  desc"
             expquery = expquery & "order by autono  desc"
             ReadFolder()
@@ -310,6 +314,7 @@ Public Class frmCouponEntryDetails
         txtdtto.Clear()
         txtVno.Clear()
         cmbsertype.Text = "" : cmbservice.Text = ""
+        cmbStatus.Text = ""
         txtdtfrom.Focus()
     End Sub
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click
