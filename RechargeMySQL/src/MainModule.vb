@@ -798,4 +798,15 @@ Public Delay = -1
         Return s.ToString()                     ' return the string
     End Function
 
+    ''' <summary>
+    ''' One field of a csv row: a field holding a comma, quote or line break is wrapped in quotes,
+    ''' with its quotes doubled, so the columns of the row stay in place.
+    ''' </summary>
+    Function CsvField(ByVal value As String) As String
+        If value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & value.Replace("""", """""") & """"
+        End If
+        Return value
+    End Function
+
 End Module

@@ -139,7 +139,7 @@ Public Class frmCrDrDetail
     End Sub
     Private Sub WriteText()
         ' Create instance of textwriter
-        Dim tw As New IO.StreamWriter(filename)
+        Using tw As New IO.StreamWriter(filename)
 
         tw.WriteLine("UserName,PaymentType,CreditType,Amount,CreditName,DebitName,CrOpeningBal,CrClosingBal,DrOpeningBal,DrClosingBal,Source,IpAddress,CreatedDate,Auth_key,Invoice_No,Invoice_Url")
         ' Write text to textwriter
@@ -154,13 +154,14 @@ Public Class frmCrDrDetail
                             ' DBNull.ToString gives "", and VB treats "" as equal to Nothing, so
                             ' null columns are written as empty fields.
                             If sdr(i).ToString <> Nothing Then
-                                a(i) = CStr(sdr(i))
+                                a(i) = CsvField(CStr(sdr(i)))
                             Else
                                 a(i) = ""
                             End If
                         Next
                         str = a(0)
-                        ' Fields are joined with commas and no quoting, for both .txt and .csv.
+                        ' Fields are joined with commas, for both .txt and .csv. A field holding a
+                        ' comma, quote or line break is wrapped in quotes.
                         For i = 1 To sdr.FieldCount - 1
                             str = str & "," & a(i)
                         Next
@@ -169,7 +170,7 @@ Public Class frmCrDrDetail
                 End Using
             End Using
         End Using
-        tw.Close()
+        End Using
         MsgBox("Export Completed")
     End Sub
     ''' <summary>
@@ -196,7 +197,7 @@ Public Class frmCrDrDetail
                 k = 2
                 ' Export to Excel Sheet
                 Using con As New MySqlConnection(ConStr)
-                    Using cmd As New MySqlCommand(query, con)
+                    Using cmd As New MySqlCommand(expquery, con)
                         cmd.CommandTimeout = 14400
                         con.Open()
                         Using sdr As MySqlDataReader = cmd.ExecuteReader
@@ -204,7 +205,7 @@ Public Class frmCrDrDetail
                                 ' 65 is the character code of "A", so Chr(j) & k forms addresses
                                 ' such as "A2", "B2" and so on.
                                 j = 65
-                                For i = 1 To 13
+                                For i = 0 To sdr.FieldCount - 1
                                     Wrksht.Range(Chr(j) & k).Value = sdr(i)
                                     j = j + 1
                                 Next i
@@ -219,24 +220,22 @@ Public Class frmCrDrDetail
                 Wrksht = Nothing
                 BkWrkBk = Nothing
                 MyExcel = Nothing
-                Dim excel() As Process = Process.GetProcessesByName("EXCEL")
-
-                For g As Integer = 0 To excel.Length - 1
-                    proc = excel(g)
-                    proc.Kill()
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
 
                 MsgBox("Export Completed")
             Else
-                Dim excel() As Process = Process.GetProcessesByName("EXCEL")
-
-                For g As Integer = 0 To excel.Length - 1
-                    proc = excel(g)
-                    proc.Kill()
-                Next
+                BkWrkBk.Close(False)
+                MyExcel.Quit()
                 MsgBox("No Data To Export")
             End If
         Catch ex As Exception
+            If MyExcel IsNot Nothing Then
+                MyExcel.DisplayAlerts = False
+                MyExcel.Workbooks.Close()
+                MyExcel.Quit()
+                MyExcel = Nothing
+            End If
             MsgBox(ex.Message & vbNewLine & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
         End Try
     End Sub
@@ -273,9 +272,14 @@ Public Class frmCrDrDetail
         ReadFolder()
     End Sub
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
-        ' The date range is added only when both boxes are filled. One filled box passes this
-        ' check without adding a date condition.
-        If txtdtfrom.Text = "" And txtdtto.Text = "" Then
+        ' The date range is added only when both boxes are filled. Both boxes must hold a date
+        ' before the search runs.
+        If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
+            MsgBox("Enter Date to Search.", MsgBoxStyle.OkOnly, "Enter Details")
+            Exit Sub
+        End If
+        Dim dtcheck As DateTime
+        If Not DateTime.TryParse(txtdtfrom.Text, dtcheck) OrElse Not DateTime.TryParse(txtdtto.Text, dtcheck) Then
             MsgBox("Enter Date to Search.", MsgBoxStyle.OkOnly, "Enter Details")
             Exit Sub
         End If

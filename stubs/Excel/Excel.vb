@@ -6,6 +6,7 @@ Imports NPOI.SS.Util
 
 Public Class Application
     Public ReadOnly Property Workbooks As New Workbooks
+    Public Property DisplayAlerts As Boolean = True
 
     Public Sub Quit()
     End Sub
@@ -16,9 +17,20 @@ Public Class ApplicationClass
 End Class
 
 Public Class Workbooks
+    Private ReadOnly opened As New Collections.Generic.List(Of Workbook)
+
     Public Function Open(ByVal Filename As String) As Workbook
-        Return New Workbook(Filename)
+        opened.Add(New Workbook(Filename))
+        Return opened(opened.Count - 1)
     End Function
+
+    ''' <summary>Closes every workbook opened here, without saving.</summary>
+    Public Sub Close()
+        For Each book In opened
+            book.Close()
+        Next
+        opened.Clear()
+    End Sub
 End Class
 
 ''' <summary>A workbook loaded from its file; Save writes it back in its own format (.xls or .xlsx).</summary>
@@ -45,7 +57,9 @@ Public Class Workbook
         End Using
     End Sub
 
-    Public Sub Close()
+    ''' <summary>SaveChanges True writes the workbook first; otherwise unsaved changes are dropped.</summary>
+    Public Sub Close(Optional ByVal SaveChanges As Object = Nothing)
+        If SaveChanges IsNot Nothing AndAlso CBool(SaveChanges) Then Save()
         book.Close()
     End Sub
 End Class
