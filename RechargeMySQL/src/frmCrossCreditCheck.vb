@@ -257,8 +257,12 @@ Public Class frmCrossCreditCheck
 
     Private Sub canceltool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles canceltool.Click
         ' Reruns the search with the dates still in the boxes.
-        checkrecords()
-        ReadFolder()
+        Try
+            checkrecords()
+            ReadFolder()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub counttool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles counttool.Click
@@ -300,9 +304,13 @@ Public Class frmCrossCreditCheck
     End Sub
 
     Private Sub btnSrch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSrch.Click
-        checkrecords()
-        ReadFolder()
-        Panel3.Visible = False
+        Try
+            checkrecords()
+            ReadFolder()
+            Panel3.Visible = False
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub DateTimePicker1_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.CloseUp
