@@ -268,8 +268,11 @@ Public Class frmDailyStmntClosing
         End If
     End Sub
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
+        Dim fromDate As Date
         If txtdtfrom.Text = "" Then
             MsgBox("Enter Date to Search.", , "Enter Details")
+        ElseIf Not Date.TryParse(txtdtfrom.Text, fromDate) Then
+            MsgBox("Enter a valid Date to Search.", , "Enter Details")
         Else
             flag = False
             ' The table name is taken from Switch when the query is built. Toggling btnSwitch only
@@ -302,8 +305,10 @@ Public Class frmDailyStmntClosing
             ' The order matters: Highlight reads the row fields that ReadFolder1 and
             ' ReadFolderDailyUsageTally leave behind.
             ReadFolder()
+            li1 = Nothing
             ReadFolder1()
             ReadFolderDailyUsage()
+            liDU = Nothing
             ReadFolderDailyUsageTally()
             ' This clears the input only after all four queries have been built from it.
             SrchClear()
@@ -336,6 +341,11 @@ Public Class frmDailyStmntClosing
     Private Sub Highlight()
         Dim Dstex As Integer
         Dim SuccessAmnt As Integer
+
+        If li1 Is Nothing OrElse liDU Is Nothing Then
+            lbltalllybal.Text = ""
+            Exit Sub
+        End If
 
         ' li1 is the last row added by ReadFolder1, so this must run after ReadFolder1.
         ' SubItems(0) is the blank item text, so index 1 is Recharge_M.
