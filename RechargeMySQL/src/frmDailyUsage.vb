@@ -184,8 +184,11 @@ Public Class frmDailyUsage
         SrchClear()
     End Sub
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
+        Dim dtParsed As Date
         If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
             MsgBox("Enter Date to Search.", , "Enter Details")
+        ElseIf Not Date.TryParse(txtdtfrom.Text, dtParsed) OrElse Not Date.TryParse(txtdtto.Text, dtParsed) Then
+            MsgBox("Enter a valid Date to Search.", , "Enter Details")
         Else
             flag = False
 
@@ -263,7 +266,7 @@ Public Class frmDailyUsage
     Private Sub WriteText()
         ' The query is rerun rather than copied from the list view. The file therefore reflects
         ' the data at export time.
-        Dim sw As StreamWriter = New StreamWriter(filename)
+        Using sw As StreamWriter = New StreamWriter(filename)
         sw.WriteLine("Channel,Pending,InProcess,Timeout,Success,Failed")
 
         Using con As New MySqlConnection(ConStr)
@@ -292,7 +295,7 @@ Public Class frmDailyUsage
             End Using
         End Using
 
-        sw.Close()
+        End Using
         MsgBox("Export Completed")
     End Sub
     ''' <summary>
@@ -300,8 +303,10 @@ Public Class frmDailyUsage
     ''' channel per row.
     ''' </summary>
     Private Sub WriteExcel()
+        Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing
+        Dim xlBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Try
-            Dim xlApp As New Microsoft.Office.Interop.Excel.Application
+            xlApp = New Microsoft.Office.Interop.Excel.Application
             Dim aPath As String = Replace(Application.StartupPath, "\bin\debug", "")
             If ext = "xlsx" Then
                 aPath = AppPath & "\Excel\DummyDailyUsage.xlsx"
@@ -313,7 +318,7 @@ Public Class frmDailyUsage
             Dim fileInfo = New FileInfo(aPath)
             fileInfo.CopyTo(filename, True)
 
-            Dim xlBook As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Open(filename)
+            xlBook = xlApp.Workbooks.Open(filename)
             Dim xlSheet As Microsoft.Office.Interop.Excel.Worksheet = xlBook.ActiveSheet
 
             If query <> "" Then
@@ -348,22 +353,20 @@ Public Class frmDailyUsage
 
                 MsgBox("Export Completed")
 
-                Dim excelProcess As Process() = Process.GetProcessesByName("EXCEL")
-                For Each proc As Process In excelProcess
-                    proc.Kill()
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
 
             Else
                 MsgBox("No Data To Export")
-                Dim excelProcess2 As Process() = Process.GetProcessesByName("EXCEL")
-                For Each proc As Process In excelProcess2
-                    proc.Kill()
-                Next
+                xlBook.Close(False)
+                xlApp.Quit()
 
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+            If xlBook IsNot Nothing Then xlBook.Close(False)
+            If xlApp IsNot Nothing Then xlApp.Quit()
         End Try
     End Sub
     Private Sub cmdclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdclose.Click
@@ -377,10 +380,12 @@ Public Class frmDailyUsage
         txtdtto.Text = dtpto.Text
     End Sub
     Private Sub canceltool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles canceltool.Click
-        ' Only the per-channel list returns to today. This text has no @uname, so unameParam is
+        ' Both lists return to today. These texts have no @uname, so unameParam is
         ' not used.
         query = "SELECT channel,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess,SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success,SUM(IF(STATUS='Failed',Amount ,0)) AS Failed from rechargetable where DATE_FORMAT(curtime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' group by Channel"
+        LiQueryTally = "SELECT SUM(t.Pending),SUM(t.InProcess),SUM(t.Timeout),SUM(t.Success),SUM(t.Failed) FROM(SELECT channel,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess,SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success,SUM(IF(STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d'))AS t"
         ReadFolder()
+        ReadFolderLsvTally()
     End Sub
 
 End Class
