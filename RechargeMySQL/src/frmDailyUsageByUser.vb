@@ -145,7 +145,8 @@ Public Class frmDailyUsageByUser
         End If
     End Sub
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
-        If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
+        Dim dtchk As DateTime
+        If txtdtfrom.Text = "" Or txtdtto.Text = "" Or Not DateTime.TryParse(txtdtfrom.Text, dtchk) Or Not DateTime.TryParse(txtdtto.Text, dtchk) Then
             MsgBox("Enter Date to Search.", , "Enter Details")
             Exit Sub
         End If
@@ -202,7 +203,9 @@ Public Class frmDailyUsageByUser
 
     Private Sub canceltool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles canceltool.Click
         query = "SELECT UserName,channel, DATE_FORMAT(CURTIME, '%Y-%m-%d') AS DATE,Service,SerType,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess,SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success,SUM(IF(STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY UserName,Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d'),Service,SerType"
+        LiQueryTally = "SELECT SUM(t.Pending),SUM(t.InProcess),SUM(t.Timeout),SUM(t.Success),SUM(t.Failed) FROM(SELECT UserName,channel,DATE_FORMAT(CURTIME, '%Y-%m-%d') AS DATE,Service,SerType,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess,SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success,SUM(IF(STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY UserName,Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d'),Service,SerType)AS t"
         ReadFolder()
+        ReadFolderLsvTally()
     End Sub
     Private Sub exporttool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exporttool.Click
         Try
@@ -241,7 +244,7 @@ Public Class frmDailyUsageByUser
     Private Sub WriteText()
         ' The export reruns query instead of reading the list view, so the file reflects the last
         ' search filter as the data stands now.
-        Dim w As New IO.StreamWriter(filename)
+        Using w As New IO.StreamWriter(filename)
         w.WriteLine("UserName,Channel,Date,Service,SerType,Pending,InProcess,Timeout,Success,Failed")
         Using objConn As New MySqlConnection(ConStr)
             Using objcmd = New MySqlCommand(query, objConn)
@@ -268,6 +271,7 @@ Public Class frmDailyUsageByUser
             End Using
         End Using
         w.Close()
+        End Using
         MsgBox("Export Completed")
     End Sub
     Private Sub WriteExcel()
@@ -315,23 +319,19 @@ Public Class frmDailyUsageByUser
                 ExcelWork = Nothing
                 xlApp = Nothing
                 MsgBox("Export Completed")
-                Dim procs() As Process = Process.GetProcessesByName("EXCEL")
-                For Each proc In procs
-
-                    proc.Kill()
-
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
             Else
                 MsgBox("No Data To Export")
-                Dim procs() As Process = Process.GetProcessesByName("EXCEL")
-                For Each proc In procs
-
-                    proc.Kill()
-
-                Next
+                ExcelWork.Close(False)
+                xlApp.Quit()
             End If
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace, , "Error")
+            If xlApp IsNot Nothing Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+            End If
         End Try
     End Sub
     Private Sub cmdclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdclose.Click
