@@ -200,7 +200,8 @@ Public Class frmDailyUsageDateWise
     End Sub
 
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
-        If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
+        Dim dtchk As Date
+        If txtdtfrom.Text = "" Or txtdtto.Text = "" OrElse Not Date.TryParse(txtdtfrom.Text, dtchk) OrElse Not Date.TryParse(txtdtto.Text, dtchk) Then
             MsgBox("Enter Date to Search.", , "Enter Details")
         Else
             flag = False
@@ -300,7 +301,7 @@ Public Class frmDailyUsageDateWise
         End Try
     End Sub
     Private Sub WriteText()
-        Dim objWriter As New System.IO.StreamWriter(filename)
+        Using objWriter As New System.IO.StreamWriter(filename)
         ' Keep this header in step with the column order of the main query.
         objWriter.WriteLine("Channel,Date,Pending,InProcess,Timeout,Success,Failed")
         Using mconn As New MySqlConnection(ConStr)
@@ -328,6 +329,7 @@ Public Class frmDailyUsageDateWise
             End Using
         End Using
         objWriter.Close()
+        End Using
         MsgBox("Export Completed")
     End Sub
     ''' <summary>
@@ -413,7 +415,18 @@ Public Class frmDailyUsageDateWise
             "FROM rechargetable " & _
             "WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d')"
 
+        LiQueryTally = "SELECT SUM(t.Pending),SUM(t.InProcess),SUM(t.Timeout),SUM(t.Success),SUM(t.Failed) FROM(" & _
+             "SELECT channel," & _
+             "SUM(IF(STATUS='Pending',Amount ,0)) AS Pending," & _
+             "SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess," & _
+             "SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout," & _
+             "SUM(IF(STATUS='Success',Amount ,0)) AS Success," & _
+             "SUM(IF(STATUS='Failed',Amount ,0)) AS Failed " & _
+             "FROM rechargetable " & _
+             "WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d'))AS t"
+
         ReadFolder()
+        ReadFolderLsvTally()
     End Sub
 
     ''' <summary>
