@@ -126,6 +126,18 @@ Public Class frmDeleteData
             Else
                 If txtdate.Text <> "" Then
                     Dim Dr As MySqlDataReader
+                    If AutoNo = 0 Then
+                        Dim CmdA As New MySqlCommand("select max(AutoNo) as Auto from rechargetable where CurTime<= @Date ", frmcon1)
+                        CmdA.Parameters.AddWithValue("@Date", Convert.ToDateTime(txtdate.Text).ToString("yyyy-MM-dd"))
+                        CmdA.CommandTimeout = 14400
+                        Dr = CmdA.ExecuteReader
+                        If Dr.Read Then
+                            If ((Dr("Auto")).ToString <> "") Then
+                                AutoNo = Dr("Auto")
+                            End If
+                        End If
+                        Dr.Close()
+                    End If
                     If AutoNo <> 0 Then
                         Dim Cmd As New MySqlCommand("select count(*) as cntt from Notify where AutoNo<=@AutoNo", frmcon1)
                         Cmd.Parameters.AddWithValue("@AutoNo", AutoNo)
