@@ -73,10 +73,19 @@ Public Class frmDelete_Archive
             End If
             dr.Close()
         Catch ex As Exception
-            ' Only a missing archive_delete table is reported. Any other error stops loading
-            ' silently, and the remaining categories keep their defaults.
+            Try
+                If dr IsNot Nothing AndAlso dr.IsClosed = False Then
+                    dr.Close()
+                End If
+            Catch ex1 As Exception
+
+            End Try
+            ' A missing archive_delete table gets its own message. Any other error stops loading
+            ' and is shown, and the remaining categories keep their defaults.
             If ex.Message.ToString.Contains("archive_delete' doesn't exist") = True Then
                 MsgBox("archive_delete Table Doesn't Exist")
+            Else
+                MsgBox(ex.Message.ToString)
             End If
         End Try
     End Sub
