@@ -115,7 +115,8 @@ Public Class frmExtraCommision
             context = "Edit"
             EnableText(True)
             EnableButton(False)
-            ' The service and application type form the row's key, so they are locked during Edit.
+            ' The user, service and application type form the row's key, so they are locked during Edit.
+            cmbUser.Enabled = False
             cmbsimapp.Enabled = False
             cmbapptype.Enabled = False
             txtComission.Focus()
@@ -279,8 +280,8 @@ Public Class frmExtraCommision
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
         If GetServiceFromGrid <> "" Then
+            Dim frmcon2 As New MySqlConnection
             Try
-                Dim frmcon2 As New MySqlConnection
                 frmcon2.ConnectionString = ConStr
                 If frmcon2.State = ConnectionState.Closed Then frmcon2.Open()
                 ' The delete matches the user and apptype that the grid click loaded into the
@@ -289,7 +290,7 @@ Public Class frmExtraCommision
                 com.Parameters.AddWithValue("@service", GetServiceFromGrid)
                 com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                 com.Parameters.AddWithValue("@user", cmbUser.Text)
-                com.ExecuteReader()
+                com.ExecuteNonQuery()
                 MsgBox("Record Deleted", , "Delete Record")
                 ' Dictionary keys take the form user+service+apptype. The service and apptype are
                 ' lowercased but the user is not, for example "U1+s1+pp".
@@ -298,6 +299,8 @@ Public Class frmExtraCommision
                 ShowGrid()
             Catch ex As Exception
                 MsgBox(ex.Message, , "Error in Delete")
+            Finally
+                frmcon2.Close()
             End Try
             ' This is cleared even after a failed delete, so another delete needs a fresh grid
             ' selection.
@@ -306,6 +309,7 @@ Public Class frmExtraCommision
     End Sub
 
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click
+        GetServiceFromGrid = ""
         ClearText()
         EnableText(False)
         EnableButton(True)
