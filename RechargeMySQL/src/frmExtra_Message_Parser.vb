@@ -124,9 +124,10 @@ Public Class frmExtra_Message_Parser
             context = "Edit"
             EnableText(True)
             EnableButton(False)
-            ' The update matches rows on channel and service, so the channel stays locked while
+            ' The update matches rows on channel and service, so both stay locked while
             ' editing. Otherwise the update would match a different row.
             cmbChannel.Enabled = False
+            cmbsimapp.Enabled = False
         End If
     End Sub
 
@@ -170,12 +171,12 @@ Public Class frmExtra_Message_Parser
                     MsgBox("Record Updated", MsgBoxStyle.OkOnly, "Update Record")
                 End If
             End If
+            ObjFunction.UpdateExtra_Message_Parser(cmbChannel.Text.Replace("Channel", "").Trim, LCase(cmbsimapp.Text.Trim))
             ClearText()
             EnableText(False)
             EnableButton(True)
             ShowGrid()
             cmdadd.Focus()
-            ObjFunction.UpdateExtra_Message_Parser(cmbChannel.Text.Replace("Channel", "").Trim, LCase(cmbsimapp.Text.Trim))
         Catch ex As Exception
             MsgBox(ex.Message & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
         End Try
@@ -196,12 +197,12 @@ Public Class frmExtra_Message_Parser
             cmdsave.Parameters.AddWithValue("@Service", cmbsimapp.Text)
             cmdsave.ExecuteReader()
             MsgBox("Record Deleted", MsgBoxStyle.OkOnly, "Delete Record")
-            ClearText()
-            ShowGrid()
-            OConn.Close()
             ' Cache keys are the channel number, a plus sign and the lower-cased service, for
             ' example "3+abc".
             Extra_Msg_Parser_Dictionary.Remove(cmbChannel.Text.Replace("Channel", "").Trim & "+" & LCase(cmbsimapp.Text).Trim)
+            ClearText()
+            ShowGrid()
+            OConn.Close()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
         End Try
