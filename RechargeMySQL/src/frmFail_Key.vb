@@ -50,11 +50,15 @@ Public Class frmFail_Key
             MsgBox("Keyword Already Exist")
         Else
             dim cmdinsert as mysqlcommand
-            cmdinsert = new mysqlcommand("insert into Fail_Key values (@Keyy)",frmcon1)
-            cmdinsert.Parameters.AddWithValue("@Keyy", txtFail.Text.ToLower())
-            cmdinsert.ExecuteNonQuery
-            MsgBox("Record Saved",, "Insert Record")
-            ObjFunction.Fail_Key
+            Try
+                cmdinsert = new mysqlcommand("insert into Fail_Key values (@Keyy)",frmcon1)
+                cmdinsert.Parameters.AddWithValue("@Keyy", txtFail.Text.ToLower())
+                cmdinsert.ExecuteNonQuery
+                MsgBox("Record Saved",, "Insert Record")
+                ObjFunction.Fail_Key
+            Catch ex As Exception
+                MsgBox(ex.Message, , "Error in Insert")
+            End Try
         End If
         EnableText(False)
         EnableButton(True)
@@ -92,6 +96,7 @@ Public Class frmFail_Key
         If cmdsave.Enabled = True Then Exit Sub
         Dim currentRow As Integer
         currentRow = dgbank.CurrentRowIndex
+        If currentRow < 0 Then Exit Sub
         ' Column 0 is the first column of "select *". The selected row's text is what Delete
         ' removes.
         txtFail.Text = dgbank.Item(currentRow, 0)
