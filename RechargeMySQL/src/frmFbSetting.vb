@@ -161,16 +161,16 @@ Public Class frmFbSetting
         ' A new connection is always Closed, so it is opened here from ConStr; the delete does not
         ' use frmcon1.
         Dim frmcon2 As New MySqlConnection
-        If frmcon2.State = ConnectionState.Closed Then
-            frmcon2.ConnectionString = ConStr
-            frmcon2.Open()
-        End If
         Try
+            If frmcon2.State = ConnectionState.Closed Then
+                frmcon2.ConnectionString = ConStr
+                frmcon2.Open()
+            End If
             cmd = New MySqlCommand("delete from Fbsetting where smsapplication=@smsapplication and apptype=@apptype and settingname=@settingname ", frmcon2)
             cmd.Parameters.AddWithValue("@smsapplication", cmbsimapp.Text)
             cmd.Parameters.AddWithValue("@apptype", cmbapptype.Text)
             cmd.Parameters.AddWithValue("@settingname", cmbSettingName.Text)
-            cmd.ExecuteReader()
+            cmd.ExecuteNonQuery()
             MsgBox("Record Deleted", , "Delete Record")
             ' The lookup key is the lowercased setting name, service and type joined by "+", e.g.
             ' "Main", "SVC", "PP" gives "main+svc+pp".
@@ -179,6 +179,8 @@ Public Class frmFbSetting
             ShowGrid()
         Catch ex As Exception
             MsgBox(ex.Message, , "Error in Delete")
+        Finally
+            frmcon2.Dispose()
         End Try
     End Sub
 
