@@ -146,7 +146,7 @@ Partial Public Class frmFunction
         ' The number is substituted before the message. A "<mobileno>" inside the message text
         ' therefore stays as written.
         url = url.Replace("<mobileno>", MobNo)
-        url = url.Replace("<message>", Message)
+        url = url.Replace("<message>", Uri.EscapeDataString(Message))
         Dim oReq As System.Net.WebRequest
         Dim oResp As System.Net.WebResponse
         Dim html As String
@@ -162,6 +162,12 @@ Partial Public Class frmFunction
 
         Catch ex As Exception
             html = ex.Message & " " & url & "..3"
+            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+
+            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, "=========================================================================================================")
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If oResp IsNot Nothing Then oResp.Close()
         End Try
         Return html
 
