@@ -66,7 +66,7 @@ Partial Public Class frmFunction
 
 
                     TempSurPlus = DMT_GetSurPlus(UserName, TmpServiceName, TmpServiceType, Amount)
-                    If TempSurPlus = 0 Or TempSurPlus = "" Then
+                    If TempSurPlus = "" OrElse TempSurPlus = 0 Then
                         Amount = Amount
                     Else
                         ' Here the adjusted value replaces Amount outright.
