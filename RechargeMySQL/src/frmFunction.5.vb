@@ -87,9 +87,9 @@ Partial Public Class frmFunction
                         Return Result
                     End If
                 Next
-                ' This checks the reverse direction: whether the reply appears inside the stored
-                ' message. InStr returns a position, and any non-zero value counts as True.
-                If InStr(Trim(SuccMsg), Trim(inboxmsg)) Then
+                ' This checks whether the stored message appears inside the reply. An empty stored
+                ' message never matches.
+                If Trim(SuccMsg) <> "" AndAlso InStr(Trim(inboxmsg), Trim(SuccMsg)) > 0 Then
                     Result = "SuccessUnknown"
                     Return Result
                 End If
