@@ -230,7 +230,7 @@ Partial Public Class frmFunction
             Dim user As String
             Dim cnt As Integer = 0
             Dim command As New MySqlCommand("select * from SurPlus_DMT order by User", frmcon5)
-            Dim reader As MySqlDataReader = command.ExecuteReader
+            Using reader As MySqlDataReader = command.ExecuteReader
             While reader.Read
                 user = (reader("User")).ToString
                 service = LCase((reader("Service")).ToString)
@@ -256,7 +256,7 @@ Partial Public Class frmFunction
                 objsur.Cntt = cnt
                 DMT_SurPlusDictionary.Add(user, objsur)
             End While
-            reader.Close()
+            End Using
         Catch ex As Exception
             ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
@@ -276,7 +276,7 @@ Partial Public Class frmFunction
             command.Parameters.AddWithValue("@User", user)
             command.Parameters.AddWithValue("@Service", serr)
             command.Parameters.AddWithValue("@AppType", apptype)
-            Dim reader As MySqlDataReader = command.ExecuteReader
+            Using reader As MySqlDataReader = command.ExecuteReader
             ' Only the first matching band row is cached here, whereas the full load keeps the
             ' last. If no row matches, the existing entry is left in place.
             If reader.Read Then
@@ -300,7 +300,7 @@ Partial Public Class frmFunction
                 objsur.Cntt = cnt
                 DMT_SurPlusDictionary.Add(user, objsur)
             End If
-            reader.Close()
+            End Using
         Catch ex As Exception
             ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
@@ -317,7 +317,7 @@ Partial Public Class frmFunction
         Dim ser_type As String = ""
         Try
             Dim command As New MySqlCommand("select * from flip_recharge_rule order by service", frmcon5)
-            Dim reader As MySqlDataReader = command.ExecuteReader
+            Using reader As MySqlDataReader = command.ExecuteReader
             While reader.Read
                 service = LCase(reader("service")).ToString
                 ser_type = LCase(reader("ser_type")).ToString
@@ -332,7 +332,7 @@ Partial Public Class frmFunction
                 OBJ.activee = (reader("active")).ToString
                 Flip_Recharge_Rule_Dictionary.Add(combine, OBJ)
             End While
-            reader.Close()
+            End Using
         Catch ex As Exception
             ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
@@ -350,7 +350,7 @@ Partial Public Class frmFunction
             Dim command As New MySqlCommand("select * from flip_recharge_rule where service=@Service and ser_type=@SerType", frmcon5)
             command.Parameters.AddWithValue("@Service", ser)
             command.Parameters.AddWithValue("@SerType", apptype)
-            Dim reader As MySqlDataReader = command.ExecuteReader
+            Using reader As MySqlDataReader = command.ExecuteReader
             ' If no row matches, the cached entry is left untouched, so a deleted rule stays in
             ' the dictionary.
             If reader.Read Then
@@ -365,7 +365,7 @@ Partial Public Class frmFunction
                 OBJ.activee = (reader("active")).ToString
                 Flip_Recharge_Rule_Dictionary.Add(combine, OBJ)
             End If
-            reader.Close()
+            End Using
         Catch ex As Exception
             ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
