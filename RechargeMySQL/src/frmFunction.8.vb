@@ -14,7 +14,7 @@ Partial Public Class frmFunction
     Sub Flip_Recharge_Rule_Cross_Check()
 
         Dim cmd As MySqlCommand
-        Dim rr As MySqlDataReader
+        Dim rr As MySqlDataReader = Nothing
         Dim serr As String = ""
         Dim key As String
         Dim apptypee As String = ""
@@ -48,6 +48,8 @@ Partial Public Class frmFunction
             ' The separator is inserted after the entry, so it sits above it at the top of the
             ' log.
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
+        Finally
+            If rr IsNot Nothing AndAlso Not rr.IsClosed Then rr.Close()
         End Try
 
     End Sub
