@@ -178,7 +178,8 @@ Public Class frmGeneralApiResponseSeeting
 
         Try
 
-            Dim cn1 As New MySqlConnection
+            If txtKeyWord.Text = "" Then Exit Sub
+            Using cn1 As New MySqlConnection
             If cn1.State = ConnectionState.Closed Then
                 cn1.ConnectionString = ConStr
                 cn1.Open()
@@ -191,6 +192,7 @@ Public Class frmGeneralApiResponseSeeting
             ClearText()
             ShowGrid()
             cn1.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
