@@ -69,9 +69,9 @@ Public Class frmIPAdress
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim frmcon As New MySqlConnection
         Try
             Dim frmcmd As MySqlCommand
-            Dim frmcon As New MySqlConnection
             If frmcon.State = ConnectionState.Closed Then
                 frmcon.ConnectionString = ConStr
                 frmcon.Open()
@@ -85,6 +85,8 @@ Public Class frmIPAdress
             frmcon.Close()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
+        Finally
+            frmcon.Close()
         End Try
     End Sub
 
@@ -99,7 +101,7 @@ Public Class frmIPAdress
     Private Sub cmdsave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsave.Click
         Dim cmd As MySqlCommand
         Dim cmd2 As MySqlCommand
-        Dim dr As MySqlDataReader
+        Dim dr As MySqlDataReader = Nothing
         Try
             If txtip.Text = "" Then
                 MsgBox("Please Enter IP Address", MsgBoxStyle.OkOnly, "Can't Empty")
@@ -140,6 +142,10 @@ Public Class frmIPAdress
             ShowGrid()
         Catch ex As Exception
             MsgBox(ex.Message + ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then
+                dr.Close()
+            End If
         End Try
     End Sub
 
