@@ -93,7 +93,7 @@ Partial Public Class frmImportDatabase
                     txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
                     ' The log is prepended, so the newest message is at the top. The separator
                     ' goes in first so that it ends up below its message.
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into ComInfo " & vbCrLf)
+                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into ComInfo " & ex.Message & vbCrLf)
                 End Try
                 ' This runs after the inner Try, so a row that failed still advances the position
                 ' used in later error lines.
@@ -144,7 +144,7 @@ Partial Public Class frmImportDatabase
                     'here insert items in log
 
                     txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data to ComPortSetting " & vbCrLf)
+                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data to ComPortSetting " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
@@ -189,7 +189,7 @@ Partial Public Class frmImportDatabase
                     'here insert items in log
 
                     txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into FbSetting " & vbCrLf)
+                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into FbSetting " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
@@ -236,7 +236,7 @@ Partial Public Class frmImportDatabase
                     'here insert items in log
 
                     txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GlobalSerivce " & vbCrLf)
+                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GlobalSerivce " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
@@ -282,7 +282,7 @@ Partial Public Class frmImportDatabase
                     'here insert items in log
 
                     txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GlobalSettings " & vbCrLf)
+                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GlobalSettings " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
@@ -325,7 +325,7 @@ Partial Public Class frmImportDatabase
                     'here insert items in log
 
                     txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GtalkSetting " & vbCrLf)
+                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GtalkSetting " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
@@ -370,7 +370,7 @@ Partial Public Class frmImportDatabase
                     'here insert items in log
 
                     txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into Message Parser " & vbCrLf)
+                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into Message Parser " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
