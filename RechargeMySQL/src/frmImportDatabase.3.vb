@@ -17,16 +17,21 @@ Partial Public Class frmImportDatabase
         Dim i = 0
         Dim cmd As MySqlCommand
         Try
-            ' The truncate runs before the Access read. If the select then throws, the MySQL table
-            ' is left empty. In MySQL a truncate commits at once and cannot be rolled back.
-            cmd = New MySqlCommand("truncate table preussdsetting", MySqlCon)
-            cmd.ExecuteNonQuery()
             'reading ussd database from mdb database
             Dim selectcmd As OleDb.OleDbCommand
             ' The order only fixes which index a failed row gets in the log. The insert itself is
             ' positional, so Access column order decides where each value lands.
             selectcmd = New OleDb.OleDbCommand("select * from preussdsetting order by UssdApplication", OledbCon)
             Dim reader As OleDb.OleDbDataReader = selectcmd.ExecuteReader
+            ' The truncate runs after the Access select has succeeded, so a failed select leaves
+            ' the MySQL table as it was. In MySQL a truncate commits at once and cannot be rolled back.
+            cmd = New MySqlCommand("truncate table preussdsetting", MySqlCon)
+            Try
+                cmd.ExecuteNonQuery()
+            Catch
+                reader.Close()
+                Throw
+            End Try
             While reader.Read
                 'inserting to mysql database
                 Try
