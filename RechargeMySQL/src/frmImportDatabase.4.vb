@@ -19,14 +19,13 @@ Partial Public Class frmImportDatabase
             Dim OleDBComm As OleDbCommand
             Dim OleDBReader_member As OleDbDataReader
 
-            ' TRUNCATE empties the target before any source row is read. A rerun therefore cannot
-            ' duplicate rows, but a failed read leaves the table empty. MySQL commits a truncate
-            ' at once, so it cannot be rolled back.
-            MySqlComm = New MySqlCommand("truncate table rechargeapisetting", MySqlCon)
-            MySqlComm.ExecuteNonQuery()
-
             OleDBComm = New OleDbCommand("select * from rechargeapisetting order by SmsApplication", OledbCon)
             OleDBReader_member = OleDBComm.ExecuteReader
+
+            ' TRUNCATE empties the target only once the source query has opened. A rerun therefore
+            ' cannot duplicate rows. MySQL commits a truncate at once, so it cannot be rolled back.
+            MySqlComm = New MySqlCommand("truncate table rechargeapisetting", MySqlCon)
+            MySqlComm.ExecuteNonQuery()
 
             While OleDBReader_member.Read()
 
@@ -44,7 +43,7 @@ Partial Public Class frmImportDatabase
                     ' Each message is inserted at position 0, so the newest entry sits at the top.
                     ' The separator goes in first, so it ends up below its message.
                     txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into RechargeApiSetting " & vbCrLf)
+                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into RechargeApiSetting " & ex.Message & vbCrLf)
                 End Try
 
                 ' Counter rises for every row read, whether or not its insert worked, so the final
