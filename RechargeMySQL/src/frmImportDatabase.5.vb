@@ -55,11 +55,12 @@ Partial Public Class frmImportDatabase
     Private Sub CrDrDetail()
         Dim count = 0
         Dim LockObj As New Object
+        Dim orddr As OleDbDataReader = Nothing
         Try
             Dim cmd As New MySqlCommand("truncate table crdrdetail", MySqlCon)
             cmd.ExecuteNonQuery()
             Dim cmdoledb As New OleDbCommand("select * from crdrdetail", OledbCon)
-            Dim orddr As OleDbDataReader = cmdoledb.ExecuteReader
+            orddr = cmdoledb.ExecuteReader
 
             While orddr.Read
                 Try
@@ -91,6 +92,7 @@ Partial Public Class frmImportDatabase
             txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
             txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into CrDrDetail " & vbNewLine)
         Catch ex As Exception
+            If orddr IsNot Nothing AndAlso Not orddr.IsClosed Then orddr.Close()
             txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
             txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from CrDrDetail " & vbNewLine)
         End Try
