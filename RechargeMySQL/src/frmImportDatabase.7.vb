@@ -9,13 +9,14 @@ Partial Public Class frmImportDatabase
     Private Sub UserInfo()
         Dim i As Object = 0
         Dim buyingLock As New Object
+        Dim d1 As OleDb.OleDbDataReader = Nothing
         Try
             ' TRUNCATE cannot be rolled back in MySQL, so any failure after this point leaves
             ' userinfo empty or only partly filled.
             Dim cmd As New MySqlCommand("truncate table userinfo", MySqlCon)
             cmd.ExecuteNonQuery()
             Dim cmd1 As New OleDb.OleDbCommand("select * from userinfo", OledbCon)
-            Dim d1 As OleDb.OleDbDataReader = cmd1.ExecuteReader()
+            d1 = cmd1.ExecuteReader()
             While d1.Read()
                 Try
                     SyncLock (buyingLock)
@@ -107,6 +108,7 @@ Partial Public Class frmImportDatabase
             txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
             txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into UserInfo " & vbNewLine)
         Catch ex As Exception
+            If d1 IsNot Nothing Then d1.Close()
             ' This is reached if the truncate, the select or a read fails. At that point i holds
             ' the number of rows already read.
             txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
@@ -148,11 +150,12 @@ Partial Public Class frmImportDatabase
     ''' </summary>
     Private Sub Received()
         Dim i As Object = 0
+        Dim d1 As OleDb.OleDbDataReader = Nothing
         Try
             Dim cmd As New MySqlCommand("truncate table received", MySqlCon)
             cmd.ExecuteNonQuery()
             Dim cmd1 As New OleDb.OleDbCommand("select * from received", OledbCon)
-            Dim d1 As OleDb.OleDbDataReader = cmd1.ExecuteReader()
+            d1 = cmd1.ExecuteReader()
             While d1.Read()
                 Try
                     Dim markasviewed As String
@@ -182,6 +185,7 @@ Partial Public Class frmImportDatabase
             txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
             txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into Received " & vbNewLine)
         Catch ex As Exception
+            If d1 IsNot Nothing Then d1.Close()
             txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
             txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from Received " & vbNewLine)
         End Try
