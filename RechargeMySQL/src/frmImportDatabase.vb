@@ -18,12 +18,17 @@ Partial Public Class frmImportDatabase
     ''' </summary>
     Private Sub channelbalance()
         Dim i As Object = 0
+        Dim inserted As Integer = 0
         Try
-            ' Truncation runs first, so a failed Access read leaves the MySQL table empty.
+            ' The Access rows are read in full before truncation, so a failed read leaves the MySQL table intact.
+            Dim SqlCommand1 As OleDbCommand = New OleDbCommand("select * from ChannelBalance order by ChannelId", OledbCon)
+            Dim table1 As New DataTable()
+            Using reader0 As OleDbDataReader = SqlCommand1.ExecuteReader
+                table1.Load(reader0)
+            End Using
             Dim mycommand As New MySqlCommand("truncate table ChannelBalance", MySqlCon)
             mycommand.ExecuteNonQuery()
-            Dim SqlCommand1 As OleDbCommand = New OleDbCommand("select * from ChannelBalance order by ChannelId", OledbCon)
-            Dim reader1 As OleDbDataReader = SqlCommand1.ExecuteReader
+            Dim reader1 As DataTableReader = table1.CreateDataReader()
             While reader1.Read
                 Try
                     ' No column list, so the target needs exactly these 11 columns in the source's
@@ -33,6 +38,7 @@ Partial Public Class frmImportDatabase
                         mycommand.Parameters.AddWithValue("@p" & col, reader1(col))
                     Next
                     mycommand.ExecuteNonQuery()
+                    inserted = inserted + 1
 
                 Catch ex As Exception
                     ' Inserting at 0 puts newest entries on top; the separator goes first so it
@@ -47,7 +53,7 @@ Partial Public Class frmImportDatabase
             reader1.Close()
             txt_log.Text = txt_log.Text.ToString().Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
 
-            txt_log.Text = txt_log.Text.ToString().Insert(0, i & " Rows Inserted into ChannelBalance " & vbCrLf)
+            txt_log.Text = txt_log.Text.ToString().Insert(0, inserted & " Rows Inserted into ChannelBalance " & vbCrLf)
         Catch ex As Exception
             txt_log.Text = txt_log.Text.ToString().Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
 
