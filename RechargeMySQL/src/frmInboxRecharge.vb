@@ -182,6 +182,7 @@ Public Class frmInboxRecharge
     Private Sub WriteText()
         Dim sw As StreamWriter
         sw = New StreamWriter(filename)
+        Try
         ' The header matches the five columns of expquery in order. Changing one means changing
         ' the other.
         sw.WriteLine("Mobile No,Message,Created Date Time,Channel,Read")
@@ -203,9 +204,9 @@ Public Class frmInboxRecharge
                                 a(i) = ""
                             End If
                         Next
-                        str = a(0)
+                        str = CsvField(a(0))
                         For i = 1 To r.FieldCount - 1
-                            str = str & "," & a(i)
+                            str = str & "," & CsvField(a(i))
                         Next
                         sw.WriteLine(str)
                     End While
@@ -213,7 +214,9 @@ Public Class frmInboxRecharge
             End Using
         End Using
 
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -224,9 +227,10 @@ Public Class frmInboxRecharge
     Private Sub WriteExcel()
 
         Dim oXL As Excel.Application
-        Dim oWB As Excel.Workbook
+        Dim oWB As Excel.Workbook = Nothing
         Dim oSheet As Excel.Worksheet
         oXL = New Excel.Application
+        Try
         Dim source As String
         ' vbTextCompare makes the match case-insensitive, so "\bin\Debug" is also stripped and the
         ' Excel folder is found beside the project when run from the build folder.
@@ -261,9 +265,11 @@ Public Class frmInboxRecharge
             End Using
         End Using
         oWB.Save()
-        '***** Release resources *****
-        oWB.Close()
-        oXL.Quit()
+        Finally
+            '***** Release resources *****
+            If oWB IsNot Nothing Then oWB.Close(False)
+            oXL.Quit()
+        End Try
         oSheet = Nothing
         oWB = Nothing
         oXL = Nothing
@@ -526,6 +532,11 @@ Public Class frmInboxRecharge
             Exit Sub
         End If
         If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
+            MsgBox("Enter Details Proper Date for Search.", , "Enter Details")
+            Exit Sub
+        End If
+        Dim dtChk As DateTime
+        If Not DateTime.TryParse(txtdtfrom.Text, dtChk) OrElse Not DateTime.TryParse(txtdtto.Text, dtChk) Then
             MsgBox("Enter Details Proper Date for Search.", , "Enter Details")
             Exit Sub
         End If
