@@ -45,10 +45,12 @@ Public Class frmIncomeTab
             txtPurchase.Enabled = False
             txtSell.Enabled = False
 
-            ' Each array holds 101 entries, indexes 0 to 100, one per grid row including the blank
-            ' new row.
+            ' Each array starts with 101 entries, indexes 0 to 100, one per result row, and grows
+            ' when the search returns more rows.
             Dim userNames(100) As String
             Dim RechargeTotal(100) As String
+            Dim oldPlus As New Dictionary(Of String, String)
+            Dim oldMinus As New Dictionary(Of String, String)
             Dim irow As Integer
             Dim Current_Row As Integer = 0
             Dim dgrowCount As Integer = 0
@@ -62,10 +64,11 @@ Public Class frmIncomeTab
                 For irow = 0 To dgrowCount - 1
 
                     ' Column 5 is "Amount (+)" and column 6 is "Amount (-)". They are kept here
-                    ' because the grid is cleared before the reload. They are put back by row
-                    ' position, not by Service and Type.
-                    userNames(irow) = dgIncomeTab.Rows(irow).Cells(5).Value
-                    RechargeTotal(irow) = dgIncomeTab.Rows(irow).Cells(6).Value
+                    ' because the grid is cleared before the reload. They are put back by Service
+                    ' and Type.
+                    Dim oldKey As String = Convert.ToString(dgIncomeTab.Rows(irow).Cells(0).Value) & vbTab & Convert.ToString(dgIncomeTab.Rows(irow).Cells(1).Value)
+                    oldPlus(oldKey) = dgIncomeTab.Rows(irow).Cells(5).Value
+                    oldMinus(oldKey) = dgIncomeTab.Rows(irow).Cells(6).Value
 
                 Next
             End If
@@ -87,11 +90,9 @@ Public Class frmIncomeTab
                             Using sdr As MySqlDataReader = SqlCmd.ExecuteReader
                                 While sdr.Read
                                     Dim UNames As String = sdr("uname").ToString
-                                    ' Spaces become "_" while the list is built and turn back into
-                                    ' spaces below. Any "_" already stored in a name also comes
-                                    ' back as a space.
+                                    ' Names are added as they are stored, each followed by "|".
                                     If UNames.Contains(" ") Then
-                                        strUNames &= UNames.Replace(" ", "_") & "|"
+                                        strUNames &= UNames & "|"
                                     Else
                                         strUNames &= UNames & "|"
                                     End If
@@ -111,7 +112,7 @@ Public Class frmIncomeTab
                                 While sdr.Read
                                     Dim UNames As String = sdr("uname").ToString
                                     If UNames.Contains(" ") Then
-                                        strUNames &= UNames.Replace(" ", "_") & "|"
+                                        strUNames &= UNames & "|"
                                     Else
                                         strUNames &= UNames & "|"
                                     End If
@@ -120,13 +121,12 @@ Public Class frmIncomeTab
                         End Using
                     End Using
                 End If
-                ' Turns the pipe list into a quoted list and back to spaces. For example "a_b|c|"
+                ' Turns the pipe list into a quoted list. For example "a b|c|"
                 ' becomes "a b','c','", and the split below gives "a b", "c" and a trailing empty
                 ' entry. A single "User" name has no pipe and stays one entry.
                 strUNames = strUNames.Trim
                 strUNames = strUNames.Replace("|", ",")
                 strUNames = strUNames.Replace(",", "','")
-                strUNames = strUNames.Replace("_", " ")
                 ' The grid is cleared before the query runs, so a failure leaves it empty or only
                 ' partly filled.
                 dgIncomeTab.Rows.Clear()
@@ -153,10 +153,17 @@ Public Class frmIncomeTab
                         Using Sdr As MySqlDataReader = SqlCmd.ExecuteReader
                             While Sdr.Read
                                 Current_Row = dgIncomeTab.Rows.Add()
+                                If Current_Row > userNames.GetUpperBound(0) Then
+                                    ReDim Preserve userNames(Current_Row)
+                                    ReDim Preserve RechargeTotal(Current_Row)
+                                End If
                                 dgIncomeTab.Rows(Current_Row).Cells(0).Value = Sdr("Service").ToString
                                 dgIncomeTab.Rows(Current_Row).Cells(1).Value = Sdr("SerType").ToString
                                 dgIncomeTab.Rows(Current_Row).Cells(2).Value = Sdr("Success").ToString
-                                ' In VB Nothing equals "", so rows beyond the earlier grid get
+                                Dim rowKey As String = Sdr("Service").ToString & vbTab & Sdr("SerType").ToString
+                                If oldPlus.ContainsKey(rowKey) Then userNames(Current_Row) = oldPlus(rowKey)
+                                If oldMinus.ContainsKey(rowKey) Then RechargeTotal(Current_Row) = oldMinus(rowKey)
+                                ' In VB Nothing equals "", so rows with no earlier adjustment get
                                 ' "0".
                                 If userNames(Current_Row) = "" Then
                                     dgIncomeTab.Rows(Current_Row).Cells(5).Value = "0"
@@ -203,18 +210,17 @@ Public Class frmIncomeTab
                                     ' from the grid as it stood before this search, and an absent
                                     ' one counts as 0.
                                     If RechargeTotal(Current_Row) <> 0 And userNames(Current_Row) <> 0 Then
-                                        ' An Integer rounds the percentage part to a whole number,
-                                        ' with halves going to even. Only the last branch keeps
-                                        ' the decimals.
-                                        Dim incentiveTotal As Integer = 0
+                                        ' A Decimal keeps the decimals of the percentage part, as
+                                        ' in the last branch.
+                                        Dim incentiveTotal As Decimal = 0
                                         incentiveTotal = ((purchasesellper * dgIncomeTab.Rows(Current_Row).Cells(2).Value) / 100)
                                         dgIncomeTab.Rows(Current_Row).Cells(7).Value = incentiveTotal + (userNames(Current_Row) - RechargeTotal(Current_Row))
                                     ElseIf userNames(Current_Row) <> 0 Then
-                                        Dim incentiveTotal As Integer = 0
+                                        Dim incentiveTotal As Decimal = 0
                                         incentiveTotal = ((purchasesellper * dgIncomeTab.Rows(Current_Row).Cells(2).Value) / 100)
                                         dgIncomeTab.Rows(Current_Row).Cells(7).Value = incentiveTotal + userNames(Current_Row)
                                     ElseIf RechargeTotal(Current_Row) <> 0 Then
-                                        Dim incentiveTotal As Integer = 0
+                                        Dim incentiveTotal As Decimal = 0
                                         incentiveTotal = ((purchasesellper * dgIncomeTab.Rows(Current_Row).Cells(2).Value) / 100)
                                         dgIncomeTab.Rows(Current_Row).Cells(7).Value = incentiveTotal - RechargeTotal(Current_Row)
                                     Else
@@ -234,8 +240,9 @@ Public Class frmIncomeTab
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message.ToString)
         End Try
-        ' Any error above ends the search without a message. These lines run afterwards in every
+        ' Any error above ends the search with a message. These lines run afterwards in every
         ' case and re-enable the inputs.
         btnSrch.Enabled = True
         cmbWalkInUName.Enabled = True
