@@ -178,6 +178,7 @@ Public Class frmIncomeTabEntry
         End If
 
         pos = dgIncomeTab.CurrentRowIndex
+        If pos < 0 Then Exit Sub
         ' Grid columns are read by position (0 to 3) and assume the same column order as the
         ' insert.
         cmbsimapp.Text = dgIncomeTab.Item(pos, 0)
