@@ -31,10 +31,14 @@ Public Class frmInputChannel
                 ' This is set before the update, so InputChannel keeps the new text even if the
                 ' save fails.
                 InputChannel = txtInputChannel.Text
-                ' With no InputChannel row, this updates nothing and the main screen still opens.
+                ' With no InputChannel row, the update changes nothing, so the row is inserted instead.
                 com = New MySqlCommand("Update GlobalSettings  set  Val = @Val where KeyName='InputChannel'", frmcon)
                 com.Parameters.AddWithValue("@Val", txtInputChannel.Text)
-                com.ExecuteNonQuery()
+                If com.ExecuteNonQuery() = 0 Then
+                    com = New MySqlCommand("Insert into GlobalSettings (KeyName, Val) values ('InputChannel', @Val)", frmcon)
+                    com.Parameters.AddWithValue("@Val", txtInputChannel.Text)
+                    com.ExecuteNonQuery()
+                End If
                 MainForm = New frmMain
                 MainForm.Show()
                 Me.Hide()
