@@ -181,9 +181,9 @@ Public Class frmMessageParser
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        ' Delete opens its own connection from ConStr instead of using frmcon1.
+        Dim con1 As MySqlConnection = New MySqlConnection
         Try
-            ' Delete opens its own connection from ConStr instead of using frmcon1.
-            Dim con1 As MySqlConnection = New MySqlConnection
             Dim cmd As MySqlCommand
             If con1.State = ConnectionState.Closed Then
                 con1.ConnectionString = ConStr
@@ -198,6 +198,7 @@ Public Class frmMessageParser
             ShowGrid()
             con1.Close()
         Catch ex As Exception
+            con1.Close()
             MsgBox(ex.Message, , "Error in Delete")
         End Try
     End Sub
@@ -217,7 +218,7 @@ Public Class frmMessageParser
     Private Sub dgsms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgsms.Click
         ' Save is disabled only while browsing, so a grid click never overwrites fields being
         ' added or edited.
-        If cmdsave.Enabled = False Then
+        If cmdsave.Enabled = False AndAlso dgsms.CurrentRowIndex >= 0 Then
             pos = dgsms.CurrentRowIndex
 
             ' Column indexes 0 to 9 follow the column order returned by "Select * from
@@ -260,6 +261,7 @@ Public Class frmMessageParser
         Dim msr As MsgParser
         Dim mydata As MySqlCommand = New MySqlCommand("select * from MessageParser order by Service ", frmcon1)
         mdr = mydata.ExecuteReader
+        MsgParserDictionary.Clear()
         While mdr.Read
 
             key = mdr("Service")
