@@ -137,7 +137,7 @@ Public Class frmOfferSettings
     End Sub
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
         Try
-            Dim con As New MySqlConnection
+            Using con As New MySqlConnection
             con.ConnectionString = ConStr
             If con.State = ConnectionState.Closed Then
                 con.Open()
@@ -145,7 +145,8 @@ Public Class frmOfferSettings
 
             com = New MySqlCommand("delete from offersettings where simapplication=@simapplication", con)
             com.Parameters.AddWithValue("@simapplication", cmbsimapp.Text)
-            com.ExecuteReader()
+            com.ExecuteNonQuery()
+            End Using
             MsgBox("Record Deleted", vbOKOnly, "Delete Record")
             ' Both lookups use lower-cased keys: the service for offers and the short code for
             ' short codes.
