@@ -258,8 +258,11 @@ Public Class frmPaymentCrossCheck
 
     Private Sub cmdsearch_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
         ' Or evaluates both sides. Either box being empty stops the search.
+        Dim dtCheck As Date
         If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
             MsgBox("Enter Date to Search.", , "Enter Details")
+        ElseIf Not Date.TryParse(txtdtfrom.Text, dtCheck) Or Not Date.TryParse(txtdtto.Text, dtCheck) Then
+            MsgBox("Enter a valid Date to Search.", , "Enter Details")
         Else
             flag = False
             ' The base query ends with "where", so the date clause appended below must follow
@@ -273,7 +276,7 @@ Public Class frmPaymentCrossCheck
                     query = query & " and "
                 End If
                 ' Convert.ToDateTime parses by the current culture. Text that does not parse
-                ' throws here, and this handler has no Try. Both ends are compared as 'yyyy-MM-dd'
+                ' is turned away above, before any query is built. Both ends are compared as 'yyyy-MM-dd'
                 ' strings, so BETWEEN includes whole days: 2011-06-01 to 2011-06-03 covers all of
                 ' the 3rd.
                 query = query & " DATE_FORMAT(CreatedDate, '%Y-%m-%d') BETWEEN '" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' AND  '" & Convert.ToDateTime(txtdtto.Text).ToString("yyyy-MM-dd") & "'"
