@@ -89,7 +89,7 @@ Public Class frmPendingRechInfo
             Call CreateColumn("Source", 70)
 
             Dim com As New MySqlCommand(query, frmcon)
-            Dim dr As MySqlDataReader = com.ExecuteReader
+            Using dr As MySqlDataReader = com.ExecuteReader
             While dr.Read
 
 
@@ -261,6 +261,7 @@ Public Class frmPendingRechInfo
             ' Closing the reader frees frmcon for later commands, because a MySQL connection
             ' allows only one open reader at a time.
             dr.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message + vbCrLf + ex.StackTrace, , "Error")
         End Try
@@ -360,10 +361,14 @@ Public Class frmPendingRechInfo
     Private Sub WriteText()
 
         ' An existing file at this path is overwritten.
-        Dim sw As New IO.StreamWriter(filename)
-        sw.WriteLine("SimOrSMS,SendSMS,SMSTo,Service,SerType,Amount,Channel,Status,RequestDuration,ResponseDuration,SimTransID,TransID,SMSText,SMSFrom,CurTime")
+        Using sw As New IO.StreamWriter(filename)
         Dim com As New MySqlCommand(expquery, frmcon)
-        Dim dr As MySqlDataReader = com.ExecuteReader
+        Using dr As MySqlDataReader = com.ExecuteReader
+        str = dr.GetName(0)
+        For i = 1 To dr.FieldCount - 1
+            str = str & "," & dr.GetName(i)
+        Next
+        sw.WriteLine(str)
         While dr.Read
             ' a starts with 6 slots and grows to the reader's field count. It is reused for every
             ' row.
@@ -382,10 +387,13 @@ Public Class frmPendingRechInfo
             sw.WriteLine(str)
         End While
         dr.Close()
+        End Using
         sw.Close()
+        End Using
     End Sub
     Private Sub WriteExcel()
         Dim ECOM As New Microsoft.Office.Interop.Excel.Application
+        Try
 
         Dim dtPath As String = System.Windows.Forms.Application.StartupPath
         ' The "\bin\debug" segment is removed, ignoring case, so a debug build finds the Data
@@ -401,7 +409,6 @@ Public Class frmPendingRechInfo
         Dim excelWorksheet As Microsoft.Office.Interop.Excel.Worksheet
         excelWorksheet = workbook.ActiveSheet
 
-        Try
             com = New MySqlCommand(expquery, frmcon)
             dr = com.ExecuteReader
             ' Data starts on row 2, so row 1 keeps whatever the template holds.
@@ -427,7 +434,12 @@ Public Class frmPendingRechInfo
             ECOM = Nothing
 
         Catch ex As Exception
-
+            MsgBox(ex.Message + vbCrLf + ex.StackTrace, , "Error")
+        Finally
+            If ECOM IsNot Nothing Then
+                ECOM.DisplayAlerts = False
+                ECOM.Quit()
+            End If
         End Try
     End Sub
     Private Sub chkall_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkall.CheckedChanged
@@ -502,7 +514,7 @@ Public Class frmPendingRechInfo
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message + vbCrLf + ex.StackTrace, , "Error")
         End Try
     End Sub
 End Class
