@@ -28,7 +28,7 @@ Public Class frmPersonalizeNotification
             ActiveControl = cmdadd
             flag = False
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
         End Try
     End Sub
     Private Sub ShowGrid()
@@ -84,6 +84,7 @@ Public Class frmPersonalizeNotification
             ShowGrid()
             ObjFunction.CheckPersonalNotificationDetail()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Save")
 
         End Try
     End Sub
