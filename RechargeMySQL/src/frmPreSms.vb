@@ -118,10 +118,9 @@ Public Class frmPreSms
                     flag = False
                     checkAlready()
                     If Not flag Then
-                        ' The insert names no columns, so presms must have exactly these six
-                        ' columns in this order: application, type, format, recipient, amount,
-                        ' active.
-                        Dim cmd As New MySqlCommand("insert into presms values (@smsapplication,@apptype,@smsformat,@smsto,@amount,@smsactive) ", frmcon)
+                        ' The insert names its six columns: application, type, format, recipient,
+                        ' amount, active.
+                        Dim cmd As New MySqlCommand("insert into presms (smsapplication,apptype,smsformat,smsto,RechargeAmt,SmsActive) values (@smsapplication,@apptype,@smsformat,@smsto,@amount,@smsactive) ", frmcon)
                         cmd.Parameters.AddWithValue("@smsapplication", cmbsimapp.Text)
                         cmd.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                         cmd.Parameters.AddWithValue("@smsformat", txtsmsformat.Text)
@@ -218,17 +217,17 @@ Public Class frmPreSms
             ' Only the first matching row is shown if several share a setting name.
             Dim cmd = New MySqlCommand("SELECT * from presms where settingname=@settingname limit 1", frmcon1)
             cmd.Parameters.AddWithValue("@settingname", cmbSettingName.Text)
-            Dim dr As MySqlDataReader = cmd.ExecuteReader()
+            Using dr As MySqlDataReader = cmd.ExecuteReader()
 
             If dr.Read Then
                 cmbsimapp.Text = dr("SmsApplication").ToString
                 cmbapptype.Text = dr("AppType").ToString
                 txtsmsformat.Text = dr("SMSFormat").ToString
                 txtsmsto.Text = dr("SMSTo").ToString
-                txtAmnt.Text = dr("RechargeAmnt").ToString
+                txtAmnt.Text = dr("RechargeAmt").ToString
                 chkSmsAct.Checked = CBool(dr("SmsActive").ToString)
             End If
-            dr.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message.ToString)
         End Try
