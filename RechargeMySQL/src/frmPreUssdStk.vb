@@ -135,6 +135,8 @@ Public Class frmPreUssdStk
                         mysqlcmd.Parameters.AddWithValue("@active", UssdActive)
                         mysqlcmd.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     ' Rows are keyed by application and type; Edit disables both combos so this
@@ -149,6 +151,8 @@ Public Class frmPreUssdStk
                     mysqlcmd.ExecuteNonQuery()
                     MsgBox("Record Updated", , "Update Record")
                 End If
+            Else
+                Exit Sub
             End If
 
             Call frmFunction.UpdPreUssdSettingStk(LCase(cmbsimapp.Text), LCase(cmbapptype.Text))
@@ -213,6 +217,7 @@ Public Class frmPreUssdStk
         If cmdsave.Enabled = True Then
         Else
             pos = dgsms.CurrentRowIndex
+            If pos < 0 OrElse pos >= DirectCast(dgsms.DataSource, DataTable).DefaultView.Count Then Exit Sub
 
             ' Column indexes follow the select * order, so amount is column 4 and the active flag
             ' is column 5.
