@@ -159,6 +159,8 @@ Public Class frmQuantum
                         com.Parameters.AddWithValue("@maxmob", txtMaxMob.Text)
                         com.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     com = New MySqlCommand("update quantum set min=@min,max=@max,AllowedQuantum=@allowed,NotAllowedQuantum=@notallowed,MinMobLength=@minmob,MaxMobLength=@maxmob where ServiceApplication=@app and apptype=@type", frmcon1)
@@ -173,6 +175,8 @@ Public Class frmQuantum
                     com.ExecuteNonQuery()
                     MsgBox("Record Updated", , "Update Record")
                 End If
+            Else
+                Exit Sub
             End If
             ObjFunction.UpdateQuantumDict(Me.cmbsimapp.Text.ToString, Me.cmbapptype.Text.ToString)
             Me.ClearText()
@@ -202,9 +206,9 @@ Public Class frmQuantum
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        ' Delete opens its own connection from ConStr rather than using frmcon1.
+        Dim conn As New MySqlConnection
         Try
-            ' Delete opens its own connection from ConStr rather than using frmcon1.
-            Dim conn As New MySqlConnection
             If conn.State = ConnectionState.Closed Then
                 conn.ConnectionString = ConStr
                 conn.Open()
@@ -219,9 +223,10 @@ Public Class frmQuantum
             CheckQuantumDictionary.Remove(LCase(Me.cmbsimapp.Text) + "+" + LCase(Me.cmbapptype.Text))
             ClearText()
             ShowGrid()
-            conn.Close()
         Catch ex As Exception
             MsgBox(ex.Message, , "Error in Delete")
+        Finally
+            conn.Close()
         End Try
     End Sub
 
@@ -242,6 +247,9 @@ Public Class frmQuantum
         ' Columns 0 to 7 follow the column order returned by "select * from quantum", the same
         ' order the insert writes.
         pos = Me.dgsim.CurrentRowIndex
+        If pos < 0 Then
+            Exit Sub
+        End If
         Me.cmbsimapp.Text = Me.dgsim.Item(pos, 0)
         Me.cmbapptype.Text = Me.dgsim.Item(pos, 1)
         Me.txtMinAmt.Text = Me.dgsim.Item(pos, 2)
