@@ -87,10 +87,10 @@ Public Class frmR_Offer_Calculation
                                 End If
 
                                 If ary(3) <> "" Then
-                                    Dim tot1 As Integer = 0
+                                    Dim tot1 As Decimal = 0
                                     ' The two commission parts are added, e.g. baldot "3" and
                                     ' baldot1 "2" give a commission of "5".
-                                    tot1 = Convert.ToInt16(ary(2)) + Convert.ToInt16(ary(3))
+                                    tot1 = Convert.ToDecimal(ary(2), Globalization.CultureInfo.InvariantCulture) + Convert.ToDecimal(ary(3), Globalization.CultureInfo.InvariantCulture)
                                     ary(2) = tot1.ToString()
                                 End If
                                 dgOffer.Rows(rowind).Cells(2).Value = ary(1).ToString
@@ -202,7 +202,7 @@ Public Class frmR_Offer_Calculation
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message.ToString)
         End Try
     End Sub
 
@@ -291,7 +291,7 @@ Public Class frmR_Offer_Calculation
         Dim ind As Integer = 0
         Dim lastindex As Integer
         Try
-            Dim writ As New StreamWriter(filename)
+            Using writ As New StreamWriter(filename)
             writ.WriteLine("Date,Message,Amount,Commission")
             lastindex = dgOffer.Rows.Count
             If lastindex > 1 Then
@@ -305,8 +305,9 @@ Public Class frmR_Offer_Calculation
                     writ.WriteLine(str)
                 Next
             End If
-            writ.Close()
+            End Using
         Catch ex As Exception
+            Throw
         End Try
 
 
