@@ -126,6 +126,8 @@ Public Class frmReProcess
         Catch ex As Exception
 
             MsgBox(ex.Message & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -244,11 +246,14 @@ Public Class frmReProcess
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
 
+        Dim con As New MySqlConnection
         Try
 
 
             Dim cmd As MySqlCommand
-            Dim con As New MySqlConnection
+            If cmbChannel.Text = "---Select---" Then
+                Exit Sub
+            End If
 
             If (con.State = ConnectionState.Closed) Then
                 con.ConnectionString = ConStr
@@ -287,6 +292,8 @@ Public Class frmReProcess
             con.Close()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
+        Finally
+            con.Close()
         End Try
 
 
@@ -365,6 +372,10 @@ Public Class frmReProcess
 
         Try
             Dim cmd As MySqlCommand
+            If cmbChannel.Text = "---Select---" Then
+                MsgBox("Select a channel.", MsgBoxStyle.OkOnly, "Save")
+                Exit Sub
+            End If
             ' Any context other than "Add" takes the update path. Save is disabled until Add or
             ' Edit sets the context.
             If context = "Add" Then
