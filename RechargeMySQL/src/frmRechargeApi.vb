@@ -114,9 +114,9 @@ Public Class frmRechargeApi
       End If
    End Sub
    Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+      ' Delete opens its own connection from ConStr instead of using frmcon1.
+      Dim con As New MySqlConnection
       Try
-         ' Delete opens its own connection from ConStr instead of using frmcon1.
-         Dim con As New MySqlConnection
          If con.State = ConnectionState.Closed Then
             con.ConnectionString = ConStr
             con.Open()
@@ -125,7 +125,7 @@ Public Class frmRechargeApi
          com.Parameters.AddWithValue("@smsapplication", cmbsimapp.Text)
          com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
          com.Parameters.AddWithValue("@settingname", cmbSettingName.Text)
-         com.ExecuteReader()
+         com.ExecuteNonQuery()
          MsgBox("Record Deleted", , "Delete Record")
          ' The lookup key is the three key fields lowercased and joined with "+": setting "Main",
          ' service "Airtel", type "PP" gives "main+airtel+pp".
@@ -136,6 +136,8 @@ Public Class frmRechargeApi
 
       Catch ex As Exception
          MsgBox(ex.Message, , "Error in Delete")
+      Finally
+         con.Close()
       End Try
    End Sub
    ''' <summary>
@@ -189,6 +191,8 @@ Public Class frmRechargeApi
                   cmd1.Parameters.AddWithValue("@apifrom", txtfrom.Text)
                   cmd1.ExecuteNonQuery()
                   MsgBox("Record Saved", , "Insert Record")
+               Else
+                  Exit Sub
                End If
             Else
                Dim update As New MySqlCommand("update RechargeApiSetting set logic=@logic,url=@url,Uname=@uname,Pword=@pword,ApiFrom=@apifrom where smsapplication=@smsapplication and apptype=@apptype and settingname=@settingname ", frmcon1)
@@ -203,6 +207,9 @@ Public Class frmRechargeApi
                update.ExecuteNonQuery()
                MsgBox("Record Updated", , "Update Record")
             End If
+         Else
+            MsgBox("Select service and app type.", , "Save")
+            Exit Sub
          End If
          ' Refreshes the shared lookup entry for this service, app type and setting name.
          ObjFunction.UpdateApiSettingDict(cmbsimapp.Text.ToString, cmbapptype.Text.ToString, cmbSettingName.Text)
