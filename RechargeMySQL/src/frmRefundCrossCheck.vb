@@ -52,14 +52,15 @@ Public Class frmRefundCrossCheck
         If txtDtFrom.Text = "" Or txtDtTo.Text = "" Then
             MsgBox("Enter Date to Search.", , "Enter Details")
 
+        ElseIf Not IsDate(txtDtFrom.Text) Or Not IsDate(txtDtTo.Text) Then
+            MsgBox("Enter a valid Date to Search.", , "Enter Details")
         ElseIf cmbcredittype.Text = "" Then
             MsgBox("Enter CreditType to Search.", , "Enter Details")
         Else
             If txtAmount.Text = "" Then
                 flag = False
                 query = ""
-                ' Text that Convert.ToDateTime cannot parse throws here, outside any Try, before
-                ' the query runs.
+                ' Text that is not a date is turned away above, before the query runs.
                 searchFrom = Convert.ToDateTime(txtDtFrom.Text).ToString("yyyy-MM-dd")
                 searchTo = Convert.ToDateTime(txtDtTo.Text).ToString("yyyy-MM-dd")
                 searchCreditType = cmbcredittype.Text
@@ -161,7 +162,7 @@ Public Class frmRefundCrossCheck
     End Sub
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click
         ' Reruns the last search with the query and parameters it left behind.
-        ReadFolder()
+        If query <> "" Then ReadFolder()
         Panel3.Hide()
     End Sub
     Private Sub DpFrom_CloseUp(sender As Object, e As System.EventArgs) Handles DpFrom.CloseUp
