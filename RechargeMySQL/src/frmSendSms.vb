@@ -87,6 +87,7 @@ Public Class frmSendSms
                         txtlog(myno) = txtlog(myno).Insert(0, "...End" & Now() & vbCrLf)
                     End If
                 Else
+                    sendmessage = Trim(Msg)
                     'Huawei EC325 SIM module
                     If mysimcomm = "Huawei EC325" Then
                         cmd = "AT$HSMSSD=" & mobileno & "," & sendmessage.Length.ToString & ",0,1"
@@ -241,6 +242,7 @@ Public Class frmSendSms
             txtlog(myno) = txtlog(myno).Insert(0, "Reply :" & totoutput & vbCrLf)
             Return totoutput
         Catch ex As Exception
+            txtlog(myno) = txtlog(myno).Insert(0, "smsExecuteCommand1 : " & ex.Message & Now() & vbCrLf)
             Return ""
         End Try
     End Function
