@@ -27,8 +27,8 @@ Public Class frmSendSmsToUser
             ErrorLogTab = ErrorLogTab.Insert(0, "======================================================================================================")
             ' The gateway template must contain <mobileno> and <message>. For example,
             ' "to=<mobileno>&text=<message>" with number 9876543210 becomes
-            ' "to=9876543210&text=..." with the trimmed message.
-            SendSmsToUserUrl = SendSmsToUserUrl.Replace("<mobileno>", UserCellNo).Replace("<message>", txtsmssend.Text.Trim)
+            ' "to=9876543210&text=..." with the trimmed, URL-encoded message.
+            SendSmsToUserUrl = SendSmsToUserUrl.Replace("<mobileno>", UserCellNo).Replace("<message>", Uri.EscapeDataString(txtsmssend.Text.Trim))
             SendSmsToUser(SendSmsToUserUrl)
             If smsSend = True Then
                 R = R + 1
@@ -47,11 +47,12 @@ Public Class frmSendSmsToUser
             ' This is 20 seconds per number. With 30 users, the click can block the form for up to
             ' 10 minutes.
             request.Timeout = 20000
-            Dim response As WebResponse = request.GetResponse()
+            Using response As WebResponse = request.GetResponse()
             Dim dataStream As Stream = response.GetResponseStream()
             Dim reader As New StreamReader(dataStream)
             Dim responseFromServer As String = reader.ReadToEnd()
             responseFromServer = Trim(responseFromServer)
+            End Using
             ' This is reached only if the request and the full read succeed. The reply text itself
             ' is not checked.
             smsSend = True
