@@ -12,6 +12,7 @@ Public Class frmService_Down
     Dim context, SurChargeActive As String
 
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click
+        GetServiceFromGrid = ""
         ClearText()
         EnableText(False)
         EnableButton(True)
@@ -77,6 +78,7 @@ Public Class frmService_Down
     Private Sub cmdsave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsave.Click
         Try
             Dim r As String = ""
+            flag = False
             ' SurChargeActive is a String, so this stores "1" or "0".
             If chkSurChrgeAct.Checked Then
                 SurChargeActive = 1
@@ -90,6 +92,10 @@ Public Class frmService_Down
                 For Each var As Object In chkLstsimtool.CheckedItems
                     r += var.ToString & ","
                 Next
+                If r = "" Then
+                    MsgBox("Select a service", MsgBoxStyle.OkOnly, "Insert Record")
+                    Exit Sub
+                End If
             Else
                 r = GetServiceFromGrid
             End If
@@ -242,7 +248,7 @@ Public Class frmService_Down
             da3.Fill(t3)
             cmbUser.DataSource = t3
             cmbUser.ValueMember = "Uname"
-            cmbUser.SelectedItem = -1
+            cmbUser.SelectedIndex = -1
             cmbapptype.SelectedIndex = -1
             da3.Dispose()
             da3 = Nothing
