@@ -10,23 +10,28 @@ Public Class frmSetPassword
             lblpword.Text = "Enter Your New Password."
             Exit Sub
         End If
-        Dim s_pword As String = Application.CommonAppDataRegistry.GetValue("MasterPword")
+        Using reg As Microsoft.Win32.RegistryKey = Application.CommonAppDataRegistry
+        Dim s_pword As String = reg.GetValue("MasterPword")
 
 
         If txtOldPword.Text = s_pword Then
             lblpword.Text = ""
-            Application.CommonAppDataRegistry.SetValue("MasterPword", txtNewPword.Text)
-            Application.CommonAppDataRegistry.SetValue("PasswordChange", "True")
+            reg.SetValue("MasterPword", txtNewPword.Text)
+            reg.SetValue("PasswordChange", "True")
             MsgBox("Password Changed Successfully.")
         Else
             lblpword.Text = "Old Password is Wrong."
         End If
+        End Using
 
 
     End Sub
 
     Private Sub frmSetPassword_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim s As Object = Application.CommonAppDataRegistry.GetValue("PasswordChange")
+        Dim s As Object
+        Using reg As Microsoft.Win32.RegistryKey = Application.CommonAppDataRegistry
+            s = reg.GetValue("PasswordChange")
+        End Using
         If s = "False" Then
             lblChangePword.Visible = True
         Else
