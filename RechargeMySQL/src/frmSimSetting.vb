@@ -433,6 +433,7 @@ Public Class frmSimSetting
                 MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
             End Try
         End If
+        frmcon.Close()
     End Sub
 
     Private Sub btncancelPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btncancelPanel.Click
@@ -707,5 +708,6 @@ Public Class frmSimSetting
         Catch ex As Exception
             MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
         End Try
+        frmcon.Close()
     End Sub
 End Class
