@@ -85,6 +85,10 @@ Public Class frmSimTally
                                 min = ar("MinAuto")
                                 max = ar("MaxAuto")
                                 ss = ar("SuccessAmount")
+                                simbal = 0
+                                totalamt = 0
+                                opbal = 0
+                                clbal = 0
 
                                 Try
                                     ' This uses a second connection because the outer reader still
@@ -255,6 +259,8 @@ Public Class frmSimTally
         ' parsed with Convert.ToDateTime.
         If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
             MsgBox("Enter Date to Search.", MsgBoxStyle.OkOnly, "Enter Details")
+        ElseIf Not Date.TryParse(txtdtfrom.Text, New Date) OrElse Not Date.TryParse(txtdtto.Text, New Date) Then
+            MsgBox("Enter a valid Date to Search.", MsgBoxStyle.OkOnly, "Enter Details")
         Else
             flag = False
             ' BETWEEN compares the formatted 'yyyy-MM-dd' strings, which sort in date order
@@ -329,6 +335,7 @@ Public Class frmSimTally
         ' This runs the query again instead of reading the list, so the file reflects the database
         ' at export time.
         Dim writer As New StreamWriter(filename)
+        Try
         writer.WriteLine("Channel" & "," & "Date" & "," & "Opening Bal" & "," & "Closing Bal" & "," & "Total Bal" & "," & "Success Amount" & "," & "Net Amount")
         Using con As New MySqlConnection(ConStr)
             Using cmd As New MySqlCommand(query, con)
@@ -388,7 +395,9 @@ Public Class frmSimTally
                 End Using
             End Using
         End Using
+        Finally
         writer.Close()
+        End Try
         MsgBox("Export Completed")
     End Sub
     Private Sub WriteExcel()
