@@ -19,6 +19,7 @@ Public Class frmSmsBalance
                 If spl <> "" Or spl <> Nothing Then
                     index = CStr(j)
 
+                    Dim firstNew As Integer = Ar.Count
                     opt = spl.Split(",")
                     For Each val As String In opt
                         ' Ar is shared across all entries, so a name already added from an earlier
@@ -29,9 +30,10 @@ Public Class frmSmsBalance
                         End If
                     Next
 
-                    For i = 0 To Ar.Count - 1
+                    For i = firstNew To Ar.Count - 1
                         Dim bt(Ar.Count) As System.Windows.Forms.Button
                         bt(i) = New System.Windows.Forms.Button
+                        bt(i).Tag = index
                         bt(i).Name = "smsCmdBalance" + i.ToString
                         bt(i).Text = Ar.Item(i).ToString
 
@@ -48,12 +50,13 @@ Public Class frmSmsBalance
                 j = j + 1
             Next
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
     Private Sub smsbalanceButtons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim x As String = sender.text
+        index = CStr(sender.Tag)
         ' Button text must contain "("; the trimmed part before it is the SMSApplication key, so
         ' "Airtel (Bal)" looks up "Airtel". Text without "(" makes Substring throw here, before
         ' the Try.
@@ -121,7 +124,8 @@ Public Class frmSmsBalance
 
             Me.Close()
         Catch ex As Exception
-            MsgBox(ex)
+            If smsdr2 IsNot Nothing AndAlso Not smsdr2.IsClosed Then smsdr2.Close()
+            MsgBox(ex.Message)
         End Try
     End Sub
     Function smsExecuteCommand1(ByVal myno As Integer, ByVal str As String, ByVal timeout As Integer) As String
