@@ -77,6 +77,10 @@ Public Class frmSmsTemplate
     End Sub
 
     Private Sub cmdedit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdedit.Click
+        If txtTempName.Text = "" Then
+            MsgBox("Select a template to edit.")
+            Exit Sub
+        End If
         context = "Edit"
         EnableText(True)
         EnableButton(False)
@@ -133,7 +137,7 @@ Public Class frmSmsTemplate
             Dim code As Object = ""
             code = dr("TemplateName")
             flag = False
-            If txtTempName.Text = code Then
+            If String.Compare(txtTempName.Text.TrimEnd(), code.ToString().TrimEnd(), True) = 0 Then
                 MsgBox("Template Name already Exists.")
                 flag = True
             End If
