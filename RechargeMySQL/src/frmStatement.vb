@@ -287,7 +287,7 @@ Partial Public Class frmStatement
     ''' matches the last search at export time.
     ''' </summary>
     Private Sub WriteText()
-        Dim objWriter As New System.IO.StreamWriter(filename)
+        Using objWriter As New System.IO.StreamWriter(filename)
         objWriter.WriteLine("Date/Time,Remark,PaymentBy,Debit,Credit,Balance,Type,Against,RechargeId")
         Using conReader As New MySqlConnection(ConStr)
             Using cmd As New MySqlCommand(query, conReader)
@@ -309,9 +309,9 @@ Partial Public Class frmStatement
                         Next
                         ' str can be reused here because the chosen path was already copied into
                         ' filename.
-                        str = a(0)
+                        str = CsvField(a(0))
                         For i = 1 To myReader.FieldCount - 1
-                            str &= "," & a(i)
+                            str &= "," & CsvField(a(i))
                         Next
                         objWriter.WriteLine(str)
                     End While
@@ -319,10 +319,12 @@ Partial Public Class frmStatement
             End Using
         End Using
         objWriter.Close()
+        End Using
         MsgBox("Export Completed")
     End Sub
     Private Sub WriteExcel()
         Dim excel As New Excel.Application
+        Dim workbook As Excel.Workbook = Nothing
         Try
             Dim Path As String
 
@@ -336,7 +338,7 @@ Partial Public Class frmStatement
             ' The template is copied over the chosen file, overwriting it. Data starts at row 2,
             ' so the template's first row is kept.
             Source.CopyTo(filename, True)
-            Dim workbook As Excel.Workbook = excel.Workbooks.Open(filename)
+            workbook = excel.Workbooks.Open(filename)
             Dim dynoworksheet As Excel.Worksheet = workbook.ActiveSheet
             If query <> "" Then
                 k = 2
@@ -364,18 +366,21 @@ Partial Public Class frmStatement
                 dynoworksheet = Nothing
                 workbook = Nothing
                 excel = Nothing
-                For Each proc In Process.GetProcessesByName("EXCEL")
-                    proc.Kill()
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
                 MsgBox("Export Completed")
             Else
-                For Each proc In Process.GetProcessesByName("EXCEL")
-                    proc.Kill()
-                Next
+                workbook.Close(False)
+                excel.Quit()
                 MsgBox("No Data To Export")
             End If
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace, , "Error")
+            Try
+                If workbook IsNot Nothing Then workbook.Close(False)
+                If excel IsNot Nothing Then excel.Quit()
+            Catch
+            End Try
         End Try
 
     End Sub
