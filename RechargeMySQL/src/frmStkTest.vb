@@ -48,6 +48,7 @@ Public Class frmStkTest
 
         ' Any other selection, including none, takes the Siemens TC35i path. The Wave Com steps
         ' run only after all three setup commands reply OK.
+        Try
         If cmbSimTool.Text = "Wave Com" Then
 
             result = ExecuteCommand1(cnnlnumber, "AT+WIND=15", 50)
@@ -92,7 +93,7 @@ Public Class frmStkTest
                                 End If
                                 If spltempo(0) = "I" Then
                                     txtlogg = txtlogg.Insert(0, "Stk " & StkNumber & " AT+STGR=3,1," & vbCr & spltempo(1) & Chr(26) & vbCrLf)
-                                    result = ExecuteCommand2(cnnlnumber, "AT+STGR=3,1," & spltempo(1) & "", 100)
+                                    result = ExecuteCommand2(cnnlnumber, "AT+STGR=3,1," & vbCr & spltempo(1) & Chr(26), 100)
                                 End If
                                 If spltempo(0) = "RI" Then
                                     ' The extra pause applies only when RI is the very last step.
@@ -169,6 +170,9 @@ Public Class frmStkTest
                 StkNumber += 1
             Next
         End If
+        Catch ex As Exception
+            txtlogg = txtlogg.Insert(0, ex.Message & vbCrLf)
+        End Try
         txtLog.Text = txtlogg
 
         ' The port is closed after every run, including when the Wave Com setup stops early.
@@ -215,18 +219,18 @@ Public Class frmStkTest
 
             response = ""
             Dim res As String = ""
-            ' Waits up to timeout+1 passes of 100 ms, about 10.1 s for a timeout of 100. Only the
-            ' chunk read in this pass is tested for OK, ">" or ERROR, while res keeps every chunk.
+            ' Waits up to timeout+1 passes of 100 ms, about 10.1 s for a timeout of 100. All
+            ' chunks read so far are tested for OK, ">" or ERROR, while res keeps every chunk.
             For i = 0 To timeout
                 Threading.Thread.Sleep(100)
                 response = ComPort(Chnnl).ReadExisting()
-                If response.Contains(vbCrLf & "OK") = True Then
+                If (res & response).Contains(vbCrLf & "OK") = True Then
                     res = res & response
                     Exit For
-                ElseIf response.Contains(vbCrLf & ">") Then
+                ElseIf (res & response).Contains(vbCrLf & ">") Then
                     res = res & response
                     Exit For
-                ElseIf response.Contains("ERROR") Then
+                ElseIf (res & response).Contains("ERROR") Then
                     res = res & response
                     Exit For
                 Else
