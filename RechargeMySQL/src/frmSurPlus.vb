@@ -91,7 +91,7 @@ Public Class frmSurPlus
             da3.Fill(du)
             cmbUser.DataSource = du
             cmbUser.ValueMember = "Uname"
-            cmbUser.SelectedItem = -1
+            cmbUser.SelectedIndex = -1
             cmbsimapp.SelectedIndex = -1
             cmbapptype.SelectedIndex = -1
             da3.Dispose()
@@ -170,6 +170,10 @@ Public Class frmSurPlus
                 For Each checkedItem As Object In chkLstsimtool.CheckedItems
                     str = str & checkedItem.ToString() & ","
                 Next
+                If str = "" Then
+                    MsgBox("Select at least one service.", , "Insert Record")
+                    Exit Sub
+                End If
 
             Else
                 str = GetServiceFromGrid
@@ -307,12 +311,13 @@ Public Class frmSurPlus
                 com.Parameters.AddWithValue("@service", GetServiceFromGrid)
                 com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                 com.Parameters.AddWithValue("@user", cmbUser.Text)
-                com.ExecuteReader()
-                MsgBox("Record Deleted", , "Delete Record")
-                ' The dictionary key is the user as shown, then the service and application type
-                ' in lower case, joined by "+". For example, user "U1", service "X" and type "DTH"
-                ' give "U1+x+dth".
-                SurPlusDictionary.Remove(cmbUser.Text & "+" & LCase(GetServiceFromGrid) & "+" & LCase(cmbapptype.Text))
+                If com.ExecuteNonQuery() > 0 Then
+                    MsgBox("Record Deleted", , "Delete Record")
+                    ' The dictionary key is the user as shown, then the service and application type
+                    ' in lower case, joined by "+". For example, user "U1", service "X" and type "DTH"
+                    ' give "U1+x+dth".
+                    SurPlusDictionary.Remove(cmbUser.Text & "+" & LCase(GetServiceFromGrid) & "+" & LCase(cmbapptype.Text))
+                End If
                 ClearText()
                 ShowGrid()
                 scon.Close()
@@ -326,6 +331,7 @@ Public Class frmSurPlus
         End If
     End Sub
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click
+        GetServiceFromGrid = ""
         ClearText()
         EnableText(False)
         EnableButton(True)
