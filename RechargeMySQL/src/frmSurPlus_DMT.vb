@@ -92,7 +92,7 @@ Public Class frmSurPlus_DMT
             da3.Fill(dt2)
             cmbUser.DataSource = dt2
             cmbUser.ValueMember = "Uname"
-            cmbUser.SelectedItem = -1
+            cmbUser.SelectedIndex = -1
             cmbsimapp.SelectedIndex = -1
             cmbapptype.SelectedIndex = -1
             da3.Dispose()
@@ -125,6 +125,8 @@ Public Class frmSurPlus_DMT
             cmbsimapp.Enabled = False
             cmbapptype.Enabled = False
             cmbUser.Enabled = False
+            txtMinAmnt.Enabled = False
+            txtMaxAmnt.Enabled = False
             txtComission.Focus()
         End If
     End Sub
@@ -230,7 +232,7 @@ Public Class frmSurPlus_DMT
                 If context = "Add" Then
                     flag = False
                     Call checkAlready(ApplicableServices)
-                    If flag = False Then
+                    If flag = False AndAlso ApplicableServices <> "" Then
                         com = New MySqlCommand("insert into SurPlus_DMT values (@user,@service,@apptype,@flat,@per,@comm,@minval,@maxval,@active) ", frmcon1)
                         AddSurPlusParameters(com, ApplicableServices, flat, per)
                         com.ExecuteNonQuery()
@@ -316,6 +318,7 @@ Public Class frmSurPlus_DMT
         Call ClearText()
         Call EnableText(False)
         Call EnableButton(True)
+        GetServiceFromGrid = ""
         Call ShowGrid()
         Label1.Focus()
     End Sub
