@@ -69,7 +69,7 @@ Partial Public Class frmUpdateTran
             totpg = CInt(Fix(TotRow / LimitCount))
         End If
         count = LimitCount
-        If count > 0 Then lblrec.Text = "1 To & " & count
+        If count > 0 Then lblrec.Text = If(TotRow > 0, "1 To " & Math.Min(count, TotRow), "0 To 0")
     End Sub
     Private Sub frmRecharge_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SwitchFlag = False
