@@ -81,7 +81,7 @@ Partial Public Class frmUpdateTran
         ' Holds indices 0 to 21. Each row of expquery fills 21 of them, matching the 21 header
         ' names.
         Dim objArray(21) As String
-        Dim objWriter As IO.StreamWriter
+        Dim objWriter As IO.StreamWriter = Nothing
         Try
             objWriter = New IO.StreamWriter(filename)
             objWriter.WriteLine("MobileNo,Service,Recharge,Amount,Channel,Status,ChannelBalance,SimBalance,RequestDuration,ResponseDuration,SimTransID,TransID,SMSText,SMSFrom,CurTime,UserName,Source,SendSMS, Smsto,IpAddress,Auth_key")
@@ -101,9 +101,9 @@ Partial Public Class frmUpdateTran
                                     objArray(i) = ""
                                 End If
                             Next
-                            str = objArray(0)
+                            str = CsvField(objArray(0))
                             For i = 1 To r.FieldCount - 1
-                                str = str & "," & objArray(i)
+                                str = str & "," & CsvField(objArray(i))
                             Next
                             objWriter.WriteLine(str)
                         End While
@@ -112,12 +112,15 @@ Partial Public Class frmUpdateTran
             End Using
             objWriter.Close()
         Catch ex As Exception
-
+            Throw
+        Finally
+            If objWriter IsNot Nothing Then objWriter.Close()
         End Try
 
     End Sub
     Private Sub WriteExcel()
         Dim excel As New Microsoft.Office.Interop.Excel.Application
+        Dim wb1 As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Try
             ' When run from bin\Debug (any case), the template folder is looked up two levels up
             ' in the project folder. Otherwise it is looked up under the startup path.
@@ -132,7 +135,7 @@ Partial Public Class frmUpdateTran
             ' The template is copied over the chosen file, replacing any existing file, and rows
             ' are then filled into that copy.
             f1.CopyTo(filename, True)
-            Dim wb1 As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Open(filename)
+            wb1 = excel.Workbooks.Open(filename)
             Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = wb1.ActiveSheet
             ' Data starts at row 2, so row 1 keeps whatever the template holds.
             k = 2
@@ -164,13 +167,13 @@ Partial Public Class frmUpdateTran
             sheet = Nothing
             wb1 = Nothing
             excel = Nothing
-            Dim prcs() As Process = Process.GetProcessesByName("EXCEL")
-            Dim prc As Process
-            For Each prc In prcs
-                prc.Kill()
-            Next
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            Throw
+        Finally
+            If wb1 IsNot Nothing Then wb1.Close(False)
+            If excel IsNot Nothing Then excel.Quit()
         End Try
     End Sub
 
