@@ -28,19 +28,20 @@ Partial Public Class frmUpdateTran
                     ' status text.
                     If LCase(status) = LCase("Timeout") Then
                         DrCrossCheck = False
-                        ' The refund runs before the balance and status updates. An exception in
+                        ' The refund runs after the balance and status updates, before they are
+                        ' committed. An exception in
                         ' any row ends the loop there, leaves earlier rows applied and skips
                         ' ReadFolder.
-                        Call ObjFunction.CreditDebitWithBalance("Dr", drNo, "Refund", "", CDec(Value), reqNo & "*" & crNo & "*" & Value, no)
                         Dim Con As New MySqlConnection(ConStr1)
                         Using (Con)
                             Con.Open()
-                            Using Com40 As New MySqlCommand("update ChannelBalance set Balance = Balance + " & Value & " where ChannelId = @chnl", Con)
+                            Dim Tx As MySqlTransaction = Con.BeginTransaction()
+                            Using Com40 As New MySqlCommand("update ChannelBalance set Balance = Balance + " & Value & " where ChannelId = @chnl", Con, Tx)
                                 Com40.Parameters.AddWithValue("@chnl", chnl)
                                 Com40.ExecuteNonQuery()
                             End Using
 
-                            Using Com41 As New MySqlCommand("update  rechargetable  set smstext='Manually',status='Failed' where channel=@chnl and autono=" & no, Con)
+                            Using Com41 As New MySqlCommand("update  rechargetable  set smstext='Manually',status='Failed' where channel=@chnl and autono=" & no, Con, Tx)
                                 Com41.Parameters.AddWithValue("@chnl", chnl)
                                 Com41.ExecuteNonQuery()
                             End Using
@@ -50,7 +51,7 @@ Partial Public Class frmUpdateTran
                             Try
                                 ' Values are positional and must follow the notify table's column
                                 ' order.
-                                Using Com41 As New MySqlCommand("insert into notify values (" & no & ", false, '' )", Con)
+                                Using Com41 As New MySqlCommand("insert into notify values (" & no & ", false, '' )", Con, Tx)
                                     Com41.ExecuteNonQuery()
                                 End Using
                             Catch ex As Exception
@@ -59,6 +60,8 @@ Partial Public Class frmUpdateTran
                                 ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while Operation Failed :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
                                 ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                             End Try
+                            Call ObjFunction.CreditDebitWithBalance("Dr", drNo, "Refund", "", CDec(Value), reqNo & "*" & crNo & "*" & Value, no)
+                            Tx.Commit()
                         End Using
 
 
@@ -124,7 +127,7 @@ Partial Public Class frmUpdateTran
         Try
             Display(recharge_info_channel_no)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -170,7 +173,7 @@ Partial Public Class frmUpdateTran
         End Using
 
         ' The upper bound is fixed at the first count, while DrCr drops by one per pass. With 5
-        ' rows today the windows are rows 5-4-3, then 3-2-1, then 2-1. Passes do nothing once DrCr
+        ' rows today the windows are rows 5-4-3, then 4-3-2, then 3-2-1. Passes do nothing once DrCr
         ' reaches 2.
         For i = 0 To DrCr - 1
             If DrCr > 2 Then
@@ -179,7 +182,7 @@ Partial Public Class frmUpdateTran
                     ' oldest of the three.
                     query = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & DrCr & ") as t1 where Channel=@chnl order by autono desc limit 3"
                 Else
-                    query = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & DrCr - 1 & ") as t1 where Channel=@chnl order by autono desc limit 3"
+                    query = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & DrCr & ") as t1 where Channel=@chnl order by autono desc limit 3"
                 End If
 
                 right = 0
@@ -240,6 +243,8 @@ Partial Public Class frmUpdateTran
                             tempAmount = amountarr(2) - crarr(1)
                             ' left stays 0, so left + 1 always names the middle, Timeout row.
                             Call UpdToSuccess(tempAmount, autonoarr(left + 1))
+                        Else
+                            cntNotTaken = cntNotTaken + 1
                         End If
 
                     ElseIf amountarr(2) = Val(amountarr(0)) + Val(crarr(0)) Then
@@ -253,6 +258,8 @@ Partial Public Class frmUpdateTran
                             DrCrossCheck = False
                             Call ObjFunction.CreditDebitWithBalance("Dr", tranDateArr(left + 1), "Refund", "", CDec(crarr(left + 1)), drarr(left + 1) & "*" & checkFlag(left + 1) & "*" & crarr(left + 1), autonoarr(left + 1))
                             Call UpdToFailed(tempAmount, autonoarr(left + 1), crarr(left + 1), chnl)
+                        Else
+                            cntNotTaken = cntNotTaken + 1
                         End If
                     End If
                 End If

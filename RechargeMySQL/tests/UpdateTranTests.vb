@@ -203,6 +203,18 @@ Public Class UpdateTranTests
             Click(button)
             Assert.StartsWith("Auto Correction done for 0 Slots", Messages.Last())
         Next
+        ' With seven rows the scan slides one row at a time, so the Timeout in the second window is
+        ' offered; the answer No is counted.
+        Dim later = Rows(("Success", 5, 1000), ("Timeout", 30, 0), ("Success", 10, 960), ("Success", 1, 0))
+        Answer = DialogResult.No
+        Try
+            Messages.Clear()
+            Click(Function(f) f.btnSyn)
+        Finally
+            Answer = DialogResult.Yes
+        End Try
+        Assert.Equal("Timeout", Status(later(1)))
+        Assert.Equal("Auto Correction done for 1 Slots" & vbCrLf & vbCrLf & "Decision Taken on 0 out of 1" & vbCrLf & vbCrLf & "Decision Not Taken on 1 out of 1", Messages.Last())
     End Sub
 
     <Fact>
