@@ -754,14 +754,12 @@ Public Class frmDailyStatement
                 oBook = Nothing
                 Appexcel = Nothing
                 MsgBox("Export Completed")
-                For Each proc In System.Diagnostics.Process.GetProcessesByName("EXCEL")
-                    proc.Kill()
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
             Else
                 MsgBox("No Data To Export")
-                For Each proc In System.Diagnostics.Process.GetProcessesByName("EXCEL")
-                    proc.Kill()
-                Next
+                oBook.Close(False)
+                Appexcel.Quit()
             End If
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, , "Error")

@@ -385,16 +385,12 @@ Public Class frmDailyUsageDateWise
                 ofilepath = Nothing
                 appExcel = Nothing
                 MsgBox("Export Completed")
-                Dim prw As Process() = Process.GetProcessesByName("EXCEL")
-                For Each proc In prw
-                    proc.Kill()
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
             Else
                 MsgBox("No Data To Export")
-                Dim prw As Process() = Process.GetProcessesByName("EXCEL")
-                For Each proc In prw
-                    proc.Kill()
-                Next
+                ofilepath.Close(False)
+                appExcel.Quit()
             End If
 
         Catch ex As Exception

@@ -355,11 +355,8 @@ Public Class frmR_Offer_Calculation
             wksht = Nothing
             book = Nothing
             app = Nothing
-            ' This ends every process named EXCEL, not only the instance created here.
-            Dim excelProcs() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName("EXCEL")
-            For Each procinst As System.Diagnostics.Process In excelProcs
-                procinst.Kill()
-            Next
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
 
 
         Catch ex As Exception

@@ -503,28 +503,18 @@ Public Class frmSimTally
                 oBooks = Nothing
                 oExcel = Nothing
                 MsgBox("Export Completed")
-                ' GetProcessesByName returns every running process named EXCEL, not only the
-                ' instance created above.
-                For Each proc In Process.GetProcessesByName("EXCEL")
-                    proc.Kill()
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
             Else
                 MsgBox("No Data To Export")
-                For Each proc In Process.GetProcessesByName("EXCEL")
-                    proc.Kill()
-                Next
+                oBooks.Close(False)
+                oExcel.Quit()
             End If
         Catch ex As Exception
-            For Each proc In Process.GetProcessesByName("EXCEL")
-                proc.Kill()
-            Next
+            If oExcel IsNot Nothing Then oExcel.Quit()
             MsgBox(ex.Message & vbNewLine & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
         End Try
     End Sub
-    ''' <summary>
-    ''' Each "For Each proc" loop below assigns to this field, because no local of that name is
-    ''' declared.
-    ''' </summary>
     Private proc As Process
     Private Sub canceltool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles canceltool.Click
         ' This restores the default view of today's figures, the same query as on load.

@@ -177,18 +177,12 @@ Partial Public Class frmUser
                 ws = Nothing
                 wb = Nothing
                 app = Nothing
-                ' This ends every process named EXCEL on the machine, including workbooks opened
-                ' outside this form.
-                Dim ProcessList() As Process = System.Diagnostics.Process.GetProcessesByName("EXCEL")
-                For Each proc In ProcessList
-                    proc.Kill()
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
                 MsgBox("Export Completed")
             Else
-                Dim ProcessList() As Process = System.Diagnostics.Process.GetProcessesByName("EXCEL")
-                For Each proc In ProcessList
-                    proc.Kill()
-                Next
+                wb.Close(False)
+                app.Quit()
                 MsgBox("No Data To Export")
             End If
         Catch ex As Exception

@@ -321,18 +321,12 @@ Public Class frmUserSearch
                 ws = Nothing
                 wb = Nothing
                 xlApp = Nothing
-                Dim MyProcesses() As Process
-                MyProcesses = Process.GetProcessesByName("EXCEL")
-                For Each proc In MyProcesses
-                    proc.Kill()
-                Next
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
                 MsgBox("Export Completed")
             Else
-                Dim MyProcesses() As Process
-                MyProcesses = Process.GetProcessesByName("EXCEL")
-                For Each proc In MyProcesses
-                    proc.Kill()
-                Next
+                wb.Close(False)
+                xlApp.Quit()
                 MsgBox("No Data To Export")
             End If
         Catch exp As Exception
