@@ -183,11 +183,11 @@ Public Class frmExtra_Message_Parser
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim OConn As New MySqlClient.MySqlConnection
         Try
             Dim cmdsave As MySqlClient.MySqlCommand
             ' Delete uses its own connection built from ConStr and closes it afterwards. The
             ' shared connections used elsewhere are not involved.
-            Dim OConn As New MySqlClient.MySqlConnection
             If OConn.State = ConnectionState.Closed Then
                 OConn.ConnectionString = ConStr
                 OConn.Open()
@@ -205,6 +205,8 @@ Public Class frmExtra_Message_Parser
             OConn.Close()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
+        Finally
+            OConn.Close()
         End Try
     End Sub
 

@@ -159,8 +159,8 @@ Public Class frmPersonalizeNotification
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim conNew As MySqlConnection = New MySqlConnection
         Try
-            Dim conNew As MySqlConnection = New MySqlConnection
             If conNew.State = ConnectionState.Closed Then
                 conNew.ConnectionString = ConStr
                 conNew.Open()
@@ -175,6 +175,8 @@ Public Class frmPersonalizeNotification
             conNew.Close()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
+        Finally
+            conNew.Close()
         End Try
     End Sub
     Public Sub checkAlready()

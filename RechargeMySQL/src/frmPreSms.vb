@@ -160,9 +160,9 @@ Public Class frmPreSms
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim cn As New MySqlConnection
         Try
             Dim cmd As MySqlCommand
-            Dim cn As New MySqlConnection
             If cn.State = ConnectionState.Closed Then
                 cn.ConnectionString = ConStr
                 cn.Open()
@@ -182,6 +182,8 @@ Public Class frmPreSms
             cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message, , "Error in Delete")
+        Finally
+            cn.Close()
         End Try
     End Sub
 

@@ -114,8 +114,8 @@ Public Class frmSimSetting
         End If
     End Sub
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim frmcon As New MySqlConnection
         Try
-            Dim frmcon As New MySqlConnection
             If frmcon.State = ConnectionState.Closed Then
                 frmcon.ConnectionString = ConStr
                 frmcon.Open()
@@ -134,6 +134,8 @@ Public Class frmSimSetting
             frmcon.Close()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
+        Finally
+            frmcon.Close()
         End Try
     End Sub
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click

@@ -172,8 +172,8 @@ Public Class frmUssdSetting
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim conn As New MySql.Data.MySqlClient.MySqlConnection
         Try
-            Dim conn As New MySql.Data.MySqlClient.MySqlConnection
             Dim cmd As MySql.Data.MySqlClient.MySqlCommand
             If conn.State = ConnectionState.Closed Then
                 ' Uses its own connection built from ConStr rather than frmcon1.
@@ -195,6 +195,8 @@ Public Class frmUssdSetting
             conn.Close()
         Catch ex As Exception
             MsgBox(ex.Message, , "Error in Delete")
+        Finally
+            conn.Close()
         End Try
     End Sub
 

@@ -129,8 +129,8 @@ Public Class frmZalnoLio
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim cn As New MySqlConnection
         Try
-            Dim cn As New MySqlConnection
             If cn.State = ConnectionState.Closed Then
                 cn.ConnectionString = ConStr
                 cn.Open()
@@ -150,6 +150,8 @@ Public Class frmZalnoLio
             cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message, , "Error in Delete")
+        Finally
+            cn.Close()
         End Try
     End Sub
 

@@ -141,8 +141,8 @@ Public Class frmoffer_cross_check_active
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim conn As New MySqlConnection
         Try
-            Dim conn As New MySqlConnection
             conn.ConnectionString = ConStr
             If conn.State = ConnectionState.Closed Then conn.Open()
             Dim cmd As New MySqlCommand("delete from offer_cross_check_active where service=@service", conn)
@@ -156,6 +156,8 @@ Public Class frmoffer_cross_check_active
             ShowGrid()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
+        Finally
+            conn.Close()
         End Try
     End Sub
 
