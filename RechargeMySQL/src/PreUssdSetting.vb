@@ -223,6 +223,7 @@ Public Class PreUssdSetting
         ' typed values.
         If cmdsave.Enabled = False Then
             pos = dgsms.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Grid columns follow the table order from the select: 0 application, 1 type, 2
             ' format, 3 pause, 4 amount, 5 active.
             cmbsimapp.Text = dgsms.Item(pos, 0)

@@ -332,6 +332,7 @@ Public Class frmExtraCommision
         ' overwrite the values being typed.
         If cmdsave.Enabled = False Then
             pos = dgsms.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Grid cells are read by position 0 to 7, so this depends on the column order that
             ' select * returns from extracommision.
             cmbUser.Text = dgsms.Item(pos, 0)

@@ -225,6 +225,7 @@ Public Class frmExtra_Message_Parser
             If Not cmdsave.Enabled Then
                 Dim rowindex As Integer
                 rowindex = Me.dgsms.CurrentRowIndex
+                If rowindex < 0 Then Exit Sub
                 str = dgsms.Item(rowindex, 0)
                 ' The "Channel" prefix is put back so the text matches the entries built by
                 ' ChannelLoad.

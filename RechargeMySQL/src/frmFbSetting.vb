@@ -224,6 +224,7 @@ Public Class frmFbSetting
         ' Row clicks fill the fields only while Save is disabled, so a click during add or edit
         ' cannot overwrite typed values.
         pos = dgsms.CurrentRowIndex()
+        If pos < 0 Then Exit Sub
         ' Columns 0 to 5 follow the table's column order from "select *": setting name, service,
         ' type, format, to, from.
         cmbSettingName.Text = dgsms.Item(pos, 0)

@@ -157,6 +157,7 @@ Public Class frmGeneralApiResponseSeeting
         ' that has not been saved.
         If cmdsave.Enabled = False Then
             pos = dgsim.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Item takes (row, column); column 0 is keyword, 1 is channel number, 2 is Api from,
             ' matching the insert order.
             txtKeyWord.Text = dgsim.Item(pos, 0).ToString

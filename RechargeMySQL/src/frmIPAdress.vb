@@ -153,6 +153,7 @@ Public Class frmIPAdress
         ' Copy the clicked row only while browsing, so an address being typed is not overwritten.
         If cmdsave.Enabled = False Then
             pos = dgip.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             txtip.Text = dgip.Item(pos, 0)
         End If
     End Sub

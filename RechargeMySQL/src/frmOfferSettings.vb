@@ -172,6 +172,7 @@ Public Class frmOfferSettings
         ' input.
         If cmdsave.Enabled = False Then
             pos = dgsim.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Columns 0 to 2 follow the select * column order.
             cmbsimapp.Text = dgsim(pos, 0)
             txtshortcode.Text = dgsim(pos, 1)

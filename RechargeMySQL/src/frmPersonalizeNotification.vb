@@ -144,6 +144,7 @@ Public Class frmPersonalizeNotification
         ' Grid clicks are ignored while editing so they cannot overwrite unsaved input.
         If cmdsave.Enabled = True Then Exit Sub
         pos = Me.dguserNdealer.CurrentRowIndex
+        If pos < 0 Then Exit Sub
         ' Columns are read by position from the select * grid: 0 name, 1 success, 2 fail, 3
         ' source.
         Me.cmbDealer.Text = dguserNdealer.Item(pos, 0)

@@ -256,6 +256,7 @@ Public Class frmPreSms
         ' never overwrites input being edited.
         If cmdsave.Enabled = False Then
             pos = dgsms.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Cells are read by position, so this relies on the grid's "select *" column order:
             ' application, type, format, recipient, amount, active.
             cmbsimapp.Text = dgsms.Item(pos, 0)

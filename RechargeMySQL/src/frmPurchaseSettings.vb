@@ -184,6 +184,7 @@ Public Class frmPurchaseSettings
             Exit Sub
         End If
         pos = dgPurchaseSettings.CurrentRowIndex
+        If pos < 0 Then Exit Sub
         ' Column 0 is the operator and column 1 the keyword, following the table's column order
         ' from select *.
         txtOperator.Text = dgPurchaseSettings.Item(pos, 0)

@@ -204,6 +204,7 @@ Public Class frmReProcess
             ' On an empty grid this index is -1, Item throws, and the empty Catch leaves the
             ' fields as they were.
             pos = dgReProcess.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' The indexes 0 to 16 follow the column order of "select * from ReProcess", which is
             ' the insert's value order. Adding or reordering table columns shifts every index
             ' below.

@@ -101,6 +101,7 @@ Public Class frmRechargeApi
       ' being edited.
       If cmdsave.Enabled = False Then
          pos = dgsms.CurrentRowIndex
+         If pos < 0 Then Exit Sub
          ' Grid columns are read by position: 0 setting name, 1 service, 2 app type, 3 logic, 4
          ' url, 5 user name, 6 password, 7 sender ID. The table's column order must stay the same.
          cmbSettingName.Text = dgsms.Item(pos, 0).ToString()

@@ -94,6 +94,7 @@ Public Class frmService
             ' keeps typed text. Columns 0 and 1 follow the table's column order.
             If cmdsave.Enabled = False Then
                 pos = Me.dguser.CurrentRowIndex
+                If pos < 0 Then Exit Sub
                 Me.txtService.Text = Me.dguser.Item(pos, 0)
                 Me.txtShortName.Text = Me.dguser.Item(pos, 1)
 

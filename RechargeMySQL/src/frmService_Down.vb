@@ -267,6 +267,7 @@ Public Class frmService_Down
         If cmdsave.Enabled = False Then
             Dim selrow As Integer
             selrow = dgsms.CurrentRowIndex
+            If selrow < 0 Then Exit Sub
             ' Columns 0 to 3 are user, service, app type and active, matching the insert order.
             cmbUser.Text = dgsms.Item(selrow, 0)
             GetServiceFromGrid = dgsms.Item(selrow, 1)

@@ -105,6 +105,7 @@ Public Class frmSimSetting
         ' on simsetting.
         If cmdsave.Enabled = False Then
             pos = dgsim.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             cmbSettingName.Text = dgsim.Item(pos, 0)
             cmbsimapp.Text = dgsim.Item(pos, 1)
             cmbapptype.Text = dgsim.Item(pos, 2)

@@ -51,6 +51,7 @@ Public Class frmSmsTemplate
 
         Else
             pos = dgTemplate.CurrentRowIndex
+            If pos < 0 Then Exit Sub
 
             ' Column 0 is read as the name and column 1 as the value, relying on the column order
             ' returned by select *.

@@ -353,6 +353,7 @@ Public Class frmSurPlus
         ' typed values are not overwritten.
         If Not cmdsave.Enabled Then
             pos = dgsms.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             cmbUser.Text = dgsms.Item(pos, 0)
             GetServiceFromGrid = CStr(dgsms.Item(pos, 1))
             cmbapptype.Text = CStr(dgsms.Item(pos, 2))

@@ -338,6 +338,7 @@ Public Class frmSurPlus_DMT
         ' fields being typed.
         If cmdsave.Enabled = False Then
             pos = dgsms.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             cmbUser.Text = dgsms.Item(pos, 0)
             GetServiceFromGrid = dgsms.Item(pos, 1)
             cmbapptype.Text = dgsms.Item(pos, 2)

@@ -121,6 +121,7 @@ Partial Public Class frmUser
         If cmdsave.Enabled = False Then
             GetBal = ""
             pos = dguser.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Grid column indexes follow the column order of the select in ShowGrid and cmdcancel,
             ' with index 10 (CreatedDate) skipped; reordering that select breaks every line below.
             ' Column 1 is Uid and lands in txtpass.

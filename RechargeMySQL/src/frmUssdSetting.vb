@@ -217,6 +217,7 @@ Public Class frmUssdSetting
         ' being added or edited.
         If cmdsave.Enabled = False Then
             pos = dgsms.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Indexes 0 to 5 follow the column order of the local ussdsetting table as returned by
             ' select *: settingname, ussdapplication, apptype, smsformat, smsfrom, pausesetting.
             cmbSettingName.Text = dgsms.Item(pos, 0)

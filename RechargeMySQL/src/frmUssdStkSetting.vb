@@ -307,6 +307,7 @@ Public Class frmUssdStkSetting
         ' not overwrite what was typed.
         If cmdsave.Enabled = False Then
             pos = dgsms.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Fields are read by position from the "select *" result, so indexes 0 to 17 follow
             ' the table's column order, the same order the insert in cmdsave_Click uses. Moving a
             ' column shifts every field below it.

@@ -208,6 +208,7 @@ Public Class frmYahooSetting
     Private Sub dgsms_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgsms.Click
         If cmdsave.Enabled = False Then
             pos = dgsms.CurrentRowIndex
+            If pos < 0 Then Exit Sub
             ' Columns 0 to 5 rely on the select * column order: settingname, smsapplication,
             ' apptype, smsformat, smsto, smsfrom.
             cmbSettingName.Text = CStr(dgsms.Item(pos, 0))

@@ -117,6 +117,7 @@ Public Class frmZalnoLio
             Exit Sub
         End If
         pos = dgsms.CurrentRowIndex
+        If pos < 0 Then Exit Sub
         ' Column indexes follow the table's column order: setting name, service, application type,
         ' provider name, mobile, PIN, sender ID.
         cmbSettingName.Text = dgsms.Item(pos, 0).ToString
