@@ -247,6 +247,7 @@ Public Class frmComplain
     End Sub
 
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
+        If (txtdtfrom.Text <> "" And Not IsDate(txtdtfrom.Text)) Or (txtdtto.Text <> "" And Not IsDate(txtdtto.Text)) Then MsgBox("Enter a valid Date to Search.", , "Enter Details") : Exit Sub
         ' A search is rejected only when both date boxes are empty. One date on its own adds no
         ' date clause.
         If txtdtfrom.Text = "" And txtdtto.Text = "" Then

@@ -266,9 +266,13 @@ Public Class frmCrossDebitCheck
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
         ' checkrecords sets the query and total first, then ReadFolder loads the rows with that
         ' query.
-        checkrecords()
-        Panel1.Visible = False
-        ReadFolder()
+        Try
+            checkrecords()
+            Panel1.Visible = False
+            ReadFolder()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub cmdcancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdcancel.Click
@@ -319,8 +323,12 @@ Public Class frmCrossDebitCheck
     End Sub
     Private Sub canceltool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles canceltool.Click
         ' This reloads with the dates still in the text boxes, i.e. the last search range.
-        checkrecords()
-        ReadFolder()
+        Try
+            checkrecords()
+            ReadFolder()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
     Private Sub btnclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnclose.Click
         Me.Close()

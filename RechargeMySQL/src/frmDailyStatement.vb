@@ -557,15 +557,16 @@ Public Class frmDailyStatement
     End Sub
 
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
+        If (txtdtfrom.Text <> "" And Not IsDate(txtdtfrom.Text)) Or (txtdtto.Text <> "" And Not IsDate(txtdtto.Text)) Then MsgBox("Enter a valid Date to Search.", , "Enter Details") : Exit Sub
         ' Both date boxes must be filled. The search reads the text boxes, not the pickers.
         If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
             MsgBox("Enter Date to Search.", , "Enter Details")
             Exit Sub
         End If
         ' The NAME condition is always added. An empty user name matches only rows whose NAME is
-        ' empty. Convert.ToDateTime parses the box text with the current culture, and text it
-        ' cannot parse throws here, outside any Try. Switch is read now, so the table in effect at
-        ' this moment is fixed into query.
+        ' empty. Convert.ToDateTime parses the box text with the current culture; text it cannot
+        ' parse was turned away above. Switch is read now, so the table in effect at this moment
+        ' is fixed into query.
         query = "SELECT DATE_FORMAT(DATE, '%Y-%m-%d') AS DateWise,SUBSTRING_INDEX(GROUP_CONCAT(CAST(OpeningBalance AS CHAR) ORDER BY DATE), ',', 1 ) AS OpenBalance,SUM(IF(TransType='Dr' AND TYPE='Recharge' ,Amnt,0)) AS 'Recharge(-)',SUM(IF(TransType='Cr' AND TYPE='Balance',Amnt,0)) AS 'PayMent(+)' ,SUM(IF(TransType='Dr' AND TYPE='Balance',Amnt,0)) AS 'Payment(-)',SUM(IF(TransType='Cr' AND TYPE='Revert',Amnt,0)) AS 'Revert(+)',SUM(IF(TransType='Dr' AND TYPE='Revert',Amnt,0 )) AS 'Revert(-)', SUM(IF(TransType='Cr' AND TYPE='Refund',Amnt,0 )) AS 'Refund(+)', SUM(IF(TransType='Dr' AND TYPE='Refund',Amnt,0)) AS 'Refund(-)', SUBSTRING_INDEX(GROUP_CONCAT(CAST(ClosingBalance AS CHAR) ORDER BY DATE DESC), ',', 1 ) AS CloseBalance FROM " & Switch & " WHERE NAME='" & MySqlHelper.EscapeString(txtuname.Text) & "' and DATE_FORMAT(DATE, '%Y-%m-%d') BETWEEN '" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' AND  '" & Convert.ToDateTime(txtdtto.Text).ToString("yyyy-MM-dd") & "' GROUP BY DATE_FORMAT(DATE, '%Y-%m-%d')"
         query &= " order by DATE_FORMAT(Date, '%Y-%m-%d') desc"
 

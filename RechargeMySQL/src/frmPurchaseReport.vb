@@ -124,6 +124,7 @@ Public Class frmPurchaseReport
     End Sub
 
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
+        If (txtdtfrom.Text <> "" And Not IsDate(txtdtfrom.Text)) Or (txtdtto.Text <> "" And Not IsDate(txtdtto.Text)) Then MsgBox("Enter a valid Date to Search.", , "Enter Details") : Exit Sub
         ' Both dates are required, so the where clause always starts with the date range and flag
         ' is already True for the operator clause.
         If txtdtfrom.Text = "" And txtdtto.Text = "" And cmbOperator.Text = "" Then

@@ -122,8 +122,9 @@ Partial Public Class frmStatement
     End Sub
 
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
-        ' Only the dates are checked. Both must parse under the current culture, or
-        ' Convert.ToDateTime throws in this handler.
+        If (txtdtfrom.Text <> "" And Not IsDate(txtdtfrom.Text)) Or (txtdtto.Text <> "" And Not IsDate(txtdtto.Text)) Then MsgBox("Enter a valid Date to Search.", , "Enter Details") : Exit Sub
+        ' Only the dates are checked. Text that does not parse as a date under the current culture
+        ' was turned away above.
         If txtdtfrom.Text = "" Or txtdtto.Text = "" Then
             MsgBox("Enter Date to Search.", , "Enter Details")
         Else

@@ -67,6 +67,7 @@ Partial Public Class frmUpdateTran
 
 
     Private Sub cmdsearch_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
+        If (txtdtfrom.Text <> "" And Not IsDate(txtdtfrom.Text)) Or (txtdtto.Text <> "" And Not IsDate(txtdtto.Text)) Then MsgBox("Enter a valid Date to Search.", , "Enter Details") : Exit Sub
         'date range search
         If txtdtfrom.Text = "" And txtdtto.Text = "" And cmbsertype.Text = "" And cmbservice.Text = "" And cmbUser.Text = "" And cmbStatus.Text = "" Then
             MsgBox("Enter Details for Proper Search.", , "Enter Details")
