@@ -688,10 +688,10 @@ Public Class frmDailyStatement
                                 a(i) = ""
                             End If
                         Next
-                        str = a(0)
+                        str = CsvField(a(0))
                         For i = 1 To rdr.FieldCount - 1 Step +1
-                            ' Values are joined with commas and no quoting.
-                            str = str & "," & a(i)
+                            ' Values are joined with commas; CsvField quotes a value that holds one.
+                            str = str & "," & CsvField(a(i))
                         Next
                         StreamToWrite.WriteLine(str)
                     End While

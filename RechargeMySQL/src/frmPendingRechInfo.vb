@@ -380,9 +380,9 @@ Public Class frmPendingRechInfo
                     a(i) = ""
                 End If
             Next
-            str = a(0)
+            str = CsvField(a(0))
             For i = 1 To dr.FieldCount - 1
-                str = str & "," & a(i)
+                str = str & "," & CsvField(a(i))
             Next
             sw.WriteLine(str)
         End While

@@ -242,9 +242,9 @@ Public Class frmPurchaseReport
                 End If
             Next
 
-            str = a(1)
+            str = CsvField(a(1))
             For i = 2 To dr.FieldCount - 1
-                str &= "," & a(i)
+                str &= "," & CsvField(a(i))
             Next
             tw.WriteLine(str)
         End While

@@ -351,11 +351,10 @@ Public Class frmTimeoutRecharge
                 End If
 
             Next
-            str = a(0)
+            str = CsvField(a(0))
             For i = 1 To dr.FieldCount - 1
-                ' Values are joined with bare commas, so a value holding a comma or line break
-                ' shifts that line's columns.
-                str = str & "," & a(i)
+                ' A value holding a comma, quote or line break is quoted, so the columns stay in place.
+                str = str & "," & CsvField(a(i))
             Next
             stm.WriteLine(str)
         End While

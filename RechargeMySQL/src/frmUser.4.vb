@@ -123,9 +123,9 @@ Partial Public Class frmUser
                     a(i) = ""
                 End If
             Next
-            str = a(0)
+            str = CsvField(a(0))
             For i = 1 To dr.FieldCount - 1
-                str = str & "," & a(i)
+                str = str & "," & CsvField(a(i))
             Next
             s.WriteLine(str)
         End While

@@ -280,9 +280,9 @@ Public Class frmUserSearch
                     End If
                 End With
             Next
-            str = a(0)
+            str = CsvField(a(0))
             For i = 1 To odr1.FieldCount - 1
-                str = str & "," & a(i)
+                str = str & "," & CsvField(a(i))
             Next
             fs.WriteLine(str)
         End While
