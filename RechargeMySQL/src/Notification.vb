@@ -475,7 +475,7 @@ Public Class Notification
                                                             ' so message text that contains "<mobileno>" is not
                                                             ' altered.
                                                             WebReq = WebReq.Replace("<mobileno>", prsnlmobileno)
-                                                            WebReq = WebReq.Replace("<message>", FaillRspns)
+                                                            WebReq = WebReq.Replace("<message>", Uri.EscapeDataString(FaillRspns))
 
                                                             Try
                                                                 If GtalkLogin = True Then
@@ -722,7 +722,7 @@ Public Class Notification
                                                         ' message containing that placeholder is sent as
                                                         ' written.
                                                         WebReq = WebReq.Replace("<mobileno>", prsnlmobileno)
-                                                        WebReq = WebReq.Replace("<message>", PrsnlMsg)
+                                                        WebReq = WebReq.Replace("<message>", Uri.EscapeDataString(PrsnlMsg))
 
                                                         ' Each source is gated by its own success flag. When
                                                         ' the flag is off, nothing is sent, but the row is
@@ -1097,7 +1097,7 @@ Public Class Notification
                                                             FaillRspns = FaillRspns.Replace("<DATE>", CrntDate)
 
                                                             WebReq = WebReq.Replace("<mobileno>", prsnlmobileno)
-                                                            WebReq = WebReq.Replace("<message>", FaillRspns)
+                                                            WebReq = WebReq.Replace("<message>", Uri.EscapeDataString(FaillRspns))
 
                                                             If Sourcee = "sms" Then
                                                                 If SmsFaillResp = True Then ' RES CONTACT NO 
