@@ -5,8 +5,8 @@ Partial Public Class frmImportDatabase
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Copies Cominfo from Access to MySQL. The target is emptied first, so a failure after the
-    ''' truncate leaves it empty or partly filled.
+    ''' Copies Cominfo from Access to MySQL. The target is emptied once the Access read has opened,
+    ''' so a failure after the truncate leaves it empty or partly filled.
     ''' </summary>
     Private Sub cominfo()
         ' Counts source rows read, both failed and successful, so the closing "Rows Inserted"
@@ -16,15 +16,15 @@ Partial Public Class frmImportDatabase
             'truncate  table
 
             Dim mysqlcmd As New MySqlCommand("truncate table Cominfo", MySqlCon)
-            ' MySQL commits TRUNCATE at once and cannot roll it back, so the old rows are gone
-            ' even if the Access read fails right after.
-            mysqlcmd.ExecuteNonQuery()
+            ' MySQL commits TRUNCATE at once and cannot roll it back, so it runs only once the
+            ' Access read has opened.
             'select from oleDb Database
 
             Dim comInfocmd As New OleDbCommand("select * from Cominfo order by Channel", OledbCon)
             ' The sort fixes the row order, so the number in an insert-error line is the
             ' zero-based position of that row when sorted by Channel.
             Dim ComInforeader As OleDbDataReader = comInfocmd.ExecuteReader
+            mysqlcmd.ExecuteNonQuery()
 
             While ComInforeader.Read
                 'MySqlDb Insert
@@ -120,11 +120,11 @@ Partial Public Class frmImportDatabase
             'truncate  table
 
             Dim mysqlcmd As New MySqlCommand("truncate table Comportsetting", MySqlCon)
-            mysqlcmd.ExecuteNonQuery()
             'select from oleDb Database
 
             Dim comInfocmd As New OleDbCommand("select * from Comportsetting order by Comport", OledbCon)
             Dim ddl As OleDbDataReader = comInfocmd.ExecuteReader
+            mysqlcmd.ExecuteNonQuery()
 
             While ddl.Read
 
@@ -167,11 +167,11 @@ Partial Public Class frmImportDatabase
             'truncate  table
 
             Dim mysqlcmd As New MySqlCommand("truncate table fbsetting", MySqlCon)
-            mysqlcmd.ExecuteNonQuery()
             'select from oleDb Database
 
             Dim Sqlcmd As New OleDbCommand("select * from fbsetting order by SmsApplication", OledbCon)
             Dim ddl As OleDbDataReader = Sqlcmd.ExecuteReader
+            mysqlcmd.ExecuteNonQuery()
 
             While ddl.Read
 
@@ -213,11 +213,11 @@ Partial Public Class frmImportDatabase
             'truncate  table
 
             Dim mysqlcmd As New MySqlCommand("truncate table Globalservice", MySqlCon)
-            mysqlcmd.ExecuteNonQuery()
             'select from oleDb Database
 
             Dim Sqlcmd As New OleDbCommand("select * from Globalservice order by service", OledbCon)
             Dim ddl As OleDbDataReader = Sqlcmd.ExecuteReader
+            mysqlcmd.ExecuteNonQuery()
 
             While ddl.Read
 
@@ -260,11 +260,11 @@ Partial Public Class frmImportDatabase
             'truncate  table
 
             Dim mysqlcmd As New MySqlCommand("truncate table Globalsettings", MySqlCon)
-            mysqlcmd.ExecuteNonQuery()
             'select from oleDb Database
 
             Dim Sqlcmd As New OleDbCommand("select * from Globalsettings order by keyname", OledbCon)
             Dim ddl As OleDbDataReader = Sqlcmd.ExecuteReader
+            mysqlcmd.ExecuteNonQuery()
 
             While ddl.Read
 
@@ -305,11 +305,11 @@ Partial Public Class frmImportDatabase
             'truncate  table
 
             Dim mysqlcmd As New MySqlCommand("truncate table Gtalksetting", MySqlCon)
-            mysqlcmd.ExecuteNonQuery()
             'select from oleDb Database
 
             Dim Sqlcmd As New OleDbCommand("select * from Gtalksetting order by SmsApplication", OledbCon)
             Dim ddl As OleDbDataReader = Sqlcmd.ExecuteReader
+            mysqlcmd.ExecuteNonQuery()
 
             While ddl.Read
 
@@ -348,11 +348,11 @@ Partial Public Class frmImportDatabase
             'truncate  table
 
             Dim mysqlcmd As New MySqlCommand("truncate table messageparser", MySqlCon)
-            mysqlcmd.ExecuteNonQuery()
             'select from oleDb Database
 
             Dim Sqlcmd As New OleDbCommand("select * from MessageParser order by service", OledbCon)
             Dim ddl As OleDbDataReader = Sqlcmd.ExecuteReader
+            mysqlcmd.ExecuteNonQuery()
 
             While ddl.Read
 

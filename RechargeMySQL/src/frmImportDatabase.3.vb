@@ -84,11 +84,11 @@ Partial Public Class frmImportDatabase
         Dim cmd As MySqlCommand
         Try
             cmd = New MySqlCommand("truncate table preussdstksetting", MySqlCon)
-            cmd.ExecuteNonQuery()
             'reading ussd database from mdb database
             Dim selectcmd As OleDb.OleDbCommand
             selectcmd = New OleDb.OleDbCommand("select * from preussdstksetting order by UssdApplication", OledbCon)
             Dim reader As OleDb.OleDbDataReader = selectcmd.ExecuteReader
+            cmd.ExecuteNonQuery()
             While reader.Read
                 'inserting to mysql database
                 Try
@@ -130,13 +130,13 @@ Partial Public Class frmImportDatabase
         Dim i = 0
         Dim cmd As MySqlCommand
         Try
-            ' The table is emptied first. A failed select after this leaves it empty.
+            ' The table is emptied once the select has opened, so a failed select leaves it as it was.
             cmd = New MySqlCommand("truncate table Simsetting", MySqlCon)
-            cmd.ExecuteNonQuery()
             'reading ussd database from mdb database
             Dim selectcmd As OleDb.OleDbCommand
             selectcmd = New OleDb.OleDbCommand("select * from Simsetting order by SimApplication", OledbCon)
             Dim reader As OleDb.OleDbDataReader = selectcmd.ExecuteReader
+            cmd.ExecuteNonQuery()
             While reader.Read
                 'inserting to mysql database
                 Try
@@ -174,13 +174,13 @@ Partial Public Class frmImportDatabase
         Dim i = 0
         Dim cmd As MySqlCommand
         Try
-            ' The table is emptied first. A failed select after this leaves it empty.
+            ' The table is emptied once the select has opened, so a failed select leaves it as it was.
             cmd = New MySqlCommand("truncate table smssetting", MySqlCon)
-            cmd.ExecuteNonQuery()
             'reading ussd database from mdb database
             Dim selectcmd As OleDb.OleDbCommand
             selectcmd = New OleDb.OleDbCommand("select * from smssetting order by SmsApplication", OledbCon)
             Dim reader As OleDb.OleDbDataReader = selectcmd.ExecuteReader
+            cmd.ExecuteNonQuery()
             While reader.Read
                 'inserting to mysql database
                 Try
@@ -218,13 +218,13 @@ Partial Public Class frmImportDatabase
         Dim i = 0
         Dim cmd As MySqlCommand
         Try
-            ' The table is emptied first. A failed select after this leaves it empty.
+            ' The table is emptied once the select has opened, so a failed select leaves it as it was.
             cmd = New MySqlCommand("truncate table ussdsetting", MySqlCon)
-            cmd.ExecuteNonQuery()
             'reading ussd database from mdb database
             Dim selectcmd As OleDb.OleDbCommand
             selectcmd = New OleDb.OleDbCommand("select * from ussdsetting order by UssdApplication", OledbCon)
             Dim reader As OleDb.OleDbDataReader = selectcmd.ExecuteReader
+            cmd.ExecuteNonQuery()
             While reader.Read
                 'inserting to mysql database
                 Try
@@ -263,13 +263,13 @@ Partial Public Class frmImportDatabase
         Dim i = 0
         Dim cmd As MySqlCommand
         Try
-            ' The table is emptied first. A failed select after this leaves it empty.
+            ' The table is emptied once the select has opened, so a failed select leaves it as it was.
             cmd = New MySqlCommand("truncate table ussdstksetting", MySqlCon)
-            cmd.ExecuteNonQuery()
             'reading ussd database from mdb database
             Dim selectcmd As OleDb.OleDbCommand
             selectcmd = New OleDb.OleDbCommand("select * from ussdstksetting order by UssdApplication", OledbCon)
             Dim reader As OleDb.OleDbDataReader = selectcmd.ExecuteReader
+            cmd.ExecuteNonQuery()
             While reader.Read
                 'inserting to mysql database
                 Try
@@ -310,15 +310,15 @@ Partial Public Class frmImportDatabase
         Dim i = 0
         Dim cmd As MySqlCommand
         Try
-            ' The table is emptied first. A failed select after this leaves it empty.
+            ' The table is emptied once the select has opened, so a failed select leaves it as it was.
             cmd = New MySqlCommand("truncate table yahoosetting", MySqlCon)
-            cmd.ExecuteNonQuery()
             'reading ussd database from mdb database
             Dim selectcmd As OleDb.OleDbCommand
             ' This table is ordered by SmsApplication, so the Access table must have that column
             ' or the select fails and the table stays empty.
             selectcmd = New OleDb.OleDbCommand("select * from yahoosetting order by SmsApplication", OledbCon)
             Dim reader As OleDb.OleDbDataReader = selectcmd.ExecuteReader
+            cmd.ExecuteNonQuery()
             While reader.Read
                 'inserting to mysql database
                 Try

@@ -81,10 +81,10 @@ Partial Public Class frmImportDatabase
             Dim OleDBReader_member As OleDbDataReader
 
             MySqlComm = New MySqlCommand("truncate table smstemplate", MySqlCon)
-            MySqlComm.ExecuteNonQuery()
 
             OleDBComm = New OleDbCommand("select * from smstemplate order by templatename", OledbCon)
             OleDBReader_member = OleDBComm.ExecuteReader
+            MySqlComm.ExecuteNonQuery()
 
             While OleDBReader_member.Read()
 
@@ -130,10 +130,10 @@ Partial Public Class frmImportDatabase
             Dim OleDBReader_member As OleDbDataReader
 
             MySqlComm = New MySqlCommand("truncate table RechargeParam", MySqlCon)
-            MySqlComm.ExecuteNonQuery()
 
             OleDBComm = New OleDbCommand("select * from RechargeParam order by name", OledbCon)
             OleDBReader_member = OleDBComm.ExecuteReader
+            MySqlComm.ExecuteNonQuery()
 
             While OleDBReader_member.Read()
 
@@ -177,10 +177,10 @@ Partial Public Class frmImportDatabase
             Dim OleDBReader_member As OleDbDataReader
 
             MySqlComm = New MySqlCommand("truncate table RechargeParamSetting", MySqlCon)
-            MySqlComm.ExecuteNonQuery()
 
             OleDBComm = New OleDbCommand("select * from RechargeParamSetting order by Channel", OledbCon)
             OleDBReader_member = OleDBComm.ExecuteReader
+            MySqlComm.ExecuteNonQuery()
 
             While OleDBReader_member.Read()
 
@@ -261,10 +261,10 @@ Partial Public Class frmImportDatabase
             Dim OleDBReader_member As OleDbDataReader
 
             MySqlComm = New MySqlCommand("truncate table Reprocess", MySqlCon)
-            MySqlComm.ExecuteNonQuery()
 
             OleDBComm = New OleDbCommand("select * from Reprocess order by ChannelId", OledbCon)
             OleDBReader_member = OleDBComm.ExecuteReader
+            MySqlComm.ExecuteNonQuery()
 
             While OleDBReader_member.Read()
 
@@ -341,11 +341,11 @@ Partial Public Class frmImportDatabase
             Dim OleDBReader_member As OleDbDataReader
 
             MySqlComm = New MySqlCommand("truncate table Settings", MySqlCon)
-            MySqlComm.ExecuteNonQuery()
 
             ' There is no ORDER BY here, so rows arrive in whatever order Access returns them.
             OleDBComm = New OleDbCommand("select * from Settings", OledbCon)
             OleDBReader_member = OleDBComm.ExecuteReader
+            MySqlComm.ExecuteNonQuery()
 
             While OleDBReader_member.Read()
 
@@ -392,10 +392,10 @@ Partial Public Class frmImportDatabase
             Dim OleDBReader_member As OleDbDataReader
 
             MySqlComm = New MySqlCommand("truncate table couponentry", MySqlCon)
-            MySqlComm.ExecuteNonQuery()
 
             OleDBComm = New OleDbCommand("select * from couponentry order by autono", OledbCon)
             OleDBReader_member = OleDBComm.ExecuteReader
+            MySqlComm.ExecuteNonQuery()
 
             While OleDBReader_member.Read()
 

@@ -12,12 +12,12 @@ Partial Public Class frmImportDatabase
     Private Sub CouponSetting()
         Dim count = 0
         Try
-            ' The table is emptied before the source is read. If the Access select then fails, the
-            ' MySQL table stays empty.
+            ' The table is emptied once the source query has opened. If the Access select fails, the
+            ' MySQL table stays as it was.
             Dim cmd As New MySqlCommand("truncate table couponsetting", MySqlCon)
-            cmd.ExecuteNonQuery()
             Dim cmdoledb As New OleDbCommand("select * from couponsetting order by service", OledbCon)
             Dim orddr As OleDbDataReader = cmdoledb.ExecuteReader
+            cmd.ExecuteNonQuery()
             While orddr.Read
                 Try
                     ' A new command is built for each row so that parameters from the previous row
@@ -58,9 +58,9 @@ Partial Public Class frmImportDatabase
         Dim orddr As OleDbDataReader = Nothing
         Try
             Dim cmd As New MySqlCommand("truncate table crdrdetail", MySqlCon)
-            cmd.ExecuteNonQuery()
             Dim cmdoledb As New OleDbCommand("select * from crdrdetail", OledbCon)
             orddr = cmdoledb.ExecuteReader
+            cmd.ExecuteNonQuery()
 
             While orddr.Read
                 Try
@@ -106,9 +106,9 @@ Partial Public Class frmImportDatabase
         Dim LockObj As New Object
         Try
             Dim cmd As New MySqlCommand("truncate table creditdetail", MySqlCon)
-            cmd.ExecuteNonQuery()
             Dim cmdoledb As New OleDbCommand("select * from creditdetail", OledbCon)
             Dim orddr As OleDbDataReader = cmdoledb.ExecuteReader
+            cmd.ExecuteNonQuery()
             While orddr.Read
                 Try
                     SyncLock LockObj
@@ -148,9 +148,9 @@ Partial Public Class frmImportDatabase
         Dim LockObj As New Object
         Try
             Dim cmd As New MySqlCommand("truncate table debitdetail", MySqlCon)
-            cmd.ExecuteNonQuery()
             Dim cmdoledb As New OleDbCommand("select * from debitdetail", OledbCon)
             Dim orddr As OleDbDataReader = cmdoledb.ExecuteReader
+            cmd.ExecuteNonQuery()
             While orddr.Read
                 Try
                     SyncLock LockObj
@@ -190,9 +190,9 @@ Partial Public Class frmImportDatabase
         Dim count = 0
         Try
             Dim cmd As New MySqlCommand("truncate table extracommision", MySqlCon)
-            cmd.ExecuteNonQuery()
             Dim cmdoledb As New OleDbCommand("select * from extracommision order by User", OledbCon)
             Dim orddr As OleDbDataReader = cmdoledb.ExecuteReader
+            cmd.ExecuteNonQuery()
             ' These are declared as String, so the flags are sent as the text "0" or "1".
             Dim extra, earn, sms As String
             While orddr.Read
@@ -245,9 +245,9 @@ Partial Public Class frmImportDatabase
         Dim count = 0
         Try
             Dim cmd As New MySqlCommand("truncate table mobilecircle", MySqlCon)
-            cmd.ExecuteNonQuery()
             Dim cmdoledb As New OleDbCommand("select * from mobilecircle order by circle", OledbCon)
             Dim orddr As OleDbDataReader = cmdoledb.ExecuteReader
+            cmd.ExecuteNonQuery()
             While orddr.Read
                 Try
                     cmd = New MySqlCommand("insert into mobilecircle values (@p0,@p1)", MySqlCon)

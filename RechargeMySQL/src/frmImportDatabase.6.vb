@@ -8,13 +8,13 @@ Partial Public Class frmImportDatabase
     Private Sub OfferSettings()
         Dim i = 0
         Try
-            ' Both connections must already be open. The target is emptied before the source is
-            ' read, so a rerun never duplicates rows.
+            ' Both connections must already be open. The target is emptied once the source query has
+            ' opened, so a rerun never duplicates rows.
             Dim OSDeletecmd As MySqlCommand = New MySqlCommand("truncate table offersettings", MySqlCon)
-            OSDeletecmd.ExecuteNonQuery()
             ' The order only fixes which row each logged position refers to.
             Dim OSdbcmd As OleDbCommand = New OleDbCommand("select * from offersettings order by simapplication", OledbCon)
             Dim OSdbread As OleDbDataReader = OSdbcmd.ExecuteReader()
+            OSDeletecmd.ExecuteNonQuery()
             While OSdbread.Read()
                 Try
                     Dim OSInsertcmd As MySqlCommand = New MySqlCommand("insert into offersettings values (@p0,@p1,@p2)", MySqlCon)
@@ -42,7 +42,7 @@ Partial Public Class frmImportDatabase
         Catch ex As Exception
             txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
             ' i is the number of rows read before the failure. It is 0 if the truncate or select
-            ' failed. If the select fails after the truncate, the target table is left empty.
+            ' failed. A failed select leaves the target table as it was.
             txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from OfferSettings " & vbNewLine)
         End Try
     End Sub
@@ -52,9 +52,9 @@ Partial Public Class frmImportDatabase
         Dim i = 0
         Try
             Dim Qtmdeletecmd As MySqlCommand = New MySqlCommand("truncate table quantum", MySqlCon)
-            Qtmdeletecmd.ExecuteNonQuery()
             Dim Qtmcmd As OleDbCommand = New OleDbCommand("select * from quantum order by ServiceApplication", OledbCon)
             Dim Qtmread As OleDbDataReader = Qtmcmd.ExecuteReader()
+            Qtmdeletecmd.ExecuteNonQuery()
             While Qtmread.Read()
                 Try
                     Dim Qtminsertcmd As MySqlCommand = New MySqlCommand("insert into quantum values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7)", MySqlCon)
@@ -83,11 +83,11 @@ Partial Public Class frmImportDatabase
         Dim objSync As New Object
         Try
             Dim RTdeletecmd As MySqlCommand = New MySqlCommand("truncate table rechargetable", MySqlCon)
-            RTdeletecmd.ExecuteNonQuery()
             ' There is no ORDER BY here, so logged row positions follow whatever order the source
             ' returns.
             Dim RTdbcmd As OleDbCommand = New OleDbCommand("select * from rechargetable", OledbCon)
             Dim RTdbread As OleDbDataReader = RTdbcmd.ExecuteReader()
+            RTdeletecmd.ExecuteNonQuery()
             While RTdbread.Read()
                 Try
                     ' The due date is converted before anything is sent. A null or unparsable
@@ -128,9 +128,9 @@ Partial Public Class frmImportDatabase
         Dim i = 0
         Try
             Dim dbDeleteCmd As MySqlCommand = New MySqlCommand("truncate table surplus", MySqlCon)
-            dbDeleteCmd.ExecuteNonQuery()
             Dim dbcmd As OleDbCommand = New OleDbCommand("select * from surplus order by User", OledbCon)
             Dim dbread As OleDbDataReader = dbcmd.ExecuteReader()
+            dbDeleteCmd.ExecuteNonQuery()
             While dbread.Read()
                 Try
                     Dim AllowF31, AllowF9, AllowSMS As String

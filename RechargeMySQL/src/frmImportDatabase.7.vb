@@ -11,12 +11,12 @@ Partial Public Class frmImportDatabase
         Dim buyingLock As New Object
         Dim d1 As OleDb.OleDbDataReader = Nothing
         Try
-            ' TRUNCATE cannot be rolled back in MySQL, so any failure after this point leaves
-            ' userinfo empty or only partly filled.
+            ' TRUNCATE cannot be rolled back in MySQL, so it runs once the source query has opened;
+            ' a failure after it leaves userinfo empty or only partly filled.
             Dim cmd As New MySqlCommand("truncate table userinfo", MySqlCon)
-            cmd.ExecuteNonQuery()
             Dim cmd1 As New OleDb.OleDbCommand("select * from userinfo", OledbCon)
             d1 = cmd1.ExecuteReader()
+            cmd.ExecuteNonQuery()
             While d1.Read()
                 Try
                     SyncLock (buyingLock)
@@ -119,11 +119,11 @@ Partial Public Class frmImportDatabase
         Dim i As Object = 0
         Try
             Dim cmd As New MySqlCommand("truncate table purchasesettings", MySqlCon)
-            cmd.ExecuteNonQuery()
             ' The ordering only fixes the sequence in which rows are inserted. The two columns are
             ' copied by position.
             Dim cmd1 As New OleDb.OleDbCommand("select * from purchasesettings order by mobileno", OledbCon)
             Dim d1 As OleDb.OleDbDataReader = cmd1.ExecuteReader()
+            cmd.ExecuteNonQuery()
             While d1.Read()
                 Try
                     cmd = New MySqlCommand("insert into purchasesettings values (@p0,@p1)", MySqlCon)
@@ -153,9 +153,9 @@ Partial Public Class frmImportDatabase
         Dim d1 As OleDb.OleDbDataReader = Nothing
         Try
             Dim cmd As New MySqlCommand("truncate table received", MySqlCon)
-            cmd.ExecuteNonQuery()
             Dim cmd1 As New OleDb.OleDbCommand("select * from received", OledbCon)
             d1 = cmd1.ExecuteReader()
+            cmd.ExecuteNonQuery()
             While d1.Read()
                 Try
                     Dim markasviewed As String
