@@ -136,6 +136,8 @@ Public Class PreUssdSetting
                         cmd.Parameters.AddWithValue("@active", UssdActive)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     cmd = New MySqlCommand("update PreUssdSetting set PauseSetting=@pause,UssdFormat=@format,UssdActive=@active,RechargeAmt=@amt where ussdapplication=@app and apptype=@apptype ", frmcon1)
@@ -148,6 +150,8 @@ Public Class PreUssdSetting
                     cmd.ExecuteNonQuery()
                     MsgBox("Record Updated", , "Update Record")
                 End If
+            Else
+                Exit Sub
             End If
             ' The cache is keyed in lower case, matching the key removed on delete.
             frmFunction.UpdPreUssdSetting(LCase(cmbsimapp.Text), LCase(cmbapptype.Text))

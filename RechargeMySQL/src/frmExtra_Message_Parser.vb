@@ -156,6 +156,8 @@ Public Class frmExtra_Message_Parser
                         cmdsave.Parameters.AddWithValue("@StvToRr", txtStv2Rr.Text)
                         cmdsave.ExecuteNonQuery()
                         MsgBox("Record Saved", MsgBoxStyle.OkOnly, "Insert Record")
+                    Else
+                        Exit Sub
                     End If
 
                 Else

@@ -126,6 +126,8 @@ Public Class frmFbSetting
                         cmd.Parameters.AddWithValue("@smsfrom", txtsmsfrom.Text)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", MsgBoxStyle.OkOnly, "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     ' The update finds the row by the three key fields, which Edit leaves disabled

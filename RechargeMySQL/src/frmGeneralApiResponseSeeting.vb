@@ -108,6 +108,8 @@ Public Class frmGeneralApiResponseSeeting
                         cmd.Parameters.AddWithValue("@apifrom", txtApiFrom.Text)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", MsgBoxStyle.OkOnly, "Insert Record")
+                    Else
+                        Exit Sub
                     End If
 
 

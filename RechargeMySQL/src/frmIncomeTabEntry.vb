@@ -116,6 +116,8 @@ Public Class frmIncomeTabEntry
                     End Using
 
                     MsgBox("Record Saved", , "Insert Record")
+                Else
+                    Exit Sub
                 End If
             Else
                 Using frmcon1 As New MySql.Data.MySqlClient.MySqlConnection(ConStr)

@@ -134,6 +134,8 @@ Public Class frmMessageParser
                         AddTextParameters(cmd)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
 
                 Else
@@ -144,6 +146,8 @@ Public Class frmMessageParser
                     cmd.ExecuteNonQuery()
                     MsgBox("Record Updated", , "Update Record")
                 End If
+            Else
+                Exit Sub
             End If
 
             ClearText()

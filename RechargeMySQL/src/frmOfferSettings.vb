@@ -110,6 +110,8 @@ Public Class frmOfferSettings
                         ' picks up the new texts straight away.
                         ObjFunction.UpdateGetOffer(cmbsimapp.Text.ToString)
                         ObjFunction.UpdateGetOfferShortCode(cmbsimapp.Text.ToString)
+                    Else
+                        Exit Sub
                     End If
                 Else
                     com = New MySqlCommand("update offersettings set  ShortCode=@shortcode,Offer = @offer where simapplication=@simapplication", frmcon1)

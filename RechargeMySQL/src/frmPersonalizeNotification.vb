@@ -68,6 +68,8 @@ Public Class frmPersonalizeNotification
                     com.Parameters.AddWithValue("@Source", source)
                     com.ExecuteNonQuery()
                     MsgBox("Record Saved", MsgBoxStyle.OkOnly, "Insert Record")
+                Else
+                    Exit Sub
                 End If
             Else
                 com = New MySqlCommand("update PersonalNotification set ApiSuccess=@ApiSuccess,ApiFail=@ApiFail,Source=@Source where uname=@UName ", frmcon1)

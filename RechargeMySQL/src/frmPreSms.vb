@@ -129,6 +129,8 @@ Public Class frmPreSms
                         cmd.Parameters.AddWithValue("@smsactive", SmsActive)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     Dim cmd As New MySqlCommand("update presms set smsformat=@smsformat,smsto=@smsto,RechargeAmt=@amount,SmsActive=@smsactive where smsapplication=@smsapplication and apptype=@apptype", frmcon)
@@ -142,6 +144,8 @@ Public Class frmPreSms
 
                     MsgBox("Record Updated", , "Update Record")
                 End If
+            Else
+                Exit Sub
             End If
 
             ' The in-memory settings are refreshed for this service/type pair after every save,

@@ -104,6 +104,8 @@ Public Class frmPurchaseSettings
 
                         mycmd.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     mycmd = New MySqlCommand("update PurchaseSettings set KeyWord=@KeyWord where MobileNo=@MobileNo  ", frmcon1)

@@ -169,8 +169,10 @@ Public Class frmService
                     cmd.ExecuteNonQuery()
                     MsgBox("Record Saved", , "Insert Record")
 
+                Else
+                    Exit Sub
                 End If
-                ' Runs even when a duplicate skipped the insert.
+                ' Runs once a new service is saved.
                 MainForm.GetWalkInService()
             Else
                 Dim cmd As MySqlCommand

@@ -198,6 +198,8 @@ Public Class frmSimSetting
                         cmd.Parameters.AddWithValue("@stk", txtStk.Text.Trim)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", MsgBoxStyle.OkOnly, "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     Dim cmd As New MySqlCommand("update simsetting set  SenderID=@sender,pausesetting = @pause,Stk=@stk where simapplication=@simapp and apptype=@apptype and settingname=@settingname", frmcon1)

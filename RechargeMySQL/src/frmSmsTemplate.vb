@@ -110,6 +110,8 @@ Public Class frmSmsTemplate
                 cmd.Parameters.AddWithValue("@TemplateValue", txtValue.Text)
                 cmd.ExecuteNonQuery()
                 MsgBox("Record Saved", , "Insert Record")
+            Else
+                Exit Sub
             End If
         Else
             Dim cmd As MySqlCommand

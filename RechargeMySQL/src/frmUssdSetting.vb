@@ -142,6 +142,8 @@ Public Class frmUssdSetting
                         scmd.Parameters.AddWithValue("@pausesetting", txtPause.Text)
                         scmd.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
 
                 Else
@@ -158,6 +160,8 @@ Public Class frmUssdSetting
                     MsgBox("Record Updated", , "Update Record")
 
                 End If
+            Else
+                Exit Sub
             End If
             Call ObjFunction.UpdateUssdSettingDict(cmbsimapp.Text.ToString, cmbapptype.Text.ToString, cmbSettingName.Text)
             ClearText()

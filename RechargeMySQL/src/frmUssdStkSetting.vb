@@ -224,6 +224,8 @@ Public Class frmUssdStkSetting
                         cmd.Parameters.AddWithValue("@regexactive", chkr)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     Dim cmd As MySqlCommand = New MySqlCommand("update ussdstksetting set smsformat=@smsformat,pausesetting=@pause,smsfrom=@smsfrom,AmtTag=@amttag,MenuTag=@menutag,OfferFormat=@offerformat,DynamicActive=@dyn,NotAllowedTag=@notallowed,SubMenu=@submenu,AllowedAmt=@allowedamt,NotAllowedAmt=@notallowedamt,AllowedKeyword=@allowedkw,NotAllowedKeyword=@notallowedkw,Regexx=@regex,RegexActive=@regexactive where ussdapplication=@app and apptype=@type and settingname=@sett ", frmcon1)

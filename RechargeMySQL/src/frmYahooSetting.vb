@@ -121,6 +121,8 @@ Public Class frmYahooSetting
                     cmd1.Parameters.AddWithValue("@smsfrom", txtsmsfrom.Text)
                     cmd1.ExecuteNonQuery()
                     MsgBox("Record Saved", MsgBoxStyle.OkOnly, "Insert Record")
+                Else
+                    Exit Sub
                 End If
             Else
                 cmd1 = New MySqlCommand("update Yahoosetting set smsformat=@smsformat,smsto=@smsto,smsfrom=@smsfrom where smsapplication=@smsapplication and apptype=@apptype and settingname=@settingname ", frmcon1)
@@ -133,7 +135,7 @@ Public Class frmYahooSetting
                 cmd1.ExecuteNonQuery()
                 MsgBox("Record Updated", MsgBoxStyle.OkOnly, "Update Record")
             End If
-            ' Runs after both insert and update, even when a duplicate blocked the insert.
+            ' Runs after both insert and update; a duplicate that blocked the insert left above.
             ObjFunction.UpdateYahooSettingDict(cmbsimapp.Text.ToString(), cmbapptype.Text.ToString(), cmbSettingName.Text.ToString())
             ClearText()
             EnableText(False)

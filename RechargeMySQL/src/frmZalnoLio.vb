@@ -211,6 +211,8 @@ Public Class frmZalnoLio
                         cmd.Parameters.AddWithValue("@rgfrom", txtfrom.Text)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", , "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     Dim cmd As New MySqlCommand("update zalnolio set rgname=@rgname,RgMob=@rgmob,Rgpin=@rgpin,RgFrom=@rgfrom where service=@service and apptype=@apptype and settingname=@settingname ", frmcon1)
@@ -224,6 +226,8 @@ Public Class frmZalnoLio
                     cmd.ExecuteNonQuery()
                     MsgBox("Record Updated", , "Update Record")
                 End If
+            Else
+                Exit Sub
             End If
 
             ' The in-memory settings for this key are refreshed after every save so they match the

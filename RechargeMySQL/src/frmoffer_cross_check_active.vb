@@ -116,6 +116,8 @@ Public Class frmoffer_cross_check_active
                         cmd.Parameters.AddWithValue("@service", cmbservice.Text)
                         cmd.ExecuteNonQuery()
                         MsgBox("Record Saved", MsgBoxStyle.OkOnly, "Insert Record")
+                    Else
+                        Exit Sub
                     End If
                 Else
                     Dim cmd As MySqlCommand = New MySqlCommand("update offer_cross_check_active set " & _

@@ -195,6 +195,7 @@ Public Class ReportTests
         purchase.cmdsave.PerformClick()
         Assert.Equal("Record Already Exist.", Messages.Last())
         Assert.Equal("OLD", CStr(Scalar("select group_concat(Keyword) from purchasesettings where MobileNo='9800000051'")))
+        purchase.cmdcancel.PerformClick()
         purchase.txtOperator.Text = "9800000051"
         purchase.cmdedit.PerformClick()
         purchase.txtKeyword.Text = "NEW"

@@ -42,6 +42,7 @@ Public Class SettingsTests
         Next
         Assert.Equal("Template Name already Exists.", Messages.Last())
         Assert.Equal("first", CType(SmsTemplateDictionary("Tmpl7"), DictSmsTemplate).TemplateValuee)
+        screen.cmdcancel.PerformClick()
         name.Text = "Tmpl7"
         screen.cmdedit.PerformClick()
         screen.txtValue.Text = "edited"
@@ -329,6 +330,9 @@ Public Class SettingsTests
         Next
         Assert.Equal("Record Already Exist.", Messages.Last())
         Assert.StartsWith("success 9876543210 50 ", ObjFunction.ChckDictionary("parse7", "Recharge of 50 to 9876543210 done"))
+        ' The refused add keeps its input until it is cancelled.
+        Assert.Equal("second", screen.txtSuccessGram.Text)
+        screen.cmdcancel.PerformClick()
 
         screen.cmbsimapp.Text = "Parse7"
         screen.cmdedit.PerformClick()
