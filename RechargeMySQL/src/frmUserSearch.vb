@@ -503,11 +503,12 @@ Public Class frmUserSearch
             HttpLog = HttpLog.Insert(0, SendTime & " Sending New Pin on Reset : " & logUrl & vbNewLine)
             Dim httpReq As System.Net.WebRequest = System.Net.WebRequest.Create(url)
             httpReq.Timeout = timeout
-            Dim httpResp As System.Net.WebResponse = httpReq.GetResponse
+            Using httpResp As System.Net.WebResponse = httpReq.GetResponse
             Dim senstream As IO.Stream = httpResp.GetResponseStream
             Dim sr As New IO.StreamReader(senstream)
             Dim lines As String = sr.ReadToEnd
             lines = Trim(lines)
+            End Using
             ReceiveTime = DateTime.Now
             Dim dur As TimeSpan = ReceiveTime - SendTime
             HttpLog = HttpLog.Insert(0, ReceiveTime & " Time Taken: " & dur.TotalMilliseconds & vbNewLine)
