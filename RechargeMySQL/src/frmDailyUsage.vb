@@ -380,12 +380,9 @@ Public Class frmDailyUsage
         txtdtto.Text = dtpto.Text
     End Sub
     Private Sub canceltool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles canceltool.Click
-        ' Both lists return to today. These texts have no @uname, so unameParam is
-        ' not used.
-        query = "SELECT channel,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess,SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success,SUM(IF(STATUS='Failed',Amount ,0)) AS Failed from rechargetable where DATE_FORMAT(curtime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' group by Channel"
-        LiQueryTally = "SELECT SUM(t.Pending),SUM(t.InProcess),SUM(t.Timeout),SUM(t.Success),SUM(t.Failed) FROM(SELECT channel,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess,SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success,SUM(IF(STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d'))AS t"
-        ReadFolder()
-        ReadFolderLsvTally()
+        ' Both lists return to today, as the form opens. These texts have no @uname, so
+        ' unameParam is not used.
+        frmDailyUsage_Load(sender, e)
     End Sub
 
 End Class

@@ -202,10 +202,8 @@ Public Class frmDailyUsageByUser
     End Sub
 
     Private Sub canceltool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles canceltool.Click
-        query = "SELECT UserName,channel, DATE_FORMAT(CURTIME, '%Y-%m-%d') AS DATE,Service,SerType,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess,SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success,SUM(IF(STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY UserName,Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d'),Service,SerType"
-        LiQueryTally = "SELECT SUM(t.Pending),SUM(t.InProcess),SUM(t.Timeout),SUM(t.Success),SUM(t.Failed) FROM(SELECT UserName,channel,DATE_FORMAT(CURTIME, '%Y-%m-%d') AS DATE,Service,SerType,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess,SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success,SUM(IF(STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY UserName,Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d'),Service,SerType)AS t"
-        ReadFolder()
-        ReadFolderLsvTally()
+        ' Both lists return to today, as the form opens.
+        frmDailyUsageByUser_Load(sender, e)
     End Sub
     Private Sub exporttool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exporttool.Click
         Try

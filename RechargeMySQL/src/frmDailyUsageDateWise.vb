@@ -402,27 +402,7 @@ Public Class frmDailyUsageDateWise
     ''' Restores today's per-channel list.
     ''' </summary>
     Private Sub canceltool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles canceltool.Click
-        query = "SELECT channel, DATE_FORMAT(CURTIME, '%Y-%m-%d') AS DATE," & _
-            "SUM(IF(STATUS='Pending',Amount ,0)) AS Pending," & _
-            "SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess," & _
-            "SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout," & _
-            "SUM(IF(STATUS='Success',Amount ,0)) AS Success," & _
-            "SUM(IF(STATUS='Failed',Amount ,0)) AS Failed " & _
-            "FROM rechargetable " & _
-            "WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d')"
-
-        LiQueryTally = "SELECT SUM(t.Pending),SUM(t.InProcess),SUM(t.Timeout),SUM(t.Success),SUM(t.Failed) FROM(" & _
-             "SELECT channel," & _
-             "SUM(IF(STATUS='Pending',Amount ,0)) AS Pending," & _
-             "SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess," & _
-             "SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout," & _
-             "SUM(IF(STATUS='Success',Amount ,0)) AS Success," & _
-             "SUM(IF(STATUS='Failed',Amount ,0)) AS Failed " & _
-             "FROM rechargetable " & _
-             "WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' GROUP BY Channel,DATE_FORMAT(CURTIME, '%Y-%m-%d'))AS t"
-
-        ReadFolder()
-        ReadFolderLsvTally()
+        frmDailyUsageDateWise_Load(sender, e)
     End Sub
 
     ''' <summary>

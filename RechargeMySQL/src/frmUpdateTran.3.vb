@@ -111,8 +111,6 @@ Partial Public Class frmUpdateTran
                 End Using
             End Using
             objWriter.Close()
-        Catch ex As Exception
-            Throw
         Finally
             If objWriter IsNot Nothing Then objWriter.Close()
         End Try
@@ -169,8 +167,6 @@ Partial Public Class frmUpdateTran
             excel = Nothing
             GC.Collect()
             GC.WaitForPendingFinalizers()
-        Catch ex As Exception
-            Throw
         Finally
             If wb1 IsNot Nothing Then wb1.Close(False)
             If excel IsNot Nothing Then excel.Quit()
