@@ -13,7 +13,7 @@ Partial Public Class frmUpdateTran
     Private Function Display5(ByVal chnl As String)
         Dim flg As Integer = 0
         Dim item As Integer = 0
-        Dim flgsum, tempsum As Integer
+        Dim flgsum, tempsum As Decimal
 
         Dim strans(), newDRid(), dramt(), DrText(), crText(), CreatedAt(), ID() As String
         Dim cnt As Integer = 4
@@ -46,7 +46,7 @@ Partial Public Class frmUpdateTran
                     ' descending order. Index 0 is the newest row and index 4 the oldest.
                     qry = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime((Now)).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & retcnt & ") as t1 where Channel=@chnl order by autono desc limit 5"
                 Else
-                    qry = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime((Now)).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & retcnt - 1 & ") as t1 where Channel=@chnl order by autono desc limit 5"
+                    qry = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime((Now)).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & retcnt & ") as t1 where Channel=@chnl order by autono desc limit 5"
                 End If
                 k = 0
                 Using Con1 As New MySqlConnection(ConStr1)
@@ -140,9 +140,8 @@ Partial Public Class frmUpdateTran
 
                             ' Check for false or True
                             If Not GetAns(0) = "False" Then
-                                ' Only a matched split counts as a decision taken, even if the
-                                ' operator then answers No.
-                                item = item + 1
+                                ' Only a matched split can count as a decision taken, and only
+                                ' once the operator answers Yes.
                                 For i = GetAns.Length - 1 To 0 Step -1
                                     If GetAns(i).Equals("S") Then
                                         If i = GetAns.Length - 1 Then
@@ -164,7 +163,8 @@ Partial Public Class frmUpdateTran
                                     End If
                                 Next
 
-                                If GetAns.Length - (1).Equals("F") Then
+                                msg = ""
+                                If Array.IndexOf(GetAns, "F") >= 0 Then
                                     msg = "Really want to Change this Records Timeout To Failed?" + vbNewLine + vbNewLine
                                     For i = 0 To GetAns.Length - 1
                                         If GetAns(i).Equals("F") Then
@@ -172,7 +172,7 @@ Partial Public Class frmUpdateTran
                                         End If
                                     Next
                                 End If
-                                If GetAns.Length - (1).Equals("S") Then
+                                If Array.IndexOf(GetAns, "S") >= 0 Then
                                     msg = msg + "Really want to Change this Records Timeout To Success?" + vbNewLine + vbNewLine
                                     For i = 0 To GetAns.Length - 1
                                         If GetAns(i).Equals("S") Then
@@ -182,6 +182,7 @@ Partial Public Class frmUpdateTran
                                 End If
                                 ans = MessageBox.Show(msg, "Update Record", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                                 If ans = vbYes Then
+                                    item = item + 1
                                     ' F rows are refunded and failed, and every other row is
                                     ' marked successful, again oldest first.
                                     For i = GetAns.Length - 1 To 0 Step -1
