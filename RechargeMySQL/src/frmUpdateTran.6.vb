@@ -72,7 +72,7 @@ Partial Public Class frmUpdateTran
                     CheckOption = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now()).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & MaxNoSlots & ") as t1 where Channel=@chnl order by autono desc limit 6"
                 Else
 
-                    CheckOption = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now()).ToString("yyyy-MM-dd") & "'  and  Channel=@chnl order by autono limit " & MaxNoSlots - 1 & ") as t1 where Channel=@chnl order by autono desc limit 6"
+                    CheckOption = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now()).ToString("yyyy-MM-dd") & "'  and  Channel=@chnl order by autono limit " & MaxNoSlots & ") as t1 where Channel=@chnl order by autono desc limit 6"
 
                 End If
 
@@ -190,7 +190,6 @@ Partial Public Class frmUpdateTran
                         ' GetAns(0) = "False" is read as no match. Otherwise each GetAns(i1) is
                         ' read as "S" or "F" for row i1 + 1.
                         If GetAns(0) <> "False" Then
-                            TakenCount = TakenCount + 1
                             For i1 = GetAns.Length - 1 To 0 Step -1
 
                                 If (GetAns(i1).Equals("S")) Then
@@ -215,7 +214,8 @@ Partial Public Class frmUpdateTran
 
                             Next
 
-                            If (GetAns.Length - CInt((1).Equals("F"))) Then
+                            UpdateValue = ""
+                            If (Array.IndexOf(GetAns, "F") >= 0) Then
                                 UpdateValue = "Really want to Change this Records Timeout To Failed?" & vbNewLine & vbNewLine
                                 For i1 = 0 To GetAns.Length - 1
                                     If GetAns(i1).Equals("F") Then
@@ -224,7 +224,7 @@ Partial Public Class frmUpdateTran
                                 Next
 
                             End If
-                            If (GetAns.Length - CInt((1).Equals("S"))) Then
+                            If (Array.IndexOf(GetAns, "S") >= 0) Then
 
                                 UpdateValue = UpdateValue & "Really want to Change this Records Timeout To Success?" & vbNewLine & vbNewLine
                                 For i1 = 0 To GetAns.Length - 1
@@ -238,6 +238,7 @@ Partial Public Class frmUpdateTran
                             Str1 = MessageBox.Show(UpdateValue, "Update Record", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
                             If (Str1 = vbYes) Then
+                                TakenCount = TakenCount + 1
                                 For i1 = GetAns.Length - 1 To 0 Step -1
                                     If GetAns(i1).Equals("F") Then
                                         DrCrossCheck = False
