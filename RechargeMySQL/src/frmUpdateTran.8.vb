@@ -46,7 +46,7 @@ Partial Public Class frmUpdateTran
                     ' them, so index 0 is the newest row in the window and index 5 the oldest.
                     strQuery = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & cn & ") as t1 where Channel=@chnl order by autono desc limit 6"
                 Else
-                    strQuery = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "'  and  Channel=@chnl order by autono limit " & cn - 1 & ") as t1 where Channel=@chnl order by autono desc limit 6"
+                    strQuery = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "'  and  Channel=@chnl order by autono limit " & cn & ") as t1 where Channel=@chnl order by autono desc limit 6"
                 End If
                 cntdr = 0
                 Using con1 As New MySqlConnection(constr1)
@@ -69,7 +69,7 @@ Partial Public Class frmUpdateTran
                 End Using
                 ' Column 8 (DrAutoNo) carries the status text compared here. Column 21 (Status) is
                 ' only shown and passed on.
-                If DrAutoNo(0) = "Success" And DrAutoNo(5) = "Success" And (DrAutoNo(1) = "Timeout" And DrAutoNo(2) = "Timeout" And DrAutoNo(3) = "Timeout" And DrAutoNo(4) = "Timeout") Then
+                If cntdr = 6 And DrAutoNo(0) = "Success" And DrAutoNo(5) = "Success" And (DrAutoNo(1) = "Timeout" And DrAutoNo(2) = "Timeout" And DrAutoNo(3) = "Timeout" And DrAutoNo(4) = "Timeout") Then
                     Dim DiffApi, Recharge As Integer
                     ' If the end-to-end difference equals the sum of amounts 0 to 4, every middle
                     ' row is treated as having gone through.
