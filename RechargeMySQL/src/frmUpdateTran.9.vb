@@ -73,6 +73,7 @@ Partial Public Class frmUpdateTran
             MsgBox("Enter Details for Proper Search.", , "Enter Details")
         Else
             flag = False
+            SrchDate = False
             ' flag records whether a condition already follows "where", so " and " goes only
             ' between conditions. query and expquery get the same filters in the same order.
             query = "select * from " & Switch & " where"
@@ -146,13 +147,14 @@ Partial Public Class frmUpdateTran
                 End If
                 query = query & " sertype = '" & MySqlHelper.EscapeString(cmbsertype.Text) & "' "
                 expquery = expquery & " sertype = '" & MySqlHelper.EscapeString(cmbsertype.Text) & "' "
+                flag = True
             End If
 
 
             ' The channel filter, newest-first order and the LimitCount cap are always appended,
             ' whatever filters came before.
-            query = query & " and channel = '" & recharge_info_channel_no & "' order by autono  desc Limit " & LimitCount
-            expquery = expquery & " and channel = '" & recharge_info_channel_no & "'  order by autono  desc Limit " & LimitCount
+            query = query & If(flag, " and", "") & " channel = '" & recharge_info_channel_no & "' order by autono  desc Limit " & LimitCount
+            expquery = expquery & If(flag, " and", "") & " channel = '" & recharge_info_channel_no & "'  order by autono  desc Limit " & LimitCount
 
             ReadFolder()
             Panel1.Hide()
