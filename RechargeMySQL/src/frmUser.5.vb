@@ -87,51 +87,66 @@ Partial Public Class frmUser
             End If
         End If
         If parent = uname Then
+            ' Only the admin's own tree is written. An admin is its own parent, so its rows are
+            ' those whose parent is the admin, one of its distributors or one of their dealers. The
+            ' inner select is a derived table because MySQL refuses a subquery on the updated table.
+            Dim underAdmin As String = " where parent in (select uname from (select y.uname from userinfo y join userinfo x on y.parent=x.uname where x.parent=@uname) as t)"
             If txtAdvLimit.Text <> "" Then
-                cmdh = New MySqlCommand("update userinfo set Limits=@val", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set Limits=@val" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.Parameters.AddWithValue("@val", txtAdvLimit.Text)
                 cmdh.ExecuteNonQuery()
             End If
             If txtAdvBalCap.Text <> "" Then
-                cmdh = New MySqlCommand("update userinfo set BalanceCap=@val ", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set BalanceCap=@val" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.Parameters.AddWithValue("@val", txtAdvBalCap.Text)
                 cmdh.ExecuteNonQuery()
             End If
             If txtAdvFailAttempt.Text <> "" Then
-                cmdh = New MySqlCommand("update userinfo set FailAttempt=@val", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set FailAttempt=@val" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.Parameters.AddWithValue("@val", txtAdvFailAttempt.Text)
                 cmdh.ExecuteNonQuery()
             End If
             If chkAdvIsActive.Checked Then
-                cmdh = New MySqlCommand("update userinfo set IsActive='" & IsAct & "'", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set IsActive='" & IsAct & "'" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.ExecuteNonQuery()
             End If
             If chkAdvDoAcc.Checked Then
-                cmdh = New MySqlCommand("update userinfo set DoAccounting='" & DoAccnt & "'", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set DoAccounting='" & DoAccnt & "'" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.ExecuteNonQuery()
             End If
             If chkAdvSms.Checked Then
-                cmdh = New MySqlCommand("update userinfo set Sms='" & Sms & "'", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set Sms='" & Sms & "'" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.ExecuteNonQuery()
             End If
             If chkAdvApi.Checked Then
-                cmdh = New MySqlCommand("update userinfo set Api='" & Api & "'", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set Api='" & Api & "'" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.ExecuteNonQuery()
             End If
             If chkAdvJson.Checked Then
-                cmdh = New MySqlCommand("update userinfo set Json='" & JsonWeb & "'", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set Json='" & JsonWeb & "'" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.ExecuteNonQuery()
             End If
             If chkAdvMessenger.Checked Then
-                cmdh = New MySqlCommand("update userinfo set Gtalk='" & Gtalk & "'", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set Gtalk='" & Gtalk & "'" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.ExecuteNonQuery()
             End If
             If chkAdvGprs.Checked Then
-                cmdh = New MySqlCommand("update userinfo set gprsapp='" & GprsApp & "'", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set gprsapp='" & GprsApp & "'" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.ExecuteNonQuery()
             End If
             If chkAdvGprsWeb.Checked Then
-                cmdh = New MySqlCommand("update userinfo set gprsweb='" & GprsWeb & "'", frmcon1)
+                cmdh = New MySqlCommand("update userinfo set gprsweb='" & GprsWeb & "'" & underAdmin, frmcon1)
+                cmdh.Parameters.AddWithValue("@uname", uname)
                 cmdh.ExecuteNonQuery()
             End If
         Else
