@@ -13,7 +13,7 @@ Public Class frmUserBalData
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         pass = ""
         pass = CStr(Application.CommonAppDataRegistry.GetValue("MasterPword"))
-        If pass = Me.txtPword.Text Then
+        If Not String.IsNullOrEmpty(pass) AndAlso pass = Me.txtPword.Text Then
             Panellbl.Visible = False
             DataGridView1.Visible = True
             RefreshGrid()
