@@ -169,6 +169,8 @@ Public Class frmYahooSetting
             ShowGrid()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error in Delete")
+        Finally
+            Con.Dispose()
         End Try
     End Sub
 
