@@ -80,6 +80,10 @@ Public Class frmoffer_cross_check
         End Try
     End Sub
     Private Sub AddSelectAllCheckBox(ByVal theDataGridView As DataGridView)
+        If theDataGridView.Controls.ContainsKey("SelectAll") Then
+            CType(theDataGridView.Controls("SelectAll"), CheckBox).Checked = False
+            Return
+        End If
         Dim _HeaderCheckBox As CheckBox = New CheckBox()
 
         'Set CheckBox Properties
@@ -256,40 +260,44 @@ Public Class frmoffer_cross_check
         Dim mobno As String = ""
         Dim txt As String = ""
         Dim count As Integer = 0
+        Try
+            ' Stops at Count - 2 so the blank new row the grid keeps at the bottom is left out of the
+            ' check.
+            For i = 0 To dgOffer.Rows.Count - 2
+                ' Message and pattern are both lowercased, so "Rs 199" and "RS199" match the lowercase
+                ' rs alternatives.
+                txt = LCase(dgOffer.Item(4, i).Value.Trim)
+                Dim m As Match
+                Dim mc As MatchCollection = Regex.Matches(txt, LCase(txtRegex.Text.Trim))
 
-        ' Stops at Count - 2 so the blank new row the grid keeps at the bottom is left out of the
-        ' check.
-        For i = 0 To dgOffer.Rows.Count - 2
-            ' Message and pattern are both lowercased, so "Rs 199" and "RS199" match the lowercase
-            ' rs alternatives.
-            txt = LCase(dgOffer.Item(4, i).Value.Trim)
-            Dim m As Match
-            Dim mc As MatchCollection = Regex.Matches(txt, LCase(txtRegex.Text.Trim))
+                ' A row with no match is painted maroon with white text. A matching row is marked in
+                ' the Checked column and counted.
+                If mc.Count = 0 Then
+                    dgOffer.Rows(i).DefaultCellStyle.BackColor = System.Drawing.Color.Maroon
+                    dgOffer.Rows(i).DefaultCellStyle.ForeColor = System.Drawing.Color.White
+                    dgOffer.Item(6, i).Value = False
+                Else
+                    ' A Checked cell never set holds Nothing, which compares equal to False, so a row
+                    ' matched for the first time is reset to white.
+                    If dgOffer.Item(6, i).Value = False Then
+                        dgOffer.Rows(i).DefaultCellStyle.BackColor = System.Drawing.Color.White
+                        dgOffer.Rows(i).DefaultCellStyle.ForeColor = System.Drawing.Color.Black
+                    End If
 
-            ' A row with no match is painted maroon with white text. A matching row is marked in
-            ' the Checked column and counted.
-            If mc.Count = 0 Then
-                dgOffer.Rows(i).DefaultCellStyle.BackColor = System.Drawing.Color.Maroon
-                dgOffer.Rows(i).DefaultCellStyle.ForeColor = System.Drawing.Color.White
-            Else
-                ' A Checked cell never set holds Nothing, which compares equal to False, so a row
-                ' matched for the first time is reset to white.
-                If dgOffer.Item(6, i).Value = False Then
-                    dgOffer.Rows(i).DefaultCellStyle.BackColor = System.Drawing.Color.White
-                    dgOffer.Rows(i).DefaultCellStyle.ForeColor = System.Drawing.Color.Black
+                    dgOffer.Item(6, i).Value = True
+                    count = count + 1
                 End If
-
-                dgOffer.Item(6, i).Value = True
-                count = count + 1
-            End If
-            For Each m In mc
-                mobno = mobno & "|" & m.ToString
+                For Each m In mc
+                    mobno = mobno & "|" & m.ToString
+                Next
             Next
-        Next
-        ' & binds looser than -, so this is RowCount minus 1 and not a string join. With 10 offers
-        ' plus the grid's blank new row, RowCount is 11 and the label reads "Total Count: 10".
-        lblTot.Text = "Total Count: " & dgOffer.RowCount - 1.ToString
-        lblchecked.Text = "Total Checked Count: " & count.ToString
+            ' & binds looser than -, so this is RowCount minus 1 and not a string join. With 10 offers
+            ' plus the grid's blank new row, RowCount is 11 and the label reads "Total Count: 10".
+            lblTot.Text = "Total Count: " & dgOffer.RowCount - 1.ToString
+            lblchecked.Text = "Total Checked Count: " & count.ToString
+        Catch ex As Exception
+            MsgBox(ex.Message.ToString + ex.StackTrace.ToString)
+        End Try
     End Sub
 
     Private Sub cmbServiceMain_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbServiceMain.SelectedIndexChanged
