@@ -13,7 +13,8 @@ Public Class temptest
         ' Trimming matters because the reader throws if whitespace comes before an XML
         ' declaration.
         Using reader As XmlReader = XmlReader.Create(New StringReader(RichTextBox1.Text.Trim))
-            Do While reader.Read()
+            reader.Read()
+            Do While Not reader.EOF
                 If reader.IsStartElement Then
                     ' Process content of element
 
@@ -31,9 +32,13 @@ Public Class temptest
                             systemid = reader.ReadInnerXml()
                         ElseIf reader.Name = "Balance" Then
                             balance = reader.ReadInnerXml()
+                        Else
+                            reader.Read()
                         End If
                     End If
 
+                Else
+                    reader.Read()
                 End If
             Loop
             RichTextBox2.Text = ("Status:" + status + "#Mobileno:" + mobileno + "#SystemId:" + systemid + "#OptxId:" + txn + "#Your Bal is: " + balance)
