@@ -152,6 +152,12 @@ Public Class frmUserSearch
             End If
             query = query + " IsActive=True "
             expquery = expquery + " IsActive=True "
+            flag = True
+        End If
+        ' With no filter at all, every user is listed.
+        If flag = False Then
+            query = query + " 1=1 "
+            expquery = expquery + " 1=1 "
         End If
         query = query + " order by uname limit 1000"
         expquery = expquery + " order by uname"
@@ -265,29 +271,29 @@ Public Class frmUserSearch
     End Sub
 
     Private Sub WriteText()
-        Dim fs As New StreamWriter(filename)
-        fs.WriteLine("UserName,Password,MobileNo,AlternateMobileno,PIN,City,Email,Limit,FailAttempt,TypeName,Parent,CreatedDate,Balance,BalanceCap,IsActive,DoAccounting,AllowedService,Sms,GprsApp,GprsWeb,Json,Api,Gtalk")
-        Dim cm1 As New MySqlCommand(expquery, frmcon1)
-        Dim odr1 As MySqlDataReader = cm1.ExecuteReader()
-        If odr1.FieldCount > a.Length Then ReDim a(odr1.FieldCount - 1)
-        While odr1.Read()
-            For i = 0 To odr1.FieldCount - 1
-                With odr1
-                    If .Item(i).ToString() <> Nothing Then
-                        a(i) = CStr(.Item(i))
-                    Else
-                        a(i) = ""
-                    End If
-                End With
-            Next
-            str = CsvField(a(0))
-            For i = 1 To odr1.FieldCount - 1
-                str = str & "," & CsvField(a(i))
-            Next
-            fs.WriteLine(str)
-        End While
-        odr1.Close()
-        fs.Close()
+        Using fs As New StreamWriter(filename)
+            fs.WriteLine("UserName,Password,MobileNo,AlternateMobileno,PIN,City,Email,Limit,FailAttempt,TypeName,Parent,CreatedDate,Balance,BalanceCap,IsActive,DoAccounting,AllowedService,Sms,GprsApp,GprsWeb,Json,Api,Gtalk")
+            Dim cm1 As New MySqlCommand(expquery, frmcon1)
+            Using odr1 As MySqlDataReader = cm1.ExecuteReader()
+                If odr1.FieldCount > a.Length Then ReDim a(odr1.FieldCount - 1)
+                While odr1.Read()
+                    For i = 0 To odr1.FieldCount - 1
+                        With odr1
+                            If .Item(i).ToString() <> Nothing Then
+                                a(i) = CStr(.Item(i))
+                            Else
+                                a(i) = ""
+                            End If
+                        End With
+                    Next
+                    str = CsvField(a(0))
+                    For i = 1 To odr1.FieldCount - 1
+                        str = str & "," & CsvField(a(i))
+                    Next
+                    fs.WriteLine(str)
+                End While
+            End Using
+        End Using
         MsgBox("Export Completed")
     End Sub
     Private Sub WriteExcel()
@@ -305,17 +311,17 @@ Public Class frmUserSearch
             Dim ws As Excel.Worksheet = wb.ActiveSheet
             If expquery <> "" Then
                 Dim cm1 As New MySqlCommand(expquery, frmcon1)
-                Dim odr1 As MySqlDataReader = cm1.ExecuteReader()
-                k = 2
-                While odr1.Read()
-                    j = 65
-                    For i = 0 To 13
-                        ws.Range(Chr(j) & k).Value = odr1(i)
-                        j += 1
-                    Next
-                    k = k + 1
-                End While
-                odr1.Close()
+                Using odr1 As MySqlDataReader = cm1.ExecuteReader()
+                    k = 2
+                    While odr1.Read()
+                        j = 65
+                        For i = 0 To 13
+                            ws.Range(Chr(j) & k).Value = odr1(i)
+                            j += 1
+                        Next
+                        k = k + 1
+                    End While
+                End Using
                 wb.Save()
                 wb.Close()
                 xlApp.Quit()
@@ -332,6 +338,10 @@ Public Class frmUserSearch
             End If
         Catch exp As Exception
             MsgBox(exp.Message & vbNewLine & exp.StackTrace, , "Error")
+            If xlApp IsNot Nothing Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+            End If
         End Try
     End Sub
 
@@ -496,10 +506,10 @@ Public Class frmUserSearch
     Private Sub sendMsg(ByVal url As String, ByVal pin As String)
         Dim timeout As Integer = GlobalSettingDict.Item("NotifyTimeout").Vall * 1000
         Dim SendTime, ReceiveTime As DateTime
+        Dim logUrl As String = url
+        If pin <> "" Then logUrl = url.Replace(pin, "****")
         Try
             SendTime = DateTime.Now
-            Dim logUrl As String = url
-            If pin <> "" Then logUrl = url.Replace(pin, "****")
             HttpLog = HttpLog.Insert(0, SendTime & " Sending New Pin on Reset : " & logUrl & vbNewLine)
             Dim httpReq As System.Net.WebRequest = System.Net.WebRequest.Create(url)
             httpReq.Timeout = timeout
@@ -515,8 +525,9 @@ Public Class frmUserSearch
         Catch ex As Exception
             ReceiveTime = DateTime.Now
             Dim dur As TimeSpan = ReceiveTime - SendTime
-            Dim lines As String = ex.Message & " " & url
+            Dim lines As String = ex.Message & " " & logUrl
             HttpLog = HttpLog.Insert(0, ReceiveTime & " Time Taken: " & dur.TotalMilliseconds & vbNewLine)
+            HttpLog = HttpLog.Insert(0, ReceiveTime & " Error Sending New Pin on Reset : " & lines & vbNewLine)
         End Try
     End Sub
 End Class
