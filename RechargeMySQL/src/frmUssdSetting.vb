@@ -343,6 +343,8 @@ Public Class frmUssdSetting
                 reader.Close()
             Catch ex As Exception
                 MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                bizcon.Dispose()
+                Exit Sub
             End Try
             Try
 
@@ -395,6 +397,7 @@ Public Class frmUssdSetting
             End Try
 
         End If
+        bizcon.Dispose()
     End Sub
 
     Private Sub btncancelPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btncancelPanel.Click
@@ -604,6 +607,7 @@ Public Class frmUssdSetting
         Catch ex As Exception
             MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
         End Try
+        bizcon.Dispose()
     End Sub
 
     Private Sub btnDownlaodSetting_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownlaodSetting.Click
