@@ -266,8 +266,8 @@ Public Class frmUssdStkSetting
     End Sub
 
     Private Sub cmddelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddelete.Click
+        Dim con As New MySqlConnection
         Try
-            Dim con As New MySqlConnection
             ' Delete opens its own connection from ConStr instead of using frmcon1.
             If con.State = ConnectionState.Closed Then con.ConnectionString = ConStr : con.Open()
 
@@ -288,6 +288,8 @@ Public Class frmUssdStkSetting
             con.Close()
         Catch ex As Exception
             MsgBox(ex.Message, , "Error in Delete")
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -487,6 +489,8 @@ Public Class frmUssdStkSetting
                 dr2.Close()
             Catch ex As Exception
                 MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                con1.Close()
+                Exit Sub
             End Try
             Try
                 Dim CCode As String = ""
@@ -556,6 +560,7 @@ Public Class frmUssdStkSetting
                 MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
             End Try
         End If
+        con1.Close()
     End Sub
 
     Private Sub btnUpload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpload.Click
@@ -770,6 +775,8 @@ Public Class frmUssdStkSetting
             btnDownlaodSetting.Visible = True
         Catch ex As Exception
             MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+        Finally
+            con1.Close()
         End Try
     End Sub
 
