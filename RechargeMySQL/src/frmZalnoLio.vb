@@ -125,7 +125,7 @@ Public Class frmZalnoLio
         cmbapptype.Text = dgsms.Item(pos, 2).ToString
         txtName.Text = dgsms.Item(pos, 3).ToString
         txtmob.Text = dgsms.Item(pos, 4).ToString
-        txtPin.Text = dgsms.Item(pos, 5)
+        txtPin.Text = dgsms.Item(pos, 5).ToString
         txtfrom.Text = dgsms.Item(pos, 6).ToString
     End Sub
 
