@@ -20,7 +20,7 @@ Partial Public Class frmUpdateTran
         Dim CorrectionCount As Integer = 0
 
         Dim retval, MaxNoSlots, OuterCount As Integer
-        Dim TotalAmount, Total As Integer
+        Dim TotalAmount, Total As Decimal
         Dim xCount As Integer = 5
         Dim ValueArr() As String
         Dim FailArr() As String

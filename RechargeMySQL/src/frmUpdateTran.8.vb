@@ -70,7 +70,7 @@ Partial Public Class frmUpdateTran
                 ' Column 8 (DrAutoNo) carries the status text compared here. Column 21 (Status) is
                 ' only shown and passed on.
                 If cntdr = 6 And DrAutoNo(0) = "Success" And DrAutoNo(5) = "Success" And (DrAutoNo(1) = "Timeout" And DrAutoNo(2) = "Timeout" And DrAutoNo(3) = "Timeout" And DrAutoNo(4) = "Timeout") Then
-                    Dim DiffApi, Recharge As Integer
+                    Dim DiffApi, Recharge As Decimal
                     ' If the end-to-end difference equals the sum of amounts 0 to 4, every middle
                     ' row is treated as having gone through.
                     DiffApi = ApiName(5) - ApiName(0)
