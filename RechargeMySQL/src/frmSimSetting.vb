@@ -383,6 +383,8 @@ Public Class frmSimSetting
                 dr.Close()
             Catch ex As Exception
                 MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                frmcon.Close()
+                Exit Sub
             End Try
 
             Try

@@ -92,6 +92,8 @@ Public Class frmUploadSetting
                 reader.Close()
             Catch ex As Exception
                 MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                con.Close()
+                Exit Sub
             End Try
 
             Try
@@ -121,6 +123,7 @@ Public Class frmUploadSetting
                 MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
             End Try
         End If
+        con.Close()
     End Sub
     Private Sub Upload_SmsSetting(ByVal settingname As String, ByVal simapps As String, ByVal type As String, ByVal channel As String)
         Dim cmd As MySqlCommand
@@ -185,6 +188,8 @@ Public Class frmUploadSetting
                 reader.Close()
             Catch ex As Exception
                 MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                con.Close()
+                Exit Sub
             End Try
 
             Try
@@ -214,6 +219,7 @@ Public Class frmUploadSetting
                 MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
             End Try
         End If
+        con.Close()
     End Sub
     Private Sub Upload_UssdSetting(ByVal settingname As String, ByVal simapps As String, ByVal type As String, ByVal channel As String)
         Dim cmd As MySqlCommand
@@ -277,6 +283,8 @@ Public Class frmUploadSetting
                 reader.Close()
             Catch ex As Exception
                 MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                con.Close()
+                Exit Sub
             End Try
 
             Try
@@ -306,6 +314,7 @@ Public Class frmUploadSetting
                 MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
             End Try
         End If
+        con.Close()
     End Sub
     Private Sub Upload_UssdStkSetting(ByVal settingname As String, ByVal simapps As String, ByVal type As String, ByVal channel As String)
         Dim cmd As MySqlCommand
@@ -381,6 +390,8 @@ Public Class frmUploadSetting
                 reader.Close()
             Catch ex As Exception
                 MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                con.Close()
+                Exit Sub
             End Try
 
             Try
@@ -413,6 +424,7 @@ Public Class frmUploadSetting
                 MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
             End Try
         End If
+        con.Close()
     End Sub
 
     Private Sub btnUpload_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpload.Click
