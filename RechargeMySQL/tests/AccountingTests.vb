@@ -227,11 +227,18 @@ Public Class AccountingTests
         screen.btnexport.PerformClick()
         Dim lines As String() = IO.File.ReadAllLines(FileToChoose)
         Assert.Equal(lines(0).Split(","c).Length, lines(1).Split(","c).Length)
+        ' A user three levels below the admin is updated; a second admin's user is not.
+        AddUser("advdist", "9102020207", "admin")
+        AddUser("advdealer", "9102020208", "advdist")
+        AddUser("advuser", "9102020209", "advdealer")
+        AddUser("admin2", "9102020210", "admin2")
+        AddUser("admin2user", "9102020211", "admin2")
         screen.btnAdvanceSetting.PerformClick()
         screen.cmbadvAdmin.SelectedItem = "admin"
         Field(screen, "txtAdvLimit").Text = "77"
         screen.btnAdvUpdatetoAll.PerformClick()
-        Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where Limits<>77")))
+        Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where Limits<>77 and Parent<>'admin2'")))
+        Assert.Equal(10, CInt(Scalar("select Limits from userinfo where UName='admin2user'")))
         screen.Close()
     End Sub
 

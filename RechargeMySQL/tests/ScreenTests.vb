@@ -54,6 +54,9 @@ Public Class ScreenTests
         Dim search As New frmUserSearch
         search.Show()
         search.serachtool.PerformClick()
+        search.cmdsearch.PerformClick()
+        Assert.Equal(CInt(Scalar("select count(*) from userinfo")), search.lsvinbox.Items.Count)
+        search.serachtool.PerformClick()
         search.txtuname.Text = "dailyuser"
         search.cmdsearch.PerformClick()
         Assert.Equal({"dailyuser"}, search.lsvinbox.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text).ToArray())

@@ -63,6 +63,10 @@ Public Class UpdateTranTests
         screen.cmdsearch.PerformClick()
         Assert.Contains(numbers(1), Listed(screen))
         Assert.DoesNotContain(numbers(0), Listed(screen))
+        screen.serachtool.PerformClick()
+        screen.cmbStatus.Text = "---All---"
+        screen.cmdsearch.PerformClick()
+        Assert.Equal(numbers, Listed(screen))
         screen.alltool.PerformClick()
         Check(screen, Function(f) f.deletetool, numbers(1))
         Assert.Equal(0L, CLng(Scalar("select count(*) from rechargetable where AutoNo=@p0", numbers(1))))
@@ -215,6 +219,23 @@ Public Class UpdateTranTests
         End Try
         Assert.Equal("Timeout", Status(later(1)))
         Assert.Equal("Auto Correction done for 1 Slots" & vbCrLf & vbCrLf & "Decision Taken on 0 out of 1" & vbCrLf & vbCrLf & "Decision Not Taken on 1 out of 1", Messages.Last())
+        ' Auto Corrections 3 and 4 also scan the window that ends one row before the newest, and a
+        ' split of its timeouts that the operator declines is no decision taken.
+        For Each scan In {(Button:=scans(0), Timeouts:={50, 20, 30}), (Button:=scans(1), Timeouts:={50, 20, 30, 40})}
+            Rows(("Success", 5, 1000))
+            For Each amount In scan.Timeouts
+                Rows(("Timeout", amount, 0))
+            Next
+            Rows(("Success", 10, 970), ("Success", 1, 0))
+            Answer = DialogResult.No
+            Try
+                Messages.Clear()
+                Click(scan.Button)
+            Finally
+                Answer = DialogResult.Yes
+            End Try
+            Assert.Equal("Auto Correction done for 1 Slots" & vbCrLf & vbCrLf & "Decision Taken on 0 out of 1" & vbCrLf & vbCrLf & "Decision Not Taken on 0 out of 1", Messages.Last())
+        Next
     End Sub
 
     <Fact>
