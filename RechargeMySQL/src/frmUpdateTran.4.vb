@@ -177,13 +177,9 @@ Partial Public Class frmUpdateTran
         ' reaches 2.
         For i = 0 To DrCr - 1
             If DrCr > 2 Then
-                If i = 0 Then
-                    ' Rows come newest first, so index 0 is the latest, 1 the middle and 2 the
-                    ' oldest of the three.
-                    query = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & DrCr & ") as t1 where Channel=@chnl order by autono desc limit 3"
-                Else
-                    query = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & DrCr & ") as t1 where Channel=@chnl order by autono desc limit 3"
-                End If
+                ' Rows come newest first, so index 0 is the latest, 1 the middle and 2 the
+                ' oldest of the three.
+                query = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & DrCr & ") as t1 where Channel=@chnl order by autono desc limit 3"
 
                 right = 0
 

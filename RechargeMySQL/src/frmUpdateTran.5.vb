@@ -41,13 +41,9 @@ Partial Public Class frmUpdateTran
             ' With two or fewer rows today, no window is checked and the summary reports zero
             ' slots.
             If retcnt > 2 Then
-                If ktr = 0 Then
-                    ' Takes the first retcnt rows by autono, then the last five of those in
-                    ' descending order. Index 0 is the newest row and index 4 the oldest.
-                    qry = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime((Now)).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & retcnt & ") as t1 where Channel=@chnl order by autono desc limit 5"
-                Else
-                    qry = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime((Now)).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & retcnt & ") as t1 where Channel=@chnl order by autono desc limit 5"
-                End If
+                ' Takes the first retcnt rows by autono, then the last five of those in
+                ' descending order. Index 0 is the newest row and index 4 the oldest.
+                qry = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime((Now)).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & retcnt & ") as t1 where Channel=@chnl order by autono desc limit 5"
                 k = 0
                 Using Con1 As New MySqlConnection(ConStr1)
                     Using Com As New MySqlCommand(qry, Con1)

@@ -64,17 +64,10 @@ Partial Public Class frmUpdateTran
         For OuterCount = 0 To MaxNoSlots - 1
 
             If (MaxNoSlots > 2) Then
-                If (OuterCount = 0) Then
-
-                    ' The inner query takes the first MaxNoSlots rows of today for this channel by
-                    ' AutoNo. The outer query keeps the last six of those, newest first, so index
-                    ' 0 is the newest row and index 5 the oldest.
-                    CheckOption = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now()).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & MaxNoSlots & ") as t1 where Channel=@chnl order by autono desc limit 6"
-                Else
-
-                    CheckOption = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now()).ToString("yyyy-MM-dd") & "'  and  Channel=@chnl order by autono limit " & MaxNoSlots & ") as t1 where Channel=@chnl order by autono desc limit 6"
-
-                End If
+                ' The inner query takes the first MaxNoSlots rows of today for this channel by
+                ' AutoNo. The outer query keeps the last six of those, newest first, so index
+                ' 0 is the newest row and index 5 the oldest.
+                CheckOption = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now()).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & MaxNoSlots & ") as t1 where Channel=@chnl order by autono desc limit 6"
 
                 i = 0
                 Dim ConnectionString1 As New MySqlConnection(ConStr1)

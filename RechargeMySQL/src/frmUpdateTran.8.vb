@@ -41,13 +41,9 @@ Partial Public Class frmUpdateTran
         For count = 0 To cn - 1
             ' Fewer than three rows in the window means no window is built for that pass.
             If cn > 2 Then
-                If count = 0 Then
-                    ' The inner query keeps the first cn rows by autono. The outer query reverses
-                    ' them, so index 0 is the newest row in the window and index 5 the oldest.
-                    strQuery = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & cn & ") as t1 where Channel=@chnl order by autono desc limit 6"
-                Else
-                    strQuery = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "'  and  Channel=@chnl order by autono limit " & cn & ") as t1 where Channel=@chnl order by autono desc limit 6"
-                End If
+                ' The inner query keeps the first cn rows by autono. The outer query reverses
+                ' them, so index 0 is the newest row in the window and index 5 the oldest.
+                strQuery = "select * from (Select * from Rechargetable where DATE_FORMAT(CurTime, '%Y-%m-%d') ='" & Convert.ToDateTime(Now).ToString("yyyy-MM-dd") & "' and  Channel=@chnl order by autono limit " & cn & ") as t1 where Channel=@chnl order by autono desc limit 6"
                 cntdr = 0
                 Using con1 As New MySqlConnection(constr1)
                     Using cmd As MySqlCommand = New MySqlCommand(strQuery, con1)
