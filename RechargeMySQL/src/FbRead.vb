@@ -29,7 +29,7 @@ Public Class FbRead
             FbLog = FbLog.Insert(0, s.Substring(0, s.LastIndexOf("""")) & """" & vbNewLine)
             Thread.Sleep(100)
         Catch ex As Exception
-            FbLog = FbLog.Insert(0, "Fb Loggin Error While starting Java in FbRead Class" & ex.Message.ToString & vbNewLine)
+            FbLog = FbLog.Insert(0, "Fb Loggin Error While starting Java in FbRead Class" & ex.Message & vbNewLine)
         End Try
     End Sub
 
@@ -82,7 +82,7 @@ Public Class FbRead
                 End If
                 Thread.Sleep(200)
             Catch ex As Exception
-                FbLog = FbLog.Insert(0, "Error In Incoming fb Read " & ex.Message.ToString & vbNewLine)
+                FbLog = FbLog.Insert(0, "Error In Incoming fb Read " & ex.Message & vbNewLine)
             End Try
         End While
     End Sub

@@ -81,7 +81,7 @@ Public Class FbReadOut
                 End If
                 Threading.Thread.Sleep(200)
             Catch ex As Exception
-                txtlog(i) = txtlog(i).Insert(0, "Error In OutGoing Fb ReadOut " & ex.Message.ToString & vbNewLine)
+                txtlog(i) = txtlog(i).Insert(0, "Error In OutGoing Fb ReadOut " & ex.Message & vbNewLine)
             End Try
         End While
     End Sub

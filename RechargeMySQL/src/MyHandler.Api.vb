@@ -73,7 +73,7 @@ Partial Public Class MyHandler
                                     cmdinss1.ExecuteNonQuery()
                                 End Using
                             Catch ex As Exception
-                                ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry in Brasatix_Recharge :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+                                ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry in Brasatix_Recharge :" & ex.Message & ex.StackTrace & vbNewLine)
                                 ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                             End Try
 
@@ -103,7 +103,7 @@ Partial Public Class MyHandler
                                     cmdinss1.ExecuteNonQuery()
                                 End Using
                             Catch ex As Exception
-                                ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry in Brasatix_Recharge :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+                                ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry in Brasatix_Recharge :" & ex.Message & ex.StackTrace & vbNewLine)
                                 ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                             End Try
 
@@ -361,7 +361,7 @@ Partial Public Class MyHandler
             End If
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error in Check_Service_Down :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error in Check_Service_Down :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
 
@@ -395,7 +395,7 @@ Partial Public Class MyHandler
             End Using
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Sending SenSms " & ex.Message.ToString)
+            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Sending SenSms " & ex.Message)
         End Try
         Return ret
     End Function

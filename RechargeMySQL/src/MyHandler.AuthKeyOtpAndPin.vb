@@ -51,7 +51,7 @@ Partial Public Class MyHandler
             End Using
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, " dr1 Closed in GetSrchInbox." & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, " dr1 Closed in GetSrchInbox." & ex.Message & ex.StackTrace & vbNewLine)
 
         End Try
         Return alDetail

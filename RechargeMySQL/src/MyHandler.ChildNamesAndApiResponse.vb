@@ -106,7 +106,7 @@ Partial Public Class MyHandler
             End If
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, " Error in GetChildName. " + ex.Message.ToString() + ex.StackTrace.ToString() + ControlChars.NewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, " Error in GetChildName. " + ex.Message + ex.StackTrace + ControlChars.NewLine)
         End Try
 
         Return RCM
@@ -197,7 +197,7 @@ Partial Public Class MyHandler
                                         cmdnotify.ExecuteNonQuery()
                                     End Using
                                 Catch ex As Exception
-                                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in " & link.Replace("/", "").ToString() & " :" & ex.Message & ex.StackTrace.ToString() & ControlChars.NewLine)
+                                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in " & link.Replace("/", "").ToString() & " :" & ex.Message & ex.StackTrace & ControlChars.NewLine)
                                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                                 End Try
 
@@ -228,7 +228,7 @@ Partial Public Class MyHandler
                                         cmdnotify.ExecuteNonQuery()
                                     End Using
                                 Catch ex As Exception
-                                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in " & link.Replace("/", "").ToString() & " :" & ex.Message & ex.StackTrace.ToString() & ControlChars.NewLine)
+                                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in " & link.Replace("/", "").ToString() & " :" & ex.Message & ex.StackTrace & ControlChars.NewLine)
                                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                                 End Try
 

@@ -38,7 +38,7 @@ Partial Public Class MyHandler
             End Try
             Return str
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, "Error in SendUrl_CyberPlate " & ex.Message.ToString)
+            ErrorLogTab = ErrorLogTab.Insert(0, "Error in SendUrl_CyberPlate " & ex.Message)
         End Try
         Return str
     End Function
@@ -252,7 +252,7 @@ Partial Public Class MyHandler
                 msg = "Your Account Or Parent Account is InActive."
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Gprs_ChangPin " & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Gprs_ChangPin " & ex.Message & ex.StackTrace & vbNewLine)
             msg = "Pin reset could not be completed. Your pin may have changed; please contact support."
         End Try
         Return msg
@@ -308,7 +308,7 @@ Partial Public Class MyHandler
             End If
             Return list
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_CrList " & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_CrList " & ex.Message & ex.StackTrace & vbNewLine)
         End Try
         Return list
     End Function

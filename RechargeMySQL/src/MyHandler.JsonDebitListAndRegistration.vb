@@ -79,7 +79,7 @@ Partial Public Class MyHandler
                 sta = "Invalid MobileNumber Or Pin."
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_DrList " & ex.Message.ToString & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_DrList " & ex.Message & ex.StackTrace & vbCrLf)
         End Try
         Return sta
     End Function
@@ -250,7 +250,7 @@ Partial Public Class MyHandler
                 Os = "Your Account is InActive."
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Reg " & ex.Message.ToString & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Reg " & ex.Message & ex.StackTrace & vbCrLf)
         End Try
         Return Os
     End Function

@@ -232,7 +232,7 @@ Partial Public Class MyHandler
                                                                             Con001.Open()
                                                                             Cmd003.ExecuteNonQuery()
                                                                         Catch exLedger As Exception
-                                                                            ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & "Error Ret Ledger :" & exLedger.Message & exLedger.StackTrace.ToString & vbNewLine)
+                                                                            ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & "Error Ret Ledger :" & exLedger.Message & exLedger.StackTrace & vbNewLine)
                                                                         End Try
                                                                     End Using
                                                                 End Using
@@ -306,7 +306,7 @@ Partial Public Class MyHandler
                 Catch ex1 As Exception
                     ' Entries are inserted at position 0, so the newest error comes first. The
                     ' separator is inserted after the message so it sits above it.
-                    ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & "Error Ret Json :" & ex1.Message & ex1.StackTrace.ToString & vbNewLine)
+                    ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & "Error Ret Json :" & ex1.Message & ex1.StackTrace & vbNewLine)
                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                     Ret = "Try After SomeTime."
                 End Try
@@ -317,7 +317,7 @@ Partial Public Class MyHandler
             End If
         Catch ex As Exception
             ' This catch logs the failure and returns a general error message.
-            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Ret " & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Ret " & ex.Message & ex.StackTrace & vbNewLine)
             Ret = "Try After SomeTime."
             Return Ret
         End Try

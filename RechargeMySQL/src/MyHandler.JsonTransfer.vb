@@ -229,7 +229,7 @@ Partial Public Class MyHandler
                     End Using
                 Catch ex As Exception
 
-                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Error Tfr Json :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
+                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Error Tfr Json :" & ex.Message & ex.StackTrace & vbCrLf)
                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                     If ischeck = True Then
                         Status = " Your Rs " & AmntTfr & " Payment Transfer Is Succesfull."
@@ -243,7 +243,7 @@ Partial Public Class MyHandler
                 Return Status
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Tfr " & ex.Message.ToString & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, "Error in Json_Tfr " & ex.Message & ex.StackTrace & vbCrLf)
             Status = "Try After SomeTime."
         End Try
         Return Status

@@ -197,7 +197,7 @@ Partial Public Class MyHandler
                 End If
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, " Error in GetMobileNo HttpListener. " & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, " Error in GetMobileNo HttpListener. " & ex.Message & ex.StackTrace & vbNewLine)
         End Try
         Return msg
     End Function
@@ -270,7 +270,7 @@ Partial Public Class MyHandler
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, " dr1 Closed in GetSrchRecharge. " & ex.Message.ToString & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, " dr1 Closed in GetSrchRecharge. " & ex.Message & ex.StackTrace & vbNewLine)
         End Try
 
         Return jarray

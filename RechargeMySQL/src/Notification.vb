@@ -1287,7 +1287,7 @@ Public Class Notification
                     Threading.Thread.Sleep(2500)
                     NotifyLog = NotifyLog.Insert(0, " Exception At Thread : " & Thrd & vbNewLine)
                     NotifyLog = NotifyLog.Insert(0, " Exception while : " & ex.Message & vbNewLine)
-                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Exception while Notification:" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Exception while Notification:" & ex.Message & ex.StackTrace & vbNewLine)
                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
 
                 End Try
@@ -1297,7 +1297,7 @@ Public Class Notification
             ' Only errors outside the per-pass Try reach this catch, for example evaluating
             ' notifyThread_flag(Thrd). Reaching it ends this worker's loop for good.
             NotifyLog = NotifyLog.Insert(0, "Exception Main: " & ex.Message & vbNewLine)
-            ErrorLogTab = ErrorLogTab.Insert(0, " Exception Main Notification :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, " Exception Main Notification :" & ex.Message & ex.StackTrace & vbNewLine)
         End Try
     End Sub
 End Class

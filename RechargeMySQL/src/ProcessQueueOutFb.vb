@@ -70,7 +70,7 @@ Public Class ProcessQueueOutFb
                 If Head IsNot Nothing Then
                     ArrayListRequestQueueOutFb(i).Remove(Head)
                 End If
-                txtlog(i) = txtlog(i).Insert(0, " Error in FbOut: " & ex.Message.ToString & ex.StackTrace.ToString & vbCrLf)
+                txtlog(i) = txtlog(i).Insert(0, " Error in FbOut: " & ex.Message & ex.StackTrace & vbCrLf)
             End Try
         End While
     End Sub

@@ -117,7 +117,7 @@ Public Class ProcessQueueOutYahoo
                 ' Errors outside the per-message try, such as an entry with fewer than three
                 ' fields, drop the head entry so the loop can move on.
                 If HeadEntry IsNot Nothing Then ArrayListRequestQueueOut(i).Remove(HeadEntry)
-                txtlog(i) = txtlog(i).Insert(0, " Error in YahooOut: " & ex.Message.ToString & ex.StackTrace.ToString & vbCrLf)
+                txtlog(i) = txtlog(i).Insert(0, " Error in YahooOut: " & ex.Message & ex.StackTrace & vbCrLf)
             End Try
         End While
     End Sub

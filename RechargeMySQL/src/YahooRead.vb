@@ -24,7 +24,7 @@ Public Class YahooRead
             YahooLog = YahooLog.Insert(0, s.Substring(0, s.LastIndexOf("""")) & """" & vbNewLine)
             Thread.Sleep(100)
         Catch ex As Exception
-            YahooLog = YahooLog.Insert(0, "Yahoo Loggin Error While starting Java in YahooRead Class" & ex.Message.ToString & vbNewLine)
+            YahooLog = YahooLog.Insert(0, "Yahoo Loggin Error While starting Java in YahooRead Class" & ex.Message & vbNewLine)
         End Try
     End Sub
 
@@ -50,7 +50,7 @@ Public Class YahooRead
                     YahooLog = YahooLog.Insert(0, "Error In Loggin Incoming Yahoo : " & output & vbNewLine)
                 End If
             Catch ex As Exception
-                YahooLog = YahooLog.Insert(0, "Error In Incoming Yahoo Read " & ex.Message.ToString & vbNewLine)
+                YahooLog = YahooLog.Insert(0, "Error In Incoming Yahoo Read " & ex.Message & vbNewLine)
             End Try
         Loop
     End Sub

@@ -79,7 +79,7 @@ Public Class YahooReadOut
             Catch et As Exception
 
                 ' Errors are logged newest first, and the loop keeps running.
-                txtlog(i) = txtlog(i).Insert(0, "Error In OutGoing Yahoo ReadOut " & et.Message.ToString & vbNewLine)
+                txtlog(i) = txtlog(i).Insert(0, "Error In OutGoing Yahoo ReadOut " & et.Message & vbNewLine)
             End Try
 
         Loop

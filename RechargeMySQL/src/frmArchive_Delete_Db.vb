@@ -103,10 +103,10 @@ Public Class frmArchive_Delete_Db
             End If
             ' A missing archive_data table gets its own message. Any other error shows its text,
             ' and the form keeps whatever was loaded before it.
-            If ex.Message.ToString.Contains("archive_data' doesn't exist") = True Then
+            If ex.Message.Contains("archive_data' doesn't exist") = True Then
                 MsgBox("archive_data Table Doesn't Exist")
             Else
-                MsgBox(ex.Message.ToString)
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
@@ -260,7 +260,7 @@ Public Class frmArchive_Delete_Db
             MsgBox("Record Saved")
             EnableText(False)
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -351,7 +351,7 @@ Public Class frmArchive_Delete_Db
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While CrDrArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While CrDrArchive." & ex.Message & ex.StackTrace)
                     Exit Sub
                 End Try
                 'Delete from CrDr
@@ -364,7 +364,7 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While CrDrDeleting 1." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While CrDrDeleting 1." & ex.Message & ex.StackTrace)
                 End Try
             Else
                 DelFlag = True
@@ -376,11 +376,11 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While CrDrDeleting." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While CrDrDeleting." & ex.Message & ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While CrDrArchive Main." & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error While CrDrArchive Main." & ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -407,7 +407,7 @@ Public Class frmArchive_Delete_Db
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While CrArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While CrArchive." & ex.Message & ex.StackTrace)
                     Exit Sub
                 End Try
                 'Delete from Cr
@@ -418,7 +418,7 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While CrDeleting 1." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While CrDeleting 1." & ex.Message & ex.StackTrace)
                 End Try
             Else
                 DelFlag = True
@@ -430,11 +430,11 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While CrDeleting." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While CrDeleting." & ex.Message & ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While CrArchive Main." & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error While CrArchive Main." & ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -461,7 +461,7 @@ Public Class frmArchive_Delete_Db
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While DrArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While DrArchive." & ex.Message & ex.StackTrace)
                     Exit Sub
                 End Try
                 'Delete from Dr
@@ -472,7 +472,7 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While DrDeleting 1." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While DrDeleting 1." & ex.Message & ex.StackTrace)
                 End Try
             Else
                 DelFlag = True
@@ -484,11 +484,11 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While DrDeleting." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While DrDeleting." & ex.Message & ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While DrArchive Main." & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error While DrArchive Main." & ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -515,7 +515,7 @@ Public Class frmArchive_Delete_Db
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While InboxArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While InboxArchive." & ex.Message & ex.StackTrace)
                     Exit Sub
                 End Try
                 'Delete from Inbox
@@ -526,7 +526,7 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While InboxDeleting 1." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While InboxDeleting 1." & ex.Message & ex.StackTrace)
                 End Try
             Else
                 DelFlag = True
@@ -538,11 +538,11 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While InboxDeleting." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While InboxDeleting." & ex.Message & ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While InboxArchive Main." & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error While InboxArchive Main." & ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -578,7 +578,7 @@ Public Class frmArchive_Delete_Db
                 Catch ex1 As Exception
 
                 End Try
-                MsgBox("Error While Fetching Recharge Autono ." & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error While Fetching Recharge Autono ." & ex.Message & ex.StackTrace)
                 ' Exit Sub also skips the Notify call at the end of this method. A failed fetch
                 ' therefore leaves notify untouched and the progress bar at 90.
                 Exit Sub
@@ -603,7 +603,7 @@ Public Class frmArchive_Delete_Db
                     com.CommandTimeout = 14400
                     com.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While RechargeArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While RechargeArchive." & ex.Message & ex.StackTrace)
                     Exit Sub
                 End Try
                 'Delete from Recharge
@@ -614,7 +614,7 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While RechargeDeleting 1." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While RechargeDeleting 1." & ex.Message & ex.StackTrace)
                 End Try
             Else
                 DelFlag = True
@@ -626,11 +626,11 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While RechargeDeleting." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While RechargeDeleting." & ex.Message & ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While RechargeArchive Main." & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error While RechargeArchive Main." & ex.Message & ex.StackTrace)
         End Try
         ' Notify is called outside the outer Try, so it still runs when deleting recharge rows
         ' raised an error. Only an Exit Sub above stops it.
@@ -664,7 +664,7 @@ Public Class frmArchive_Delete_Db
                         com.CommandTimeout = 14400
                         com.ExecuteNonQuery()
                     Catch ex As Exception
-                        MsgBox("Error While NotifyArchive." & ex.Message.ToString & ex.StackTrace.ToString)
+                        MsgBox("Error While NotifyArchive." & ex.Message & ex.StackTrace)
                         Exit Sub
                     End Try
                     'Delete from Notify
@@ -673,7 +673,7 @@ Public Class frmArchive_Delete_Db
                         com1.CommandTimeout = 14400
                         com1.ExecuteNonQuery()
                     Catch ex As Exception
-                        MsgBox("Error While NotifyDeleting 1." & ex.Message.ToString & ex.StackTrace.ToString)
+                        MsgBox("Error While NotifyDeleting 1." & ex.Message & ex.StackTrace)
                     End Try
                 End If
             Else
@@ -687,11 +687,11 @@ Public Class frmArchive_Delete_Db
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While NotifyDeleting." & ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox("Error While NotifyDeleting." & ex.Message & ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While NotifyArchive Main." & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error While NotifyArchive Main." & ex.Message & ex.StackTrace)
         End Try
         ProgressBar1.Value = ProgressBar1.Value + 10
     End Sub

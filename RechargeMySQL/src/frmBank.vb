@@ -120,7 +120,7 @@ Public Class frmBank
             EnableButton(True)
             ShowGrid()
         Catch ex As Exception
-            MsgBox(ex.ToString & ex.StackTrace.ToString)
+            MsgBox(ex.ToString & ex.StackTrace)
         End Try
     End Sub
     Private Sub dgbank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgbank.Click

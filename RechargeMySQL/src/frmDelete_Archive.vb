@@ -82,10 +82,10 @@ Public Class frmDelete_Archive
             End Try
             ' A missing archive_delete table gets its own message. Any other error stops loading
             ' and is shown, and the remaining categories keep their defaults.
-            If ex.Message.ToString.Contains("archive_delete' doesn't exist") = True Then
+            If ex.Message.Contains("archive_delete' doesn't exist") = True Then
                 MsgBox("archive_delete Table Doesn't Exist")
             Else
-                MsgBox(ex.Message.ToString)
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
@@ -161,7 +161,7 @@ Public Class frmDelete_Archive
             ' editable.
             EnableText(False)
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -219,11 +219,11 @@ Public Class frmDelete_Archive
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While CrDrDeleting." + ex.Message.ToString + ex.StackTrace.ToString)
+                    MsgBox("Error While CrDrDeleting." + ex.Message + ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While CrDrDeleting Main." + ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox("Error While CrDrDeleting Main." + ex.Message + ex.StackTrace)
         End Try
     End Sub
     Private Sub Cr()
@@ -238,11 +238,11 @@ Public Class frmDelete_Archive
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While CrDeleting." + ex.Message.ToString + ex.StackTrace.ToString)
+                    MsgBox("Error While CrDeleting." + ex.Message + ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While CrDeleting Main." + ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox("Error While CrDeleting Main." + ex.Message + ex.StackTrace)
         End Try
     End Sub
     Private Sub Drr()
@@ -257,11 +257,11 @@ Public Class frmDelete_Archive
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While DrDeleting." + ex.Message.ToString + ex.StackTrace.ToString)
+                    MsgBox("Error While DrDeleting." + ex.Message + ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While DrDeleting Main." + ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox("Error While DrDeleting Main." + ex.Message + ex.StackTrace)
         End Try
     End Sub
     Private Sub Inbox()
@@ -276,11 +276,11 @@ Public Class frmDelete_Archive
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While InboxDeleting." + ex.Message.ToString + ex.StackTrace.ToString)
+                    MsgBox("Error While InboxDeleting." + ex.Message + ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While InboxDeleting Main." + ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox("Error While InboxDeleting Main." + ex.Message + ex.StackTrace)
         End Try
     End Sub
     Private Sub Recharge()
@@ -317,7 +317,7 @@ Public Class frmDelete_Archive
                     Catch ex1 As Exception
 
                     End Try
-                    MsgBox("Error While Fetching Recharge Autono ." + ex.Message.ToString + ex.StackTrace.ToString)
+                    MsgBox("Error While Fetching Recharge Autono ." + ex.Message + ex.StackTrace)
                     ' Leaving here skips the recharge delete and also the Notify call at the end
                     ' of this method, so the progress bar stops at 90.
                     Exit Sub
@@ -330,11 +330,11 @@ Public Class frmDelete_Archive
                     com1.CommandTimeout = 14400
                     com1.ExecuteNonQuery()
                 Catch ex As Exception
-                    MsgBox("Error While RechargeDeleting." + ex.Message.ToString + ex.StackTrace.ToString)
+                    MsgBox("Error While RechargeDeleting." + ex.Message + ex.StackTrace)
                 End Try
             End If
         Catch ex As Exception
-            MsgBox("Error While RechargeDeleting Main." + ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox("Error While RechargeDeleting Main." + ex.Message + ex.StackTrace)
         End Try
         Notify()
     End Sub
@@ -353,12 +353,12 @@ Public Class frmDelete_Archive
                         com1.CommandTimeout = 14400
                         com1.ExecuteNonQuery()
                     Catch ex As Exception
-                        MsgBox("Error While NotifyDeleting." + ex.Message.ToString + ex.StackTrace.ToString)
+                        MsgBox("Error While NotifyDeleting." + ex.Message + ex.StackTrace)
                     End Try
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Error While NotifyDeleting Main." + ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox("Error While NotifyDeleting Main." + ex.Message + ex.StackTrace)
         End Try
         ProgressBar1.Value = ProgressBar1.Value + 10
     End Sub

@@ -17,7 +17,7 @@ Public Class frmExtra_Message_Parser
             End While
             dr.Close()
         Catch ex As Exception
-            MsgBox("Error in Loading Service " & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error in Loading Service " & ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -32,7 +32,7 @@ Public Class frmExtra_Message_Parser
             cmbChannel.SelectedItem = "---Select---"
 
         Catch ex As Exception
-            MsgBox("Error in Loading Channel " & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error in Loading Channel " & ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -50,7 +50,7 @@ Public Class frmExtra_Message_Parser
             da.Dispose()
             da = Nothing
         Catch ex As Exception
-            MsgBox("Error in  ShowGrid : " & ex.Message.ToString)
+            MsgBox("Error in  ShowGrid : " & ex.Message)
         End Try
     End Sub
 
@@ -62,7 +62,7 @@ Public Class frmExtra_Message_Parser
             EnableText(False)
             ShowGrid()
         Catch ex As Exception
-            MsgBox("Error " & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error " & ex.Message & ex.StackTrace)
         End Try
     End Sub
 

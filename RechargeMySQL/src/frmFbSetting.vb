@@ -280,7 +280,7 @@ Public Class frmFbSetting
             End If
             dr.Close()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString())
+            MsgBox(ex.Message)
         End Try
     End Sub
 #End Region

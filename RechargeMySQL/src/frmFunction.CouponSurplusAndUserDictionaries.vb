@@ -59,7 +59,7 @@ Partial Public Class frmFunction
             ' Each entry goes in at the front: first the message, then a separator line above it.
             ' The newest error therefore sits at the top under its own separator. After two
             ' failures the log reads: separator, second error, separator, first error.
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -106,7 +106,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -139,7 +139,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -174,7 +174,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -210,7 +210,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -249,7 +249,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -305,7 +305,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -351,7 +351,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -402,7 +402,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub

@@ -57,7 +57,7 @@ Partial Public Class frmFunction
                     ' Each entry is inserted at position 0, so the newest entry comes first.
                     ' The separator is inserted second, so it lands above the message it
                     ' belongs to.
-                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Error While getting Service and ServiceType in CreditDebitWithBalance :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Error While getting Service and ServiceType in CreditDebitWithBalance :" & ex.Message & ex.StackTrace & vbNewLine)
                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                 End Try
                 ' Remarks containing "DMTF" are priced by DMT_GetSurPlus on the user alone.
@@ -481,7 +481,7 @@ Partial Public Class frmFunction
             ' The message and stack trace are logged before the exception goes back to the
             ' caller. Throw ex restarts the stack trace the caller sees, so this log entry is
             ' where the original trace is kept.
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Credit Debit With Balance :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Credit Debit With Balance :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
 
             Throw ex

@@ -30,7 +30,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -331,7 +331,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class frmFunction
                 End If
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
         Return 0
@@ -411,7 +411,7 @@ Partial Public Class frmFunction
             End SyncLock
             Return True
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Return False
         End Try

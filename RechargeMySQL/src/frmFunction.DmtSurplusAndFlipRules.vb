@@ -161,7 +161,7 @@ Partial Public Class frmFunction
         Catch ex As Exception
             ' Both inserts go at position 0, so the log shows the newest entry first, with its
             ' separator line above the message.
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Error While DMT_SurPlus :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & "Error While DMT_SurPlus :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
         ' Other customer types fall through to here with "0".
@@ -213,7 +213,7 @@ Partial Public Class frmFunction
                 End Using
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
         Return FinalComm
@@ -258,7 +258,7 @@ Partial Public Class frmFunction
             End While
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -302,7 +302,7 @@ Partial Public Class frmFunction
             End If
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -334,7 +334,7 @@ Partial Public Class frmFunction
             End While
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -367,7 +367,7 @@ Partial Public Class frmFunction
             End If
             End Using
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub

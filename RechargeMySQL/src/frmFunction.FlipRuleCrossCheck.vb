@@ -44,7 +44,7 @@ Partial Public Class frmFunction
             End While
             rr.Close()
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & ex.Message & ex.StackTrace & vbNewLine)
             ' The separator is inserted after the entry, so it sits above it at the top of the
             ' log.
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
@@ -89,7 +89,7 @@ Partial Public Class frmFunction
 
             rr.Close()
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
 

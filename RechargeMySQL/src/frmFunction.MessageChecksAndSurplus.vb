@@ -207,7 +207,7 @@ Partial Public Class frmFunction
 
         Catch ex As Exception
             ' The newest entry goes to the top of the log, with the separator above it.
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
 
@@ -318,7 +318,7 @@ Partial Public Class frmFunction
             End Using
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, " Error In Check_Brasatix_Reponse " & Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, " Error In Check_Brasatix_Reponse " & Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
         Return success
@@ -363,7 +363,7 @@ Partial Public Class frmFunction
                 TotalSaleAmount = 0
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
         Return TotalSaleAmount

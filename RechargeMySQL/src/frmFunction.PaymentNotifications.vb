@@ -61,7 +61,7 @@ Partial Public Class frmFunction
             ' Any exception inside the Try, including one from SendSMS, is swallowed here, so the
             ' caller never sees a failed notice. Each entry goes at the front of ErrorLogTab, so
             ' the newest error comes first.
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace.ToString + vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace + vbNewLine)
             ' This is inserted after the entry, so the separator line ends up above it.
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
@@ -110,7 +110,7 @@ Partial Public Class frmFunction
                 End If
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace.ToString + vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace + vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -159,7 +159,7 @@ Partial Public Class frmFunction
                 End If
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace.ToString + vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace + vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -207,7 +207,7 @@ Partial Public Class frmFunction
                 End If
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace.ToString + vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace + vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -253,7 +253,7 @@ Partial Public Class frmFunction
             End If
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace.ToString + vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace + vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -296,7 +296,7 @@ Partial Public Class frmFunction
                 End If
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace.ToString + vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace + vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -338,7 +338,7 @@ Partial Public Class frmFunction
                 End If
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace.ToString + vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message + ex.StackTrace + vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub

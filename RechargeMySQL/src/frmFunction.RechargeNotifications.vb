@@ -47,7 +47,7 @@ Partial Public Class frmFunction
             ' Errors are logged, never rethrown, so a failed notification does not interrupt the
             ' recharge flow that called it. Each entry goes at index 0, which keeps the newest
             ' entry at the top of the log.
-            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
 
             ' This is inserted after the message, so the separator ends up above its entry.
             ' Swapping these two lines would put it below.
@@ -84,7 +84,7 @@ Partial Public Class frmFunction
                 End If
             End If
         Catch ex As Exception
-            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
 
             MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
@@ -130,7 +130,7 @@ Partial Public Class frmFunction
                 End If
             End If
         Catch ex As Exception
-            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
 
             MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
@@ -162,7 +162,7 @@ Partial Public Class frmFunction
 
         Catch ex As Exception
             html = ex.Message & " " & url & "..3"
-            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, Date.Now & ex.Message & ex.StackTrace & vbNewLine)
 
             MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, "=========================================================================================================")
         Finally

@@ -464,7 +464,7 @@ Partial Public Class frmFunction
         Catch ex As Exception
             ' Each Insert at position 0 puts the newest text first. The separator is inserted
             ' second, so it lands above the entry it belongs to.
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -494,7 +494,7 @@ Partial Public Class frmFunction
             End If
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -523,7 +523,7 @@ Partial Public Class frmFunction
 
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -543,7 +543,7 @@ Partial Public Class frmFunction
                 SendSMS(ParetnMob, tempmessage)
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now + ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub

@@ -60,7 +60,7 @@ Public Class frmGeneralApiResponseSeeting
             EnableText(False)
             EnableButton(True)
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

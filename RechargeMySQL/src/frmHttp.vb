@@ -79,7 +79,7 @@ Public Class frmHttp
             Http_Flag_Json = False
             ' Each insert goes at position 0, so the newest entry is at the top and the separator
             ' sits above its message.
-            ErrorLogTab = ErrorLogTab.Insert(0, ("" & Date.Now & " Port Start in frmHttp :" & ex.Message & ex.StackTrace.ToString() & vbNewLine))
+            ErrorLogTab = ErrorLogTab.Insert(0, ("" & Date.Now & " Port Start in frmHttp :" & ex.Message & ex.StackTrace & vbNewLine))
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub
@@ -99,7 +99,7 @@ Public Class frmHttp
             http1.Handlers.Add(New MyHandler1())
             Http_Flag_Json = True
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, ("" & Date.Now & " Port ReStart in FrmHttp:" & ex.Message & ex.StackTrace.ToString() & vbNewLine))
+            ErrorLogTab = ErrorLogTab.Insert(0, ("" & Date.Now & " Port ReStart in FrmHttp:" & ex.Message & ex.StackTrace & vbNewLine))
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
     End Sub

@@ -7,7 +7,7 @@ Public Class frmIncomeTab
             ' Save stays disabled until text is typed into a percentage box.
             Button1.Enabled = False
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Sub GetWalkInUser()
@@ -240,7 +240,7 @@ Public Class frmIncomeTab
             End If
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
         ' Any error above ends the search with a message. These lines run afterwards in every
         ' case and re-enable the inputs.
@@ -345,7 +345,7 @@ Public Class frmIncomeTab
             ' This is shown even when the grid had no rows to save.
             MsgBox("Submitted Successfully")
         Catch ex As Exception
-            MsgBox(ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox(ex.Message & ex.StackTrace)
         End Try
     End Sub
 

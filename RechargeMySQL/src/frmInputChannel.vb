@@ -19,7 +19,7 @@ Public Class frmInputChannel
             ' commands use it.
             dr.Close()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox(ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -46,7 +46,7 @@ Public Class frmInputChannel
                 MsgBox("Enter Channel Number.")
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox(ex.Message & ex.StackTrace)
 
         End Try
     End Sub

@@ -297,7 +297,7 @@ Public Class frmNotifyCrossCheck
 
                         ' Insert(0) puts new text at the top, so the separator added next ends up
                         ' above this message. The loop then moves on to the next row.
-                        ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry in Notify while Operation Notify :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
+                        ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry in Notify while Operation Notify :" & ex.Message & ex.StackTrace & vbCrLf)
                         MainModule.ErrorLogTab = MainModule.ErrorLogTab.Insert(0, "=========================================================================================================")
                     End Try
 

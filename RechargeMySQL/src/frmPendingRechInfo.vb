@@ -504,7 +504,7 @@ Public Class frmPendingRechInfo
                         Catch ex As Exception
                             ' Entries are inserted at position 0, so the newest one is first, with
                             ' its separator placed ahead of it.
-                            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now + " Error Duplicate Entry in Notify while Pending To Fail :" + ex.Message + ex.StackTrace.ToString() + vbNewLine)
+                            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now + " Error Duplicate Entry in Notify while Pending To Fail :" + ex.Message + ex.StackTrace + vbNewLine)
                             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                         End Try
                     End If

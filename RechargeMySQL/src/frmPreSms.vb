@@ -235,7 +235,7 @@ Public Class frmPreSms
             End If
             End Using
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub cmbSettingName_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSettingName.DropDown

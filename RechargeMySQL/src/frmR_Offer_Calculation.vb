@@ -36,7 +36,7 @@ Public Class frmR_Offer_Calculation
             End Using
             cmbservice.Items.AddRange(lst.ToArray)
         Catch ex As Exception
-            MsgBox("Error at GetService" + ex.Message.ToString)
+            MsgBox("Error at GetService" + ex.Message)
         End Try
 
     End Sub
@@ -161,7 +161,7 @@ Public Class frmR_Offer_Calculation
             lblComm.Text = Commision.ToString
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub cmdsearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsearch.Click
@@ -202,7 +202,7 @@ Public Class frmR_Offer_Calculation
 
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -360,7 +360,7 @@ Public Class frmR_Offer_Calculation
 
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString())
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -259,7 +259,7 @@ Public Class frmRechargeApi
          End If
          dr.Close()
       Catch ex As Exception
-         MsgBox(ex.Message.ToString)
+         MsgBox(ex.Message)
       End Try
    End Sub
 

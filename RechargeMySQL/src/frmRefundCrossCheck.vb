@@ -233,7 +233,7 @@ Public Class frmRefundCrossCheck
             chkall.Checked = False
         Catch ex As Exception
             ReadFolder()
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class

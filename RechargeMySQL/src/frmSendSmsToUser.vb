@@ -58,7 +58,7 @@ Public Class frmSendSmsToUser
             smsSend = True
         Catch ex As Exception
             smsSend = False
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & " Error In Sending Sms To User :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & " Error In Sending Sms To User :" & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
         End Try
         Return True

@@ -275,7 +275,7 @@ Public Class frmSimSetting
             dr.Close()
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -295,7 +295,7 @@ Public Class frmSimSetting
         Catch ex As Exception
             ' Entries are put at the front, newest first. The separator goes in after the message,
             ' so it appears above it.
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -321,7 +321,7 @@ Public Class frmSimSetting
 
             btnDownlaodSetting.Visible = True
         Catch ex As Exception
-            MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -335,7 +335,7 @@ Public Class frmSimSetting
                 frmcon.Open()
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -382,7 +382,7 @@ Public Class frmSimSetting
                 End While
                 dr.Close()
             Catch ex As Exception
-                MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
                 frmcon.Close()
                 Exit Sub
             End Try
@@ -437,7 +437,7 @@ Public Class frmSimSetting
                     End If
                 End If
             Catch ex As Exception
-                MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Uploading Data " & ex.Message & ex.StackTrace)
             End Try
         End If
         frmcon.Close()
@@ -571,7 +571,7 @@ Public Class frmSimSetting
                     CountDownload = CountDownload + 1
                     ObjFunction.UpdateSimSettingDict(cmbsimapp2.Text.ToString, cmbapptype2.Text.ToString, cmbSettingName2.Text.ToString)
                 Catch ex As Exception
-                    MsgBox(ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox(ex.Message & ex.StackTrace)
                 End Try
             End If
         Next
@@ -664,7 +664,7 @@ Public Class frmSimSetting
                     CountDownload = CountDownload + 1
                     ObjFunction.UpdateSimSettingDict(cmbsimapp2.Text.ToString, cmbapptype2.Text.ToString, cmbSettingName2.Text.ToString)
                 Catch ex As Exception
-                    MsgBox(ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox(ex.Message & ex.StackTrace)
                 End Try
             End If
         Next
@@ -686,7 +686,7 @@ Public Class frmSimSetting
                 frmcon.Open()
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbCrLf)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -713,7 +713,7 @@ Public Class frmSimSetting
             dr.Close()
             btnDownlaodSetting.Visible = True
         Catch ex As Exception
-            MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
         End Try
         frmcon.Close()
     End Sub

@@ -525,7 +525,7 @@ Public Class frmTimeoutRecharge
                     Catch ex As Exception
                         ' Inserting at position 0 puts the newest entry at the top, and the
                         ' separator added next sits above its message.
-                        ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry In Noitfy Operation Success:" & ex.Message & ex.StackTrace.ToString() & vbNewLine)
+                        ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry In Noitfy Operation Success:" & ex.Message & ex.StackTrace & vbNewLine)
                         ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                     End Try
                 End If
@@ -586,7 +586,7 @@ Public Class frmTimeoutRecharge
                         com = New MySqlCommand("insert into notify values (" & no & ", false, '' )", frmcon)
                         com.ExecuteNonQuery()
                     Catch ex As Exception
-                        ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry In Noitfy Operation Failed:" & ex.Message & ex.StackTrace.ToString() & vbNewLine)
+                        ErrorLogTab = ErrorLogTab.Insert(0, System.DateTime.Now & " Error Duplicate Entry In Noitfy Operation Failed:" & ex.Message & ex.StackTrace & vbNewLine)
                         ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                     End Try
                 End If

@@ -289,7 +289,7 @@ Partial Public Class frmUpdateTran
                 End If
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub AddSelectAllCheckBox(ByVal theDataGridView As DataGridView)

@@ -297,7 +297,7 @@ Partial Public Class frmUpdateTran
                 Catch ex As Exception
                     ' Inserting at position 0 keeps the newest entry first. The separator is
                     ' inserted afterwards so it lands above the message.
-                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while UpdToSuccess :" & ex.Message & ex.StackTrace.ToString() & vbNewLine)
+                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while UpdToSuccess :" & ex.Message & ex.StackTrace & vbNewLine)
                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
 
                 End Try
@@ -344,7 +344,7 @@ Partial Public Class frmUpdateTran
                         sqlComm3.ExecuteNonQuery()
                     End Using
                 Catch ex As Exception
-                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while UpdToFailed :" & ex.Message & ex.StackTrace.ToString() & vbNewLine)
+                    ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while UpdToFailed :" & ex.Message & ex.StackTrace & vbNewLine)
                     ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
 
                 End Try

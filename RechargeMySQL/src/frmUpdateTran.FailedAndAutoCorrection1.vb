@@ -57,7 +57,7 @@ Partial Public Class frmUpdateTran
                             Catch ex As Exception
                                 ' Each entry goes to the front of ErrorLogTab. The separator is
                                 ' inserted after it, so it lands above the message.
-                                ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while Operation Failed :" & ex.Message & ex.StackTrace.ToString & vbCrLf)
+                                ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while Operation Failed :" & ex.Message & ex.StackTrace & vbCrLf)
                                 ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                             End Try
                             Call ObjFunction.CreditDebitWithBalance("Dr", drNo, "Refund", "", CDec(Value), reqNo & "*" & crNo & "*" & Value, no)

@@ -352,7 +352,7 @@ Partial Public Class frmUpdateTran
                                 ' Insert(0, ...) puts the newest entry at the front of
                                 ' ErrorLogTab. The separator is inserted next, so it ends up above
                                 ' the message.
-                                ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while Operation Success :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+                                ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Error Duplicate Entry in Notify while Operation Success :" & ex.Message & ex.StackTrace & vbNewLine)
                                 ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                             End Try
                         End Using
@@ -372,7 +372,7 @@ Partial Public Class frmUpdateTran
             ReadFolder()
             GbTxidMain.Visible = False
         Catch ex As Exception
-            MsgBox(If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.ToString) & ex.StackTrace.ToString)
+            MsgBox(If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.ToString) & ex.StackTrace)
         End Try
     End Sub
     Private Sub btnTransMainCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTransMainCancel.Click

@@ -99,7 +99,7 @@ Partial Public Class frmUpdateTran
         Catch ex As Exception
             F2S = False
             ReadFolder()
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -110,7 +110,7 @@ Partial Public Class frmUpdateTran
                 operationS2FWithOutNotify()
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub operationS2FWithOutNotify()
@@ -188,7 +188,7 @@ Partial Public Class frmUpdateTran
         Catch ex As Exception
             S2F = False
             ReadFolder()
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub btnFtoSwithOutNotify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFtoSwithOutNotify.Click
@@ -198,7 +198,7 @@ Partial Public Class frmUpdateTran
                 operationF2SWithOutNotify()
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -272,7 +272,7 @@ Partial Public Class frmUpdateTran
         Catch ex As Exception
             F2S = False
             ReadFolder()
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub SrchInbox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SrchInbox.Click

@@ -374,7 +374,7 @@ Partial Public Class frmUpdateTran
                                 ' Entries are inserted at position 0, so the log reads newest
                                 ' first. The separator is added after the message so it appears
                                 ' above it.
-                                ErrorLogTab = ErrorLogTab.Insert(0, "" & DateTime.Now & " Error Duplicate Entry in Notify while Operation Success :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+                                ErrorLogTab = ErrorLogTab.Insert(0, "" & DateTime.Now & " Error Duplicate Entry in Notify while Operation Success :" & ex.Message & ex.StackTrace & vbNewLine)
                                 ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
                             End Try
 

@@ -56,7 +56,7 @@ Public Class frmUploadSetting
                 con.Open()
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -91,7 +91,7 @@ Public Class frmUploadSetting
                 End While
                 reader.Close()
             Catch ex As Exception
-                MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
                 con.Close()
                 Exit Sub
             End Try
@@ -120,7 +120,7 @@ Public Class frmUploadSetting
                 End If
 
             Catch ex As Exception
-                MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Uploading Data " & ex.Message & ex.StackTrace)
             End Try
         End If
         con.Close()
@@ -151,7 +151,7 @@ Public Class frmUploadSetting
                 con.Open()
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -187,7 +187,7 @@ Public Class frmUploadSetting
                 End While
                 reader.Close()
             Catch ex As Exception
-                MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
                 con.Close()
                 Exit Sub
             End Try
@@ -216,7 +216,7 @@ Public Class frmUploadSetting
                 End If
 
             Catch ex As Exception
-                MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Uploading Data " & ex.Message & ex.StackTrace)
             End Try
         End If
         con.Close()
@@ -247,7 +247,7 @@ Public Class frmUploadSetting
                 con.Open()
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -282,7 +282,7 @@ Public Class frmUploadSetting
                 End While
                 reader.Close()
             Catch ex As Exception
-                MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
                 con.Close()
                 Exit Sub
             End Try
@@ -311,7 +311,7 @@ Public Class frmUploadSetting
                 End If
 
             Catch ex As Exception
-                MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Uploading Data " & ex.Message & ex.StackTrace)
             End Try
         End If
         con.Close()
@@ -348,7 +348,7 @@ Public Class frmUploadSetting
                 con.Open()
             End If
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -389,7 +389,7 @@ Public Class frmUploadSetting
                 End While
                 reader.Close()
             Catch ex As Exception
-                MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
                 con.Close()
                 Exit Sub
             End Try
@@ -421,7 +421,7 @@ Public Class frmUploadSetting
                 End If
 
             Catch ex As Exception
-                MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Uploading Data " & ex.Message & ex.StackTrace)
             End Try
         End If
         con.Close()

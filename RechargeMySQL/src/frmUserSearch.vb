@@ -451,7 +451,7 @@ Public Class frmUserSearch
                 End If
             Next
         Catch ex As Exception
-            MsgBox(ex.Message.ToString & vbNewLine & ex.StackTrace.ToString, , "Error")
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace, , "Error")
         End Try
     End Sub
 
@@ -488,7 +488,7 @@ Public Class frmUserSearch
                 End While
                 odr2.Close()
             Catch ex As Exception
-                MsgBox(ex.Message.ToString & vbNewLine & ex.StackTrace.ToString, , "Error")
+                MsgBox(ex.Message & vbNewLine & ex.StackTrace, , "Error")
             End Try
         End If
     End Sub

@@ -270,7 +270,7 @@ Public Class frmUssdSetting
             End If
             reader.Close()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -300,7 +300,7 @@ Public Class frmUssdSetting
             ' A connection failure is only logged; no message box is shown. Each Insert at index 0
             ' goes above the existing text, so the separator ends up above this entry and the
             ' newest entries stay at the top.
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
 
             Exit Sub
@@ -342,7 +342,7 @@ Public Class frmUssdSetting
                 End While
                 reader.Close()
             Catch ex As Exception
-                MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
                 bizcon.Dispose()
                 Exit Sub
             End Try
@@ -393,7 +393,7 @@ Public Class frmUssdSetting
 
                 End If
             Catch ex As Exception
-                MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Uploading Data " & ex.Message & ex.StackTrace)
             End Try
 
         End If
@@ -571,7 +571,7 @@ Public Class frmUssdSetting
             End If
 
         Catch ex As Exception
-            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, DateTime.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
 
             Exit Sub
@@ -605,7 +605,7 @@ Public Class frmUssdSetting
             btnDownlaodSetting.Visible = True
 
         Catch ex As Exception
-            MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
         End Try
         bizcon.Dispose()
     End Sub
@@ -637,7 +637,7 @@ Public Class frmUssdSetting
                     Scount = Scount + 1
                     Call ObjFunction.UpdateUssdSettingDict(cmbsimapp2.Text.ToString, cmbapptype2.Text.ToString, cmbSettingName2.Text.ToString)
                 Catch ex As Exception
-                    MsgBox(ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox(ex.Message & ex.StackTrace)
                 End Try
             End If
         Next

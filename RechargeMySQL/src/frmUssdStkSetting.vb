@@ -383,7 +383,7 @@ Public Class frmUssdStkSetting
             dr.Close()
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -412,7 +412,7 @@ Public Class frmUssdStkSetting
         Catch ex As Exception
             ' Inserting at position 0 puts the entry first and then the separator above it, so the
             ' log reads newest first. The upload ends without any message box.
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -488,7 +488,7 @@ Public Class frmUssdStkSetting
                 End While
                 dr2.Close()
             Catch ex As Exception
-                MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
                 con1.Close()
                 Exit Sub
             End Try
@@ -557,7 +557,7 @@ Public Class frmUssdStkSetting
                     End If
                 End If
             Catch ex As Exception
-                MsgBox("Error while Uploading Data " & ex.Message.ToString & ex.StackTrace.ToString)
+                MsgBox("Error while Uploading Data " & ex.Message & ex.StackTrace)
             End Try
         End If
         con1.Close()
@@ -740,7 +740,7 @@ Public Class frmUssdStkSetting
             If con1.State = ConnectionState.Closed Then con1.ConnectionString = connectString : con1.Open()
         Catch ex As Exception
             ' Same newest-first logging as the upload. The download panel is left as it was.
-            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace.ToString & vbNewLine)
+            ErrorLogTab = ErrorLogTab.Insert(0, Date.Now & " Unable to connet due to Internet Connection Failure :" & ex.Message & ex.StackTrace & vbNewLine)
             ErrorLogTab = ErrorLogTab.Insert(0, "=========================================================================================================")
             Exit Sub
         End Try
@@ -774,7 +774,7 @@ Public Class frmUssdStkSetting
             ' The apply button appears only after a fetch completes without an exception.
             btnDownlaodSetting.Visible = True
         Catch ex As Exception
-            MsgBox("Error while Fetching Data " & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Error while Fetching Data " & ex.Message & ex.StackTrace)
         Finally
             con1.Close()
         End Try
@@ -807,7 +807,7 @@ Public Class frmUssdStkSetting
                     count = count + 1
                     ObjFunction.UpdateUssdStkSettingDict(cmbsimapp2.Text.ToString, cmbapptype2.Text.ToString, cmbSettingName2.Text.ToString)
                 Catch ex As Exception
-                    MsgBox(ex.Message.ToString & ex.StackTrace.ToString)
+                    MsgBox(ex.Message & ex.StackTrace)
                 End Try
             End If
         Next

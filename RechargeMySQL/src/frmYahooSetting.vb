@@ -268,7 +268,7 @@ Public Class frmYahooSetting
             End If
             dr.Close()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

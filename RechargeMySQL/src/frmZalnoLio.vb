@@ -280,7 +280,7 @@ Public Class frmZalnoLio
 
             dr.Close()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
     End Sub

@@ -17,7 +17,7 @@ Public Class frmoffer_cross_check
             ShowGrid()
             loadService()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox(ex.Message + ex.StackTrace)
         End Try
     End Sub
     Private Sub loadService()
@@ -44,7 +44,7 @@ Public Class frmoffer_cross_check
                 End Using
             End Using
         Catch ex As Exception
-            MsgBox("Load Service" + ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox("Load Service" + ex.Message + ex.StackTrace)
         End Try
     End Sub
     Private Sub ShowGrid()
@@ -76,7 +76,7 @@ Public Class frmoffer_cross_check
             ' Runs after every grid load, not only on the first one.
             AddSelectAllCheckBox(dgOffer)
         Catch ex As Exception
-            MsgBox("Show Grid" + ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox("Show Grid" + ex.Message + ex.StackTrace)
         End Try
     End Sub
     Private Sub AddSelectAllCheckBox(ByVal theDataGridView As DataGridView)
@@ -201,7 +201,7 @@ Public Class frmoffer_cross_check
             query = "select * from offer_cross_check order by autono"
             ShowGrid()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox(ex.Message + ex.StackTrace)
         End Try
     End Sub
 
@@ -214,7 +214,7 @@ Public Class frmoffer_cross_check
             query = "select * from offer_cross_check order by autono"
             ShowGrid()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox(ex.Message + ex.StackTrace)
         End Try
     End Sub
 
@@ -239,7 +239,7 @@ Public Class frmoffer_cross_check
                 End Using
             End Using
         Catch ex As Exception
-            MsgBox(ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox(ex.Message + ex.StackTrace)
         End Try
         ' These steps sit after the Catch, so the panel hides and the grid reloads even when the
         ' insert fails.
@@ -296,7 +296,7 @@ Public Class frmoffer_cross_check
             lblTot.Text = "Total Count: " & dgOffer.RowCount - 1.ToString
             lblchecked.Text = "Total Checked Count: " & count.ToString
         Catch ex As Exception
-            MsgBox(ex.Message.ToString + ex.StackTrace.ToString)
+            MsgBox(ex.Message + ex.StackTrace)
         End Try
     End Sub
 

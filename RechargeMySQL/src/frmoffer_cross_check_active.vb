@@ -31,7 +31,7 @@ Public Class frmoffer_cross_check_active
             da1.Dispose()
             da1 = Nothing
         Catch ex As Exception
-            MsgBox("Show Grid" & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Show Grid" & ex.Message & ex.StackTrace)
         End Try
     End Sub
     Private Sub loadService()
@@ -52,7 +52,7 @@ Public Class frmoffer_cross_check_active
                 End Using
             End Using
         Catch ex As Exception
-            MsgBox("Load Service" & ex.Message.ToString & ex.StackTrace.ToString)
+            MsgBox("Load Service" & ex.Message & ex.StackTrace)
         End Try
     End Sub
 
@@ -138,7 +138,7 @@ Public Class frmoffer_cross_check_active
             Call ShowGrid()
             cmdadd.Focus()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString & ex.StackTrace.ToString, MsgBoxStyle.OkOnly, "Error")
+            MsgBox(ex.Message & ex.StackTrace, MsgBoxStyle.OkOnly, "Error")
         End Try
     End Sub
 
