@@ -77,7 +77,7 @@ Public Class frmBackup
         BackupCom = New MysqlCommand("delete from backup", frmcon1)
         BackupCom.ExecuteNonQuery()
         BackupCom = New MysqlCommand("insert into backup values(@Path,@MySqlCommand)", frmcon1)
-        BackupCom.Parameters.AddWithValue("@Path", txtsfile1.Text.ToString)
+        BackupCom.Parameters.AddWithValue("@Path", txtsfile1.Text)
         BackupCom.Parameters.AddWithValue("@MySqlCommand", txtMySql.Text.Trim)
         BackupCom.ExecuteNonQuery()
         MsgBox("Record Saved")

@@ -215,7 +215,7 @@ Public Class frmDailyStatement
                                     ' search panel; otherwise it matches the first row of that day
                                     ' for any user.
                                     If flag = True Then
-                                        Query1 = "SELECT OpeningBalance FROM " & Switch & " WHERE DATE_FORMAT(DATE, '%Y-%m-%d') BETWEEN '" & Date1 & "' AND  '" & Date1 & "'  AND Name='" & MySqlHelper.EscapeString(txtuname.Text.ToString) & "' ORDER BY DATE LIMIT 1"
+                                        Query1 = "SELECT OpeningBalance FROM " & Switch & " WHERE DATE_FORMAT(DATE, '%Y-%m-%d') BETWEEN '" & Date1 & "' AND  '" & Date1 & "'  AND Name='" & MySqlHelper.EscapeString(txtuname.Text) & "' ORDER BY DATE LIMIT 1"
                                     Else
                                         Query1 = "SELECT OpeningBalance FROM " & Switch & " WHERE DATE_FORMAT(DATE, '%Y-%m-%d') BETWEEN '" & Date1 & "' AND  '" & Date1 & "' ORDER BY DATE LIMIT 1"
                                     End If
@@ -294,7 +294,7 @@ Public Class frmDailyStatement
 
                                 ElseIf i = 9 Then
                                     If flag = True Then
-                                        Query1 = "SELECT closingBalance FROM " & Switch & " WHERE DATE_FORMAT(DATE, '%Y-%m-%d') BETWEEN '" & Date1 & "' AND  '" & Date1 & "'  AND Name='" & MySqlHelper.EscapeString(txtuname.Text.ToString) & "' ORDER BY DATE DESC LIMIT 1"
+                                        Query1 = "SELECT closingBalance FROM " & Switch & " WHERE DATE_FORMAT(DATE, '%Y-%m-%d') BETWEEN '" & Date1 & "' AND  '" & Date1 & "'  AND Name='" & MySqlHelper.EscapeString(txtuname.Text) & "' ORDER BY DATE DESC LIMIT 1"
 
                                     Else
                                         Query1 = "SELECT closingBalance FROM " & Switch & " WHERE DATE_FORMAT(DATE, '%Y-%m-%d') BETWEEN '" & Date1 & "' AND  '" & Date1 & "' ORDER BY DATE DESC LIMIT 1"

@@ -191,7 +191,7 @@ Public Class frmExtraCommision
                             com.Parameters.AddWithValue("@quantum", txtQuantam.Text)
                             com.Parameters.AddWithValue("@active", SurChargeActive)
                             com.ExecuteNonQuery()
-                            ObjFunction.UpdateExtraCommisionDict(cmbUser.Text.ToString, it, cmbapptype.Text.ToString)
+                            ObjFunction.UpdateExtraCommisionDict(cmbUser.Text, it, cmbapptype.Text)
                         End If
                     Else
                         com = New MySqlCommand("update extracommision set Flat=@flat,Perc=@perc,Commision=@commision,Quantum=@quantum,Active=@active where service=@service and apptype=@apptype and user=@user ", frmcon1)
@@ -204,7 +204,7 @@ Public Class frmExtraCommision
                         com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                         com.Parameters.AddWithValue("@user", cmbUser.Text)
                         com.ExecuteNonQuery()
-                        ObjFunction.UpdateExtraCommisionDict(cmbUser.Text.ToString, it, cmbapptype.Text.ToString)
+                        ObjFunction.UpdateExtraCommisionDict(cmbUser.Text, it, cmbapptype.Text)
                     End If
 
                 Next
@@ -227,7 +227,7 @@ Public Class frmExtraCommision
                         com.Parameters.AddWithValue("@quantum", txtQuantam.Text)
                         com.Parameters.AddWithValue("@active", SurChargeActive)
                         com.ExecuteNonQuery()
-                        ObjFunction.UpdateExtraCommisionDict(cmbUser.Text.ToString, getserv, cmbapptype.Text.ToString)
+                        ObjFunction.UpdateExtraCommisionDict(cmbUser.Text, getserv, cmbapptype.Text)
                     End If
                 Else
                     com = New MySqlCommand("update extracommision set Flat=@flat,Perc=@perc,Commision=@commision,Quantum=@quantum,Active=@active where service=@service and apptype=@apptype and user=@user ", frmcon1)
@@ -240,7 +240,7 @@ Public Class frmExtraCommision
                     com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                     com.Parameters.AddWithValue("@user", cmbUser.Text)
                     com.ExecuteNonQuery()
-                    ObjFunction.UpdateExtraCommisionDict(cmbUser.Text.ToString, getserv, cmbapptype.Text.ToString)
+                    ObjFunction.UpdateExtraCommisionDict(cmbUser.Text, getserv, cmbapptype.Text)
                 End If
                 MsgBox("Record Updated", , "Update Record")
             End If

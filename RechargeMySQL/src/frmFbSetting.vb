@@ -145,7 +145,7 @@ Public Class frmFbSetting
             End If
 
             ' Reached after both branches, also when checkAlready reported an existing row.
-            ObjFunction.UpdateFbSettingDict(cmbsimapp.Text.ToString(), cmbapptype.Text.ToString(), cmbSettingName.Text.ToString())
+            ObjFunction.UpdateFbSettingDict(cmbsimapp.Text, cmbapptype.Text, cmbSettingName.Text)
 
             ClearText()
             EnableText(False)

@@ -90,10 +90,10 @@ Partial Public Class frmImportDatabase
 
                     'here insert items in log
 
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
                     ' The log is prepended, so the newest message is at the top. The separator
                     ' goes in first so that it ends up below its message.
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into ComInfo " & ex.Message & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into ComInfo " & ex.Message & vbCrLf)
                 End Try
                 ' This runs after the inner Try, so a row that failed still advances the position
                 ' used in later error lines.
@@ -101,13 +101,13 @@ Partial Public Class frmImportDatabase
             End While
             ComInforeader.Close()
 
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into Cominfo " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into Cominfo " & vbCrLf)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
             ' This also catches a failed truncate. Here count is the number of rows handled before
             ' the failure.
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from ComInfo " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from ComInfo " & vbCrLf)
         End Try
     End Sub
     ''' <summary>
@@ -143,18 +143,18 @@ Partial Public Class frmImportDatabase
 
                     'here insert items in log
 
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data to ComPortSetting " & ex.Message & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data to ComPortSetting " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
             ddl.Close()
 
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into ComPortSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into ComPortSetting " & vbCrLf)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from ComPortSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from ComPortSetting " & vbCrLf)
         End Try
     End Sub
     ''' <summary>
@@ -188,18 +188,18 @@ Partial Public Class frmImportDatabase
 
                     'here insert items in log
 
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into FbSetting " & ex.Message & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into FbSetting " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
             ddl.Close()
 
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into FbSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into FbSetting " & vbCrLf)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from FbSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from FbSetting " & vbCrLf)
         End Try
     End Sub
 
@@ -235,18 +235,18 @@ Partial Public Class frmImportDatabase
 
                     'here insert items in log
 
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GlobalSerivce " & ex.Message & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into GlobalSerivce " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
             ddl.Close()
 
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into GlobalService " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into GlobalService " & vbCrLf)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from GlobalSerivce " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from GlobalSerivce " & vbCrLf)
         End Try
     End Sub
 
@@ -281,18 +281,18 @@ Partial Public Class frmImportDatabase
 
                     'here insert items in log
 
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GlobalSettings " & ex.Message & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into GlobalSettings " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
             ddl.Close()
 
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into GlobalSettings " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into GlobalSettings " & vbCrLf)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from GlobalSettings " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from GlobalSettings " & vbCrLf)
         End Try
     End Sub
     ''' <summary>
@@ -324,18 +324,18 @@ Partial Public Class frmImportDatabase
 
                     'here insert items in log
 
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into GtalkSetting " & ex.Message & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into GtalkSetting " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
             ddl.Close()
 
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into GtalkSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into GtalkSetting " & vbCrLf)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from GtalkSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from GtalkSetting " & vbCrLf)
         End Try
     End Sub
     ''' <summary>
@@ -369,18 +369,18 @@ Partial Public Class frmImportDatabase
 
                     'here insert items in log
 
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into Message Parser " & ex.Message & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into Message Parser " & ex.Message & vbCrLf)
                 End Try
                 count = count + 1
             End While
             ddl.Close()
 
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into Message Parser " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into Message Parser " & vbCrLf)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from Message Parser " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" + vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from Message Parser " & vbCrLf)
         End Try
     End Sub
 

@@ -30,8 +30,8 @@ Partial Public Class frmImportDatabase
                 Catch ex As Exception
                     ' Both lines insert at position 0, so the newest entry is on top. The
                     ' separator goes in first, which leaves the message line above it.
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into CouponSetting " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into CouponSetting " & vbNewLine)
                 End Try
                 ' Counts every row read, failed or not. An error line therefore shows the
                 ' zero-based index of the failing row, and the final total is rows read rather
@@ -39,13 +39,13 @@ Partial Public Class frmImportDatabase
                 count += 1
             End While
             orddr.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into CouponSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into CouponSetting " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
             ' Reached when the truncate, the select, or the reader fails. The count shows how many
             ' rows were read before that point.
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from CouponSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from CouponSetting " & vbNewLine)
         End Try
     End Sub
 
@@ -83,18 +83,18 @@ Partial Public Class frmImportDatabase
                         cmd.ExecuteNonQuery()
                     End SyncLock
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into CrDrDetail " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into CrDrDetail " & vbNewLine)
                 End Try
                 count += 1
             End While
             orddr.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into CrDrDetail " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into CrDrDetail " & vbNewLine)
         Catch ex As Exception
             If orddr IsNot Nothing AndAlso Not orddr.IsClosed Then orddr.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from CrDrDetail " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from CrDrDetail " & vbNewLine)
         End Try
     End Sub
 
@@ -126,17 +126,17 @@ Partial Public Class frmImportDatabase
                         cmd.ExecuteNonQuery()
                     End SyncLock
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into CreditDetail " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into CreditDetail " & vbNewLine)
                 End Try
                 count += 1
             End While
             orddr.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into CreditDetail " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into CreditDetail " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from CreditDetail " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from CreditDetail " & vbNewLine)
         End Try
     End Sub
 
@@ -168,17 +168,17 @@ Partial Public Class frmImportDatabase
                         cmd.ExecuteNonQuery()
                     End SyncLock
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into DebitDetail " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into DebitDetail " & vbNewLine)
                 End Try
                 count += 1
             End While
             orddr.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into DebitDetail " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into DebitDetail " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from DebitDetail " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from DebitDetail " & vbNewLine)
         End Try
     End Sub
 
@@ -224,17 +224,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p7", extra)
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into ExtraCommision " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into ExtraCommision " & vbNewLine)
                 End Try
                 count += 1
             End While
             orddr.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into ExtraCommision " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into ExtraCommision " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from ExtraCommision " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from ExtraCommision " & vbNewLine)
         End Try
     End Sub
 
@@ -255,17 +255,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p1", orddr(1))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Inserting data into MobileCircle " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, count & " Error while Inserting data into MobileCircle " & vbNewLine)
                 End Try
                 count += 1
             End While
             orddr.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Rows Inserted into MobileCircle " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Rows Inserted into MobileCircle " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, count & " Error while Fetching data from MobileCircle " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, count & " Error while Fetching data from MobileCircle " & vbNewLine)
         End Try
     End Sub
 

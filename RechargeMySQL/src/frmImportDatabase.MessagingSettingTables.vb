@@ -58,19 +58,19 @@ Partial Public Class frmImportDatabase
                 Catch ex As Exception
                     ' The log is built newest first by inserting at position 0. The separator is
                     ' inserted before the message, so it ends up below the message on screen.
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into PreUssdSetting " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into PreUssdSetting " & vbNewLine)
                 End Try
                 ' The counter must go up after the inner Try, so that failed rows still move the
                 ' index on.
                 i += 1
             End While
             reader.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into PreUssdSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into PreUssdSetting " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from PreUssdSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from PreUssdSetting " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -106,17 +106,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p5", "" & [boolean])
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into PreUssdStkSetting " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into PreUssdStkSetting " & vbNewLine)
                 End Try
                 i += 1
             End While
             reader.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into PreUssdStkSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into PreUssdStkSetting " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from PreUssdStkSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from PreUssdStkSetting " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -151,17 +151,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p5", "" & reader(5))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into SimSetting " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into SimSetting " & vbNewLine)
                 End Try
                 i += 1
             End While
             reader.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into SimSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into SimSetting " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from SimSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from SimSetting " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -195,17 +195,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p5", "" & reader(5))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into SmsSetting " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into SmsSetting " & vbNewLine)
                 End Try
                 i += 1
             End While
             reader.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into SmsSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into SmsSetting " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from SmsSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from SmsSetting " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -239,17 +239,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p5", "" & reader(5))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into UssdSetting " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into UssdSetting " & vbNewLine)
                 End Try
                 i += 1
             End While
             reader.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into UssdSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into UssdSetting " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from UssdSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from UssdSetting " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -286,17 +286,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p5", "" & reader(5))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into UssdStkSetting " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into UssdStkSetting " & vbNewLine)
                 End Try
                 i += 1
             End While
             reader.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into UssdStkSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into UssdStkSetting " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from UssdStkSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from UssdStkSetting " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -333,17 +333,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p5", "" & reader(5))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into YahooSetting " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into YahooSetting " & vbNewLine)
                 End Try
                 i += 1
             End While
             reader.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into YahooSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into YahooSetting " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from YahooSetting " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from YahooSetting " & vbNewLine)
         End Try
     End Sub
 #End Region

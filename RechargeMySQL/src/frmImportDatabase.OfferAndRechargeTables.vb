@@ -26,24 +26,24 @@ Partial Public Class frmImportDatabase
                     Next
                     OSInsertcmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
                     ' i is the zero-based position of the failed row in the read order. Because
                     ' the log is built by inserting at position 0, this message sits above its
                     ' separator and the newest entry is shown first.
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into OfferSettings " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into OfferSettings " & vbNewLine)
                 End Try
                 ' i advances for every row read, whether or not its insert succeeded. The final
                 ' count is therefore rows read.
                 i += 1
             End While
             OSdbread.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into OfferSettings " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into OfferSettings " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
             ' i is the number of rows read before the failure. It is 0 if the truncate or select
             ' failed. A failed select leaves the target table as it was.
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from OfferSettings " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from OfferSettings " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -63,17 +63,17 @@ Partial Public Class frmImportDatabase
                     Next
                     Qtminsertcmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into Quantum " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into Quantum " & vbNewLine)
                 End Try
                 i += 1
             End While
             Qtmread.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into Quantum " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into Quantum " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from Quantum " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from Quantum " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -109,17 +109,17 @@ Partial Public Class frmImportDatabase
                         RTInsertcmd.ExecuteNonQuery()
                     End SyncLock
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into RechargeTable " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into RechargeTable " & vbNewLine)
                 End Try
                 i += 1
             End While
             RTdbread.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into RechargeTable " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into RechargeTable " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from RechargeTable " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from RechargeTable " & vbNewLine)
         End Try
     End Sub
 #End Region
@@ -168,17 +168,17 @@ Partial Public Class frmImportDatabase
                     sCmdInsert.Parameters.AddWithValue("@p8", AllowSMS)
                     sCmdInsert.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into SurPlus " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into SurPlus " & vbNewLine)
                 End Try
                 i += 1
             End While
             dbread.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into SurPlus " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into SurPlus " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from SurPlus " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from SurPlus " & vbNewLine)
         End Try
     End Sub
 

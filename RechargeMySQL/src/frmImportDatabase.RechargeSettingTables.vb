@@ -42,8 +42,8 @@ Partial Public Class frmImportDatabase
                 Catch ex As Exception
                     ' Each message is inserted at position 0, so the newest entry sits at the top.
                     ' The separator goes in first, so it ends up below its message.
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into RechargeApiSetting " & ex.Message & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Inserting data into RechargeApiSetting " & ex.Message & vbCrLf)
                 End Try
 
                 ' Counter rises for every row read, whether or not its insert worked, so the final
@@ -55,14 +55,14 @@ Partial Public Class frmImportDatabase
             End While
 
             OleDBReader_member.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Rows Inserted into RechargeApiSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Rows Inserted into RechargeApiSetting " & vbCrLf)
 
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
             ' This also catches a failed truncate or source query. Counter then shows how many
             ' rows were handled before the failure.
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Fetching data from RechargeApiSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Fetching data from RechargeApiSetting " & vbCrLf)
         End Try
 
     End Sub
@@ -97,8 +97,8 @@ Partial Public Class frmImportDatabase
                     MySqlComm.Parameters.AddWithValue("@p1", CStr(OleDBReader_member(1)))
                     MySqlComm.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into SmsTemplate " & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Inserting data into SmsTemplate " & vbCrLf)
                 End Try
 
                 Counter = Counter + 1
@@ -106,12 +106,12 @@ Partial Public Class frmImportDatabase
             End While
 
             OleDBReader_member.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Rows Inserted into SmsTemplate " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Rows Inserted into SmsTemplate " & vbCrLf)
 
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Fetching data from SmsTemplate " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Fetching data from SmsTemplate " & vbCrLf)
         End Try
 
     End Sub
@@ -144,8 +144,8 @@ Partial Public Class frmImportDatabase
                     MySqlComm.Parameters.AddWithValue("@p1", CStr(OleDBReader_member(1)))
                     MySqlComm.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into RechargeParam " & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Inserting data into RechargeParam " & vbCrLf)
                 End Try
 
                 Counter = Counter + 1
@@ -153,12 +153,12 @@ Partial Public Class frmImportDatabase
             End While
 
             OleDBReader_member.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Rows Inserted into RechargeParam " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Rows Inserted into RechargeParam " & vbCrLf)
 
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Fetching data from RechargeParam " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Fetching data from RechargeParam " & vbCrLf)
         End Try
 
     End Sub
@@ -227,8 +227,8 @@ Partial Public Class frmImportDatabase
                     MySqlComm.ExecuteNonQuery()
 
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into RechargeParamSetting " & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Inserting data into RechargeParamSetting " & vbCrLf)
                 End Try
 
                 Counter = Counter + 1
@@ -236,12 +236,12 @@ Partial Public Class frmImportDatabase
             End While
 
             OleDBReader_member.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Rows Inserted into RechargeParamSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Rows Inserted into RechargeParamSetting " & vbCrLf)
 
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Fetching data from RechargeParamSetting " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Fetching data from RechargeParamSetting " & vbCrLf)
         End Try
 
     End Sub
@@ -308,8 +308,8 @@ Partial Public Class frmImportDatabase
                     MySqlComm.Parameters.AddWithValue("@p6", OleDBReader_member(6))
                     MySqlComm.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into Reprocess " & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Inserting data into Reprocess " & vbCrLf)
                 End Try
 
                 Counter = Counter + 1
@@ -317,12 +317,12 @@ Partial Public Class frmImportDatabase
             End While
 
             OleDBReader_member.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Rows Inserted into Reprocess " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Rows Inserted into Reprocess " & vbCrLf)
 
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Fetching data from Reprocess " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Fetching data from Reprocess " & vbCrLf)
         End Try
 
     End Sub
@@ -359,8 +359,8 @@ Partial Public Class frmImportDatabase
                     MySqlComm.Parameters.AddWithValue("@p2", OleDBReader_member(2))
                     MySqlComm.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into Settings " & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Inserting data into Settings " & vbCrLf)
                 End Try
 
                 Counter = Counter + 1
@@ -368,12 +368,12 @@ Partial Public Class frmImportDatabase
             End While
 
             OleDBReader_member.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Rows Inserted into Settings " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Rows Inserted into Settings " & vbCrLf)
 
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Fetching data from Settings " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Fetching data from Settings " & vbCrLf)
         End Try
 
     End Sub
@@ -445,8 +445,8 @@ Partial Public Class frmImportDatabase
                     MySqlComm.Parameters.AddWithValue("@p10", OleDBReader_member(10).ToString())
                     MySqlComm.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Inserting data into CouponEntry " & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Inserting data into CouponEntry " & vbCrLf)
                 End Try
 
                 Counter = Counter + 1
@@ -454,12 +454,12 @@ Partial Public Class frmImportDatabase
             End While
 
             OleDBReader_member.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Rows Inserted into CouponEntry " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Rows Inserted into CouponEntry " & vbCrLf)
 
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, Counter & " Error while Fetching data from CouponEntry " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, Counter & " Error while Fetching data from CouponEntry " & vbCrLf)
         End Try
 
     End Sub

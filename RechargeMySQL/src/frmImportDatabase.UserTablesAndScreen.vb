@@ -97,22 +97,22 @@ Partial Public Class frmImportDatabase
                 Catch ex As Exception
                     ' Each entry is inserted at the top of the log, separator first and message
                     ' second, so the newest message sits above its separator.
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into UserInfo " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into UserInfo " & vbNewLine)
                 End Try
                 ' Counts rows read, including rows that failed to insert. The "Rows Inserted"
                 ' total therefore includes failures.
                 i = i + 1
             End While
             d1.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into UserInfo " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into UserInfo " & vbNewLine)
         Catch ex As Exception
             If d1 IsNot Nothing Then d1.Close()
             ' This is reached if the truncate, the select or a read fails. At that point i holds
             ' the number of rows already read.
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from UserInfo " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from UserInfo " & vbNewLine)
         End Try
     End Sub
     Private Sub PurchaseSettings()
@@ -131,17 +131,17 @@ Partial Public Class frmImportDatabase
                     cmd.Parameters.AddWithValue("@p1", Convert.ToString(d1(1)))
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into PurchaseSettings " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into PurchaseSettings " & vbNewLine)
                 End Try
                 i = i + 1
             End While
             d1.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into PurchaseSettings " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into PurchaseSettings " & vbNewLine)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from PurchaseSettings " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from PurchaseSettings " & vbNewLine)
         End Try
     End Sub
     ''' <summary>
@@ -176,18 +176,18 @@ Partial Public Class frmImportDatabase
                     cmd.CommandTimeout = 14400
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-                    txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Inserting data into Received " & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into Received " & vbNewLine)
                 End Try
                 i = i + 1
             End While
             d1.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Rows Inserted into Received " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Rows Inserted into Received " & vbNewLine)
         Catch ex As Exception
             If d1 IsNot Nothing Then d1.Close()
-            txt_log.Text = txt_log.Text.ToString.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
-            txt_log.Text = txt_log.Text.ToString.Insert(0, i & " Error while Fetching data from Received " & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbNewLine)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from Received " & vbNewLine)
         End Try
     End Sub
     ''' <summary>

@@ -43,21 +43,21 @@ Partial Public Class frmImportDatabase
                 Catch ex As Exception
                     ' Inserting at 0 puts newest entries on top; the separator goes first so it
                     ' shows below its message.
-                    txt_log.Text = txt_log.Text.ToString().Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
 
-                    txt_log.Text = txt_log.Text.ToString().Insert(0, i & " Error while Inserting data into ChannelBalance " & vbCrLf)
+                    txt_log.Text = txt_log.Text.Insert(0, i & " Error while Inserting data into ChannelBalance " & vbCrLf)
                 End Try
                 ' Counts every row read, failed or not.
                 i = i + 1
             End While
             reader1.Close()
-            txt_log.Text = txt_log.Text.ToString().Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
 
-            txt_log.Text = txt_log.Text.ToString().Insert(0, inserted & " Rows Inserted into ChannelBalance " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, inserted & " Rows Inserted into ChannelBalance " & vbCrLf)
         Catch ex As Exception
-            txt_log.Text = txt_log.Text.ToString().Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, "----------------------------------------------------------------------------------------" & vbCrLf)
 
-            txt_log.Text = txt_log.Text.ToString().Insert(0, i & " Error while Fetching data from ChannelBalance " & vbCrLf)
+            txt_log.Text = txt_log.Text.Insert(0, i & " Error while Fetching data from ChannelBalance " & vbCrLf)
         End Try
     End Sub
 

@@ -270,12 +270,12 @@ Public Class frmNotifyCrossCheck
                 ' loop in the outer Catch: rows before it are already inserted, later rows are
                 ' not, and the list is not refreshed.
                 no = CInt(li.SubItems(1).Text)
-                chnl = CStr(li.SubItems(6).Text)
+                chnl = li.SubItems(6).Text
                 amt = CInt(li.SubItems(5).Text)
-                amt1 = CStr(li.SubItems(19).Text)
-                status = CStr(li.SubItems(7).Text)
-                mob = CStr(li.SubItems(2).Text)
-                ser = CStr(li.SubItems(3).Text)
+                amt1 = li.SubItems(19).Text
+                status = li.SubItems(7).Text
+                mob = li.SubItems(2).Text
+                ser = li.SubItems(3).Text
 
                 ' The query already limits rows to these two statuses. This test ignores case, so
                 ' rows normally pass.

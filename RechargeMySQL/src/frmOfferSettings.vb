@@ -108,8 +108,8 @@ Public Class frmOfferSettings
                         MsgBox("Record Saved", vbOKOnly, "Insert Record")
                         ' The in-memory lookups are refreshed after the write, so the program
                         ' picks up the new texts straight away.
-                        ObjFunction.UpdateGetOffer(cmbsimapp.Text.ToString)
-                        ObjFunction.UpdateGetOfferShortCode(cmbsimapp.Text.ToString)
+                        ObjFunction.UpdateGetOffer(cmbsimapp.Text)
+                        ObjFunction.UpdateGetOfferShortCode(cmbsimapp.Text)
                     Else
                         Exit Sub
                     End If
@@ -120,8 +120,8 @@ Public Class frmOfferSettings
                     com.Parameters.AddWithValue("@simapplication", cmbsimapp.Text)
                     com.ExecuteNonQuery()
                     MsgBox("Record Updated", vbOKOnly, "Update Record")
-                    ObjFunction.UpdateGetOffer(cmbsimapp.Text.ToString)
-                    ObjFunction.UpdateGetOfferShortCode(cmbsimapp.Text.ToString)
+                    ObjFunction.UpdateGetOffer(cmbsimapp.Text)
+                    ObjFunction.UpdateGetOfferShortCode(cmbsimapp.Text)
                 End If
 
             Else

@@ -151,7 +151,7 @@ Public Class frmPreSms
             ' The in-memory settings are refreshed for this service/type pair after every save,
             ' including when a duplicate blocked the insert.
             ObjFunction = New frmFunction
-            ObjFunction.UpdatePreSmsSettingDict(cmbsimapp.Text.ToString, cmbapptype.Text.ToString)
+            ObjFunction.UpdatePreSmsSettingDict(cmbsimapp.Text, cmbapptype.Text)
 
             ClearText()
             EnableText(False)

@@ -149,8 +149,8 @@ Public Class frmQuantum
                         ' service, type, min, max, allowed, not allowed, min mobile length, max
                         ' mobile length.
                         com = New MySqlCommand("insert into Quantum values (@app,@type,@min,@max ,@allowed,@notallowed,@minmob ,@maxmob) ", frmcon1)
-                        com.Parameters.AddWithValue("@app", Me.cmbsimapp.Text.ToString)
-                        com.Parameters.AddWithValue("@type", Me.cmbapptype.Text.ToString)
+                        com.Parameters.AddWithValue("@app", Me.cmbsimapp.Text)
+                        com.Parameters.AddWithValue("@type", Me.cmbapptype.Text)
                         com.Parameters.AddWithValue("@min", Me.txtMinAmt.Text)
                         com.Parameters.AddWithValue("@max", Me.txtMaxAmt.Text)
                         com.Parameters.AddWithValue("@allowed", allowedquantum)
@@ -178,7 +178,7 @@ Public Class frmQuantum
             Else
                 Exit Sub
             End If
-            ObjFunction.UpdateQuantumDict(Me.cmbsimapp.Text.ToString, Me.cmbapptype.Text.ToString)
+            ObjFunction.UpdateQuantumDict(Me.cmbsimapp.Text, Me.cmbapptype.Text)
             Me.ClearText()
             Me.EnableText(False)
             Me.EnableButton(True)

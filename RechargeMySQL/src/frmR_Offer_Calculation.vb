@@ -125,7 +125,7 @@ Public Class frmR_Offer_Calculation
                                                      " where  DATE_FORMAT(curtime, '%Y-%m-%d') " & _
                                                      "BETWEEN  '" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' AND '" & Convert.ToDateTime(txtdtto.Text).ToString("yyyy-MM-dd") & "' and Status = 'Success' and service=@service " & _
                                                      "order by autono desc", sqcn)
-                        sqlcmd.Parameters.AddWithValue("@service", cmbservice.Text.ToString)
+                        sqlcmd.Parameters.AddWithValue("@service", cmbservice.Text)
                         sqlcmd.CommandTimeout = 14400
                         sqcn.Open()
                         Using sRD As MySqlDataReader = sqlcmd.ExecuteReader
@@ -148,8 +148,8 @@ Public Class frmR_Offer_Calculation
                 End If
 
                 ' Long decimals are cut to five characters, e.g. "2.54321987" becomes "2.543".
-                If lblPer.Text.ToString.Contains(".") And lblPer.Text.Length > 7 Then
-                    lblPer.Text = lblPer.Text.ToString.Substring(0, 5)
+                If lblPer.Text.Contains(".") And lblPer.Text.Length > 7 Then
+                    lblPer.Text = lblPer.Text.Substring(0, 5)
                 End If
 
 
@@ -175,7 +175,7 @@ Public Class frmR_Offer_Calculation
 
                 Dim objOffer_Commission As New DictOffer_Commission
                 Dim ary As String() = Nothing
-                objOffer_Commission = Offer_Commission_Dictionary(LCase(cmbservice.Text.ToString()))
+                objOffer_Commission = Offer_Commission_Dictionary(LCase(cmbservice.Text))
                 strphrase = objOffer_Commission.Phrasee
                 ' Escaping happens before the commas become quote separators, so "a,b" gives
                 ' 'a','b' in the IN list.

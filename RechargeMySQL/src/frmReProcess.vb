@@ -267,7 +267,7 @@ Public Class frmReProcess
             MsgBox("Record Deleted", MsgBoxStyle.OkOnly, "Delete Record")
             ' The key is lowercased the same way Save passes it to UpdReprocess, so both sides
             ' address the same entry.
-            ReprocessDict.Remove(LCase(cmbChannel.Text.ToString))
+            ReprocessDict.Remove(LCase(cmbChannel.Text))
             txtInProcess.Enabled = False
             txtInProcessFail.Enabled = False
             txtTimeOut.Enabled = False
@@ -445,7 +445,7 @@ Public Class frmReProcess
             ' This reads cmbChannel.Text, so it must run before the combo is reset to the
             ' placeholder further down. The key is lowercased, matching the key that Delete
             ' removes from ReprocessDict.
-            frmFunction.UpdReprocess(LCase(cmbChannel.Text.ToString))
+            frmFunction.UpdReprocess(LCase(cmbChannel.Text))
             chkActive.Checked = False
             chkInProcess.Checked = False
             chkInProcessFail.Checked = False

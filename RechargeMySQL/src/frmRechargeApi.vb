@@ -213,7 +213,7 @@ Public Class frmRechargeApi
             Exit Sub
          End If
          ' Refreshes the shared lookup entry for this service, app type and setting name.
-         ObjFunction.UpdateApiSettingDict(cmbsimapp.Text.ToString, cmbapptype.Text.ToString, cmbSettingName.Text)
+         ObjFunction.UpdateApiSettingDict(cmbsimapp.Text, cmbapptype.Text, cmbSettingName.Text)
          ClearText()
          EnableText(False)
          EnableButton(True)

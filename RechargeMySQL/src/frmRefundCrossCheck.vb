@@ -215,14 +215,14 @@ Public Class frmRefundCrossCheck
             ' Subitem indexes run one ahead of the reader's field index (see ReadFolder), so these
             ' positions depend on the column order of CreditDetail returned by select *.
             For Each li In checkedItems
-                username = CStr(li.SubItems(2).Text)
-                creditType = CStr(li.SubItems(4).Text)
+                username = li.SubItems(2).Text
+                creditType = li.SubItems(4).Text
                 ' Conversion errors or a failure in the debit call jump to Catch; debits already
                 ' made for earlier ticked entries are not undone here, and the list is reloaded.
                 amnt = CInt(li.SubItems(6).Text)
-                RemarkUsed = CStr(li.SubItems(8).Text)
+                RemarkUsed = li.SubItems(8).Text
                 RechargeId = CInt(li.SubItems(9).Text)
-                createdby = CStr(li.SubItems(10).Text)
+                createdby = li.SubItems(10).Text
                 ' The debit is always recorded with the type "Recharge", whatever the listed
                 ' entry's CreditType is.
                 ObjFunction.DebitWithBalance(username, "Recharge", createdby, amnt, RemarkUsed, RechargeId)

@@ -182,7 +182,7 @@ Public Class frmService
                 cmd.ExecuteNonQuery()
                 MsgBox("Record Updated", , "Update Record")
             End If
-            ObjFunction.UpdateGloablServiceDict(Me.txtService.Text.ToString)
+            ObjFunction.UpdateGloablServiceDict(Me.txtService.Text)
             ClearText()
             EnableText(False)
             EnableButton(True)

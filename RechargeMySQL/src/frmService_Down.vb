@@ -118,7 +118,7 @@ Public Class frmService_Down
                             com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                             com.Parameters.AddWithValue("@active", SurChargeActive)
                             com.ExecuteNonQuery()
-                            ObjFunction.UpdateService_Down(cmbUser.Text.ToString, ser, cmbapptype.Text.ToString)
+                            ObjFunction.UpdateService_Down(cmbUser.Text, ser, cmbapptype.Text)
                         End If
                     Else
                         com = New MySqlCommand("update service_down set Active=@active where service=@service and apptype=@apptype and user=@user", frmcon1)
@@ -127,7 +127,7 @@ Public Class frmService_Down
                         com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                         com.Parameters.AddWithValue("@user", cmbUser.Text)
                         com.ExecuteNonQuery()
-                        ObjFunction.UpdateService_Down(cmbUser.Text.ToString, ser, cmbapptype.Text.ToString)
+                        ObjFunction.UpdateService_Down(cmbUser.Text, ser, cmbapptype.Text)
                     End If
                 Next
                 ' flag here holds the result for the last service in the loop only.
@@ -145,7 +145,7 @@ Public Class frmService_Down
                         com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                         com.Parameters.AddWithValue("@active", SurChargeActive)
                         com.ExecuteNonQuery()
-                        ObjFunction.UpdateService_Down(cmbUser.Text.ToString, r, cmbapptype.Text.ToString)
+                        ObjFunction.UpdateService_Down(cmbUser.Text, r, cmbapptype.Text)
                     End If
                 Else
                     com = New MySqlCommand("update service_down set Active=@active where service=@service and apptype=@apptype and user=@user", frmcon1)
@@ -154,7 +154,7 @@ Public Class frmService_Down
                     com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                     com.Parameters.AddWithValue("@user", cmbUser.Text)
                     com.ExecuteNonQuery()
-                    ObjFunction.UpdateService_Down(cmbUser.Text.ToString, r, cmbapptype.Text.ToString)
+                    ObjFunction.UpdateService_Down(cmbUser.Text, r, cmbapptype.Text)
                 End If
                 If flag = False Then
                     MsgBox("Record Updated", MsgBoxStyle.OkOnly, "Update Record")

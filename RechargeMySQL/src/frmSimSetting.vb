@@ -217,7 +217,7 @@ Public Class frmSimSetting
             ' This also runs when the SIM application or app type was blank and nothing was
             ' written. The argument order is simapp, apptype, setting name, which differs from the
             ' dictionary key order.
-            ObjFunction.UpdateSimSettingDict(cmbsimapp.Text.ToString, cmbapptype.Text.ToString, cmbSettingName.Text.ToString)
+            ObjFunction.UpdateSimSettingDict(cmbsimapp.Text, cmbapptype.Text, cmbSettingName.Text)
             ClearText()
             EnableText(False)
             EnableButton(True)
@@ -345,8 +345,8 @@ Public Class frmSimSetting
         ' The dictionary key is the lower-cased setting name, SIM application and app type joined
         ' by "+", for example "abc+xyz+rr". It must be built the same way as the key removed after
         ' a delete. If the key is absent, nothing is uploaded and no message is shown.
-        If SimSettingDictionary.ContainsKey(LCase(cmbSettingName1.Text.ToString) & "+" & LCase(cmbsimapp1.Text.ToString) & "+" & LCase(cmbapptype1.Text.ToString)) = True Then
-            obj = SimSettingDictionary(LCase(cmbSettingName1.Text.ToString) & "+" & LCase(cmbsimapp1.Text.ToString) & "+" & LCase(cmbapptype1.Text.ToString))
+        If SimSettingDictionary.ContainsKey(LCase(cmbSettingName1.Text) & "+" & LCase(cmbsimapp1.Text) & "+" & LCase(cmbapptype1.Text)) = True Then
+            obj = SimSettingDictionary(LCase(cmbSettingName1.Text) & "+" & LCase(cmbsimapp1.Text) & "+" & LCase(cmbapptype1.Text))
             Dim Msg As String = ""
             Dim simapp, apptype, senderid, pause, stk As String
             ' The values are lower-cased to match the lower-cased server values read below.
@@ -403,8 +403,8 @@ Public Class frmSimSetting
                     cmd.Parameters.AddWithValue("@uploadcircle", cmbCircle.Text.Trim())
                     ' This is MySQL's DATETIME text format.
                     cmd.Parameters.AddWithValue("@datee", System.Convert.ToDateTime(Now).ToString("yyyy-MM-dd HH:mm:ss"))
-                    cmd.Parameters.AddWithValue("@simapp", cmbsimapp1.Text.ToString)
-                    cmd.Parameters.AddWithValue("@apptype", cmbapptype1.Text.ToString)
+                    cmd.Parameters.AddWithValue("@simapp", cmbsimapp1.Text)
+                    cmd.Parameters.AddWithValue("@apptype", cmbapptype1.Text)
                     cmd.Parameters.AddWithValue("@sender", senderid)
                     cmd.Parameters.AddWithValue("@pause", pause)
                     cmd.Parameters.AddWithValue("@stk", stk)
@@ -426,8 +426,8 @@ Public Class frmSimSetting
                         cmd.Parameters.AddWithValue("@circle", circle)
                         cmd.Parameters.AddWithValue("@uploadcircle", cmbCircle.Text.Trim())
                         cmd.Parameters.AddWithValue("@datee", System.Convert.ToDateTime(Now).ToString("yyyy-MM-dd HH:mm:ss"))
-                        cmd.Parameters.AddWithValue("@simapp", cmbsimapp1.Text.ToString)
-                        cmd.Parameters.AddWithValue("@apptype", cmbapptype1.Text.ToString)
+                        cmd.Parameters.AddWithValue("@simapp", cmbsimapp1.Text)
+                        cmd.Parameters.AddWithValue("@apptype", cmbapptype1.Text)
                         cmd.Parameters.AddWithValue("@sender", senderid)
                         cmd.Parameters.AddWithValue("@pause", pause)
                         cmd.Parameters.AddWithValue("@stk", stk)
@@ -569,7 +569,7 @@ Public Class frmSimSetting
                     cmd1.Parameters.AddWithValue("@settingname", cmbSettingName2.Text)
                     cmd1.ExecuteNonQuery()
                     CountDownload = CountDownload + 1
-                    ObjFunction.UpdateSimSettingDict(cmbsimapp2.Text.ToString, cmbapptype2.Text.ToString, cmbSettingName2.Text.ToString)
+                    ObjFunction.UpdateSimSettingDict(cmbsimapp2.Text, cmbapptype2.Text, cmbSettingName2.Text)
                 Catch ex As Exception
                     MsgBox(ex.Message & ex.StackTrace)
                 End Try
@@ -662,7 +662,7 @@ Public Class frmSimSetting
                     ' This counts updates that ran, not rows that actually changed, so an update
                     ' that matched no local row is still counted.
                     CountDownload = CountDownload + 1
-                    ObjFunction.UpdateSimSettingDict(cmbsimapp2.Text.ToString, cmbapptype2.Text.ToString, cmbSettingName2.Text.ToString)
+                    ObjFunction.UpdateSimSettingDict(cmbsimapp2.Text, cmbapptype2.Text, cmbSettingName2.Text)
                 Catch ex As Exception
                     MsgBox(ex.Message & ex.StackTrace)
                 End Try

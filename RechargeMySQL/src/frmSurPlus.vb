@@ -210,7 +210,7 @@ Public Class frmSurPlus
                             com.Parameters.AddWithValue("@maxvalue", txtMaxAmnt.Text)
                             com.Parameters.AddWithValue("@active", SurChargeActive)
                             com.ExecuteNonQuery()
-                            ObjFunction.UpdateSurplusDict(cmbUser.Text.ToString, strTrim, cmbapptype.Text.ToString)
+                            ObjFunction.UpdateSurplusDict(cmbUser.Text, strTrim, cmbapptype.Text)
                         End If
 
                     Else
@@ -225,7 +225,7 @@ Public Class frmSurPlus
                         com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                         com.Parameters.AddWithValue("@user", cmbUser.Text)
                         com.ExecuteNonQuery()
-                        ObjFunction.UpdateSurplusDict(cmbUser.Text.ToString, strTrim, cmbapptype.Text.ToString)
+                        ObjFunction.UpdateSurplusDict(cmbUser.Text, strTrim, cmbapptype.Text)
                     End If
                 Next
                 ' Shown once after all ticked services are processed, including any skipped as
@@ -249,7 +249,7 @@ Public Class frmSurPlus
                         com.Parameters.AddWithValue("@maxvalue", txtMaxAmnt.Text)
                         com.Parameters.AddWithValue("@active", SurChargeActive)
                         com.ExecuteNonQuery()
-                        ObjFunction.UpdateSurplusDict(cmbUser.Text.ToString, str, cmbapptype.Text.ToString)
+                        ObjFunction.UpdateSurplusDict(cmbUser.Text, str, cmbapptype.Text)
                     End If
                 Else
                     com = New MySqlCommand("update surplus set Flat=@flat,Perc=@perc,Commision=@commision,MinValuee=@minvalue,MaxValuee=@maxvalue,Active=@active where service=@service and apptype=@apptype and user=@user", frmcon1)
@@ -263,7 +263,7 @@ Public Class frmSurPlus
                     com.Parameters.AddWithValue("@apptype", cmbapptype.Text)
                     com.Parameters.AddWithValue("@user", cmbUser.Text)
                     com.ExecuteNonQuery()
-                    ObjFunction.UpdateSurplusDict(cmbUser.Text.ToString, str, cmbapptype.Text.ToString)
+                    ObjFunction.UpdateSurplusDict(cmbUser.Text, str, cmbapptype.Text)
                 End If
                 MsgBox("Record Updated", , "Update Record")
 

@@ -216,7 +216,7 @@ Public Class frmSurPlus_DMT
                             com.ExecuteNonQuery()
                             ' Refreshes the in-memory cache after every written row so it matches
                             ' the database.
-                            ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text.ToString, Service, cmbapptype.Text.ToString)
+                            ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text, Service, cmbapptype.Text)
                         End If
                     Else
                         com = New MySqlCommand("update SurPlus_DMT set Flat=@flat,Perc=@per,Commision=@comm,MinValuee=@minval,MaxValuee=@maxval,Active=@active where service=@service and apptype=@apptype and user=@user and minvaluee=@oldmin and maxvaluee=@oldmax", frmcon1)
@@ -224,7 +224,7 @@ Public Class frmSurPlus_DMT
                         com.Parameters.AddWithValue("@oldmin", dgsms.Item(pos, 6))
                         com.Parameters.AddWithValue("@oldmax", dgsms.Item(pos, 7))
                         com.ExecuteNonQuery()
-                        ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text.ToString, Service, cmbapptype.Text.ToString)
+                        ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text, Service, cmbapptype.Text)
                     End If
                 Next
                 MsgBox("Record Saved", , "Insert Record")
@@ -236,7 +236,7 @@ Public Class frmSurPlus_DMT
                         com = New MySqlCommand("insert into SurPlus_DMT values (@user,@service,@apptype,@flat,@per,@comm,@minval,@maxval,@active) ", frmcon1)
                         AddSurPlusParameters(com, ApplicableServices, flat, per)
                         com.ExecuteNonQuery()
-                        ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text.ToString, ApplicableServices, cmbapptype.Text.ToString)
+                        ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text, ApplicableServices, cmbapptype.Text)
                     End If
                 Else
                     com = New MySqlCommand("update SurPlus_DMT set Flat=@flat,Perc=@per,Commision=@comm,MinValuee=@minval,MaxValuee=@maxval,Active=@active where service=@service and apptype=@apptype and user=@user and minvaluee=@oldmin and maxvaluee=@oldmax", frmcon1)
@@ -244,7 +244,7 @@ Public Class frmSurPlus_DMT
                     com.Parameters.AddWithValue("@oldmin", dgsms.Item(pos, 6))
                     com.Parameters.AddWithValue("@oldmax", dgsms.Item(pos, 7))
                     com.ExecuteNonQuery()
-                    ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text.ToString, ApplicableServices, cmbapptype.Text.ToString)
+                    ObjFunction.UpdateSurplusDict_DMT(cmbUser.Text, ApplicableServices, cmbapptype.Text)
                 End If
                 MsgBox("Record Updated", , "Update Record")
             End If

@@ -219,7 +219,7 @@ Partial Public Class frmUpdateTran
 #Region "btnAuto4_Click"
 
     Private Sub btnAuto4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAuto4.Click
-        DynamicDisplay(recharge_info_channel_no, CStr(3))
+        DynamicDisplay(recharge_info_channel_no, "3")
     End Sub
 
 #End Region

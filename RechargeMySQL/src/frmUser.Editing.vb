@@ -484,7 +484,7 @@ Partial Public Class frmUser
                 MsgBox("Record Updated", , "Update Record")
             End If
             ' This runs after both add and edit, including an add that checkAlready refused.
-            ObjFunction.UpdateUsersDict(txtmobile.Text.ToString, txtuser.Text.ToString)
+            ObjFunction.UpdateUsersDict(txtmobile.Text, txtuser.Text)
             ClearText()
             EnableText(False)
             EnableButton(True)

@@ -163,7 +163,7 @@ Public Class frmUssdSetting
             Else
                 Exit Sub
             End If
-            Call ObjFunction.UpdateUssdSettingDict(cmbsimapp.Text.ToString, cmbapptype.Text.ToString, cmbSettingName.Text)
+            Call ObjFunction.UpdateUssdSettingDict(cmbsimapp.Text, cmbapptype.Text, cmbSettingName.Text)
             ClearText()
             EnableText(False)
             EnableButton(True)
@@ -310,8 +310,8 @@ Public Class frmUssdSetting
         ' Nothing is uploaded unless the local dictionary holds an entry for the chosen name,
         ' application and type. The uploaded format, sender and pause come from that entry, not
         ' from the grid.
-        If UssdSettingDictionary.ContainsKey(LCase(cmbSettingName1.Text.ToString) & "+" & LCase(cmbsimapp1.Text.ToString) & "+" & LCase(cmbapptype1.Text.ToString)) Then
-            currectrecord = CType(UssdSettingDictionary.Item((LCase(cmbSettingName1.Text.ToString) & "+" & LCase(cmbsimapp1.Text.ToString) & "+" & LCase(cmbapptype1.Text.ToString))), DictUssdSetting)
+        If UssdSettingDictionary.ContainsKey(LCase(cmbSettingName1.Text) & "+" & LCase(cmbsimapp1.Text) & "+" & LCase(cmbapptype1.Text)) Then
+            currectrecord = CType(UssdSettingDictionary.Item((LCase(cmbSettingName1.Text) & "+" & LCase(cmbsimapp1.Text) & "+" & LCase(cmbapptype1.Text))), DictUssdSetting)
             recordAlready_list = ""
             Dim cr_setting As String = (LCase(currectrecord.UssdApplicationn))
             Dim cr_type As String = (LCase(currectrecord.AppTypee))
@@ -364,8 +364,8 @@ Public Class frmUssdSetting
                     mycmd.Parameters.AddWithValue("@circle", cmbCircle.Text.Trim)
                     ' The format string produces MySQL's DATETIME text layout.
                     mycmd.Parameters.AddWithValue("@datee", Convert.ToDateTime(Now()).ToString("yyyy-MM-dd HH:mm:ss"))
-                    mycmd.Parameters.AddWithValue("@ussdapplication", cmbsimapp1.Text.ToString)
-                    mycmd.Parameters.AddWithValue("@apptype", cmbapptype1.Text.ToString)
+                    mycmd.Parameters.AddWithValue("@ussdapplication", cmbsimapp1.Text)
+                    mycmd.Parameters.AddWithValue("@apptype", cmbapptype1.Text)
                     mycmd.Parameters.AddWithValue("@smsformat", smsformatt)
                     mycmd.Parameters.AddWithValue("@smsfrom", smsfromm)
                     mycmd.Parameters.AddWithValue("@pausesetting", Pausee)
@@ -381,8 +381,8 @@ Public Class frmUssdSetting
                         mycmd.Parameters.AddWithValue("@clientname", ClientName)
                         mycmd.Parameters.AddWithValue("@circle", cmbCircle.Text.Trim)
                         mycmd.Parameters.AddWithValue("@datee", Convert.ToDateTime(Now()).ToString("yyyy-MM-dd HH:mm:ss"))
-                        mycmd.Parameters.AddWithValue("@ussdapplication", cmbsimapp1.Text.ToString)
-                        mycmd.Parameters.AddWithValue("@apptype", cmbapptype1.Text.ToString)
+                        mycmd.Parameters.AddWithValue("@ussdapplication", cmbsimapp1.Text)
+                        mycmd.Parameters.AddWithValue("@apptype", cmbapptype1.Text)
                         mycmd.Parameters.AddWithValue("@smsformat", smsformatt)
                         mycmd.Parameters.AddWithValue("@smsfrom", smsfromm)
                         mycmd.Parameters.AddWithValue("@pausesetting", Pausee)
@@ -635,7 +635,7 @@ Public Class frmUssdSetting
                     ' This counts executed updates, including those whose key matched no local
                     ' row. Zero means nothing was checked or every update threw.
                     Scount = Scount + 1
-                    Call ObjFunction.UpdateUssdSettingDict(cmbsimapp2.Text.ToString, cmbapptype2.Text.ToString, cmbSettingName2.Text.ToString)
+                    Call ObjFunction.UpdateUssdSettingDict(cmbsimapp2.Text, cmbapptype2.Text, cmbSettingName2.Text)
                 Catch ex As Exception
                     MsgBox(ex.Message & ex.StackTrace)
                 End Try

@@ -254,7 +254,7 @@ Public Class frmUssdStkSetting
                 Exit Sub
             End If
             ' Uses the three key combos, so it must run before ClearText empties them.
-            ObjFunction.UpdateUssdStkSettingDict(cmbsimapp.Text.ToString, cmbapptype.Text.ToString, cmbSettingName.Text.ToString)
+            ObjFunction.UpdateUssdStkSettingDict(cmbsimapp.Text, cmbapptype.Text, cmbSettingName.Text)
             ClearText()
             EnableText(False)
             EnableButton(True)
@@ -418,8 +418,8 @@ Public Class frmUssdStkSetting
         End Try
         ' Upload goes ahead only when the chosen triple is already in the in-memory dictionary.
         ' Otherwise the click does nothing and shows no message.
-        If UssdStkSettingDictionary.ContainsKey(LCase(cmbSettingName1.Text.ToString) & "+" & LCase(cmbsimapp1.Text.ToString) & "+" & LCase(cmbapptype1.Text.ToString)) Then
-            ObjClsUssd = UssdStkSettingDictionary.Item(LCase(cmbSettingName1.Text.ToString) & "+" & LCase(cmbsimapp1.Text.ToString) & "+" & LCase(cmbapptype1.Text.ToString))
+        If UssdStkSettingDictionary.ContainsKey(LCase(cmbSettingName1.Text) & "+" & LCase(cmbsimapp1.Text) & "+" & LCase(cmbapptype1.Text)) Then
+            ObjClsUssd = UssdStkSettingDictionary.Item(LCase(cmbSettingName1.Text) & "+" & LCase(cmbsimapp1.Text) & "+" & LCase(cmbapptype1.Text))
             Dim str As String = ""
             Dim UssdApp As String = LCase(ObjClsUssd.UssdApplicationn)
             Dim AppType As String = LCase(ObjClsUssd.AppTypee)
@@ -510,8 +510,8 @@ Public Class frmUssdStkSetting
                     ' The timestamp is sent as text in MySQL DATETIME order, year first, to the
                     ' seconds.
                     cmd.Parameters.AddWithValue("@datee", Convert.ToDateTime(Now).ToString("yyyy-MM-dd HH:mm:ss"))
-                    cmd.Parameters.AddWithValue("@app", cmbsimapp1.Text.ToString)
-                    cmd.Parameters.AddWithValue("@type", cmbapptype1.Text.ToString)
+                    cmd.Parameters.AddWithValue("@app", cmbsimapp1.Text)
+                    cmd.Parameters.AddWithValue("@type", cmbapptype1.Text)
                     cmd.Parameters.AddWithValue("@smsformat", SMSFormat)
                     cmd.Parameters.AddWithValue("@smsfrom", SMSFrom)
                     cmd.Parameters.AddWithValue("@pause", PauseVal)
@@ -538,8 +538,8 @@ Public Class frmUssdStkSetting
                         cmd.Parameters.AddWithValue("@cname", CName)
                         cmd.Parameters.AddWithValue("@circle", cmbCircle.Text.Trim())
                         cmd.Parameters.AddWithValue("@datee", Convert.ToDateTime(Now).ToString("yyyy-MM-dd HH:mm:ss"))
-                        cmd.Parameters.AddWithValue("@app", cmbsimapp1.Text.ToString)
-                        cmd.Parameters.AddWithValue("@type", cmbapptype1.Text.ToString)
+                        cmd.Parameters.AddWithValue("@app", cmbsimapp1.Text)
+                        cmd.Parameters.AddWithValue("@type", cmbapptype1.Text)
                         cmd.Parameters.AddWithValue("@smsformat", SMSFormat)
                         cmd.Parameters.AddWithValue("@smsfrom", SMSFrom)
                         cmd.Parameters.AddWithValue("@pause", PauseVal)
@@ -805,7 +805,7 @@ Public Class frmUssdStkSetting
                     cmd.Parameters.AddWithValue("@sett", cmbSettingName2.Text)
                     cmd.ExecuteNonQuery()
                     count = count + 1
-                    ObjFunction.UpdateUssdStkSettingDict(cmbsimapp2.Text.ToString, cmbapptype2.Text.ToString, cmbSettingName2.Text.ToString)
+                    ObjFunction.UpdateUssdStkSettingDict(cmbsimapp2.Text, cmbapptype2.Text, cmbSettingName2.Text)
                 Catch ex As Exception
                     MsgBox(ex.Message & ex.StackTrace)
                 End Try

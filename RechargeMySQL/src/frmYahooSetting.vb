@@ -136,7 +136,7 @@ Public Class frmYahooSetting
                 MsgBox("Record Updated", MsgBoxStyle.OkOnly, "Update Record")
             End If
             ' Runs after both insert and update; a duplicate that blocked the insert left above.
-            ObjFunction.UpdateYahooSettingDict(cmbsimapp.Text.ToString(), cmbapptype.Text.ToString(), cmbSettingName.Text.ToString())
+            ObjFunction.UpdateYahooSettingDict(cmbsimapp.Text, cmbapptype.Text, cmbSettingName.Text)
             ClearText()
             EnableText(False)
             EnableButton(True)

@@ -232,7 +232,7 @@ Public Class frmZalnoLio
 
             ' The in-memory settings for this key are refreshed after every save so they match the
             ' table.
-            ObjFunction.UpdateRgSetting(cmbsimapp.Text.ToString, cmbapptype.Text.ToString, cmbSettingName.Text)
+            ObjFunction.UpdateRgSetting(cmbsimapp.Text, cmbapptype.Text, cmbSettingName.Text)
             ClearText()
             EnableText(False)
             EnableButton(True)

@@ -230,10 +230,10 @@ Public Class frmoffer_cross_check
         Try
             Using con As New MySqlConnection(ConStr)
                 Using cmd As New MySqlCommand("insert into offer_cross_check (service,sertype,offer,amount) values (@service,@sertype,@offer,@amount)", con)
-                    cmd.Parameters.AddWithValue("@service", cmbservice.Text.ToString)
-                    cmd.Parameters.AddWithValue("@sertype", cmbapptype2.Text.ToString)
-                    cmd.Parameters.AddWithValue("@offer", txtMsg.Text.ToString)
-                    cmd.Parameters.AddWithValue("@amount", txtAmt.Text.ToString)
+                    cmd.Parameters.AddWithValue("@service", cmbservice.Text)
+                    cmd.Parameters.AddWithValue("@sertype", cmbapptype2.Text)
+                    cmd.Parameters.AddWithValue("@offer", txtMsg.Text)
+                    cmd.Parameters.AddWithValue("@amount", txtAmt.Text)
                     con.Open()
                     cmd.ExecuteNonQuery()
                 End Using

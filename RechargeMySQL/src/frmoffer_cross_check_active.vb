@@ -131,7 +131,7 @@ Public Class frmoffer_cross_check_active
             End If
             ' Runs after both an insert and an update so the shared in-memory copy matches the
             ' table.
-            ObjFunction.UpdateOffer_Cross_Check_Active(cmbservice.Text.ToString())
+            ObjFunction.UpdateOffer_Cross_Check_Active(cmbservice.Text)
             ClearText()
             EnableText(False)
             EnableButton(True)
