@@ -18,9 +18,10 @@ namespace GateWayLogic.Logic
 
         public RechargeResponseDTO doRecharge(RechargeAndGatewayDTO objrchg)
         {
+            // Declared outside the try so the catch can report the address it was sending.
+            string sendingUrl = "";
             try
             {
-                string sendingUrl;
                 // Transid is never sent, so the provider cannot match its reply back to the order.
                 // URL must end with "?" or "&".
                 sendingUrl = objrchg.URL + "username=" + EncodeValue(objrchg.UserName) + "&password=" + EncodeValue(objrchg.Password) + "&name=DealerUserabc&service=" + EncodeValue(objrchg.ServiceName) + "&amount=" + EncodeValue(objrchg.Amount) + "&mobileno=" + EncodeValue(objrchg.MobileNo);
@@ -41,8 +42,7 @@ namespace GateWayLogic.Logic
 
                     reader.Close();
                     dataStream.Close();
-                    // RequestUrl is never set on success or on failure, unlike the other
-                    // connectors.
+                    // RequestUrl is not set on success, unlike the other connectors.
                     response.ResponseText = responseFromServer;
                 }
                 return response;
@@ -50,8 +50,9 @@ namespace GateWayLogic.Logic
             catch (Exception ex)
             {
                 // Any exception, including an HTTP error status, gives this text with the
-                // exception's message and no request address.
+                // exception's message and the request address.
                 RechargeResponseDTO response1 = new RechargeResponseDTO();
+                response1.RequestUrl = sendingUrl;
                 response1.ResponseText = "Remote Server not Connected: " + ex.Message;
                 return response1;
             }

@@ -65,6 +65,7 @@ namespace GateWayLogic.Tests
             }
             foreach (IdoRecharge connector in new IdoRecharge[] { new Bonrixtest(), new Brasatix(), new BrasatixDesktop(), new BrasatixWebApi(), new BrasatixLanbedex(), new PreRecharge(), new ecxpress(), new smsachariya(), new SmsAchariya_Lapu() })
                 Assert.Matches("^Remote Server not Connected: .", connector.doRecharge(Dto("http://127.0.0.1:1/api?", "1")).ResponseText);
+            Assert.StartsWith("http://127.0.0.1:1/api?username=", new Bonrixtest().doRecharge(Dto("http://127.0.0.1:1/api?", "1")).RequestUrl);
         }
     }
 }

@@ -124,7 +124,7 @@ Partial Public Class MyHandler
                                             End Using
                                         End Using
 
-                                        Dim BalCapp As Object = ""
+                                        Dim BalCapp As Object = 0
                                         If NotifyUserDetailDictionary.ContainsKey(TfrToParent) Then
                                             Dim ObjNotifyDict As New DictUserNotify
                                             ObjNotifyDict = NotifyUserDetailDictionary(TfrToParent)

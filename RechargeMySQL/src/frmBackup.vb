@@ -104,6 +104,12 @@ Public Class frmBackup
         If txtCsvMinute.Text = "" Then
             txtCsvMinute.Text = 1
         End If
+        ' The timer takes whole minutes, from 1 up to 35791, the most whose milliseconds fit in an
+        ' Integer; other text is turned away before anything is saved.
+        If Not Integer.TryParse(txtCsvMinute.Text, Nothing) OrElse txtCsvMinute.Text < 1 OrElse txtCsvMinute.Text > 35791 Then
+            MsgBox("Enter the minutes as a whole number from 1 to 35791.")
+            Exit Sub
+        End If
         If txtCsv.Text = "" Then
             MsgBox("Please Select Path for backup")
         Else
@@ -129,8 +135,7 @@ Public Class frmBackup
             frmFunction.UpdateChckGlobalSettings("UserInfoTimerActive")
             MsgBox("Record Saved")
             If checkActive.Checked = True Then
-                ' The text is converted to Integer, so non-numeric text throws. For example, 5
-                ' minutes gives 300000 ms. 35792 minutes or more overflows Integer and throws.
+                ' The minutes were checked above. For example, 5 minutes gives 300000 ms.
                 Dim miliSecond As Integer = txtCsvMinute.Text
                 miliSecond = miliSecond * 60000
                 MainForm.CsvTimer.Enabled = True
@@ -260,6 +265,10 @@ Public Class frmBackup
         If txtUrlMin.Text = "" Then
             txtUrlMin.Text = 1
         End If
+        If Not Integer.TryParse(txtUrlMin.Text, Nothing) OrElse txtUrlMin.Text < 1 OrElse txtUrlMin.Text > 35791 Then
+            MsgBox("Enter the minutes as a whole number from 1 to 35791.")
+            Exit Sub
+        End If
         If txtMultiUrl.Text = "" Then
             MsgBox("Please Select Path for backup")
         Else
@@ -283,7 +292,7 @@ Public Class frmBackup
             MsgBox("Record Saved")
             If ckhUrlAct.Checked = True Then
                 ' The same minutes-to-milliseconds conversion and limits as the CSV timer apply
-                ' here.
+                ' here, checked the same way above.
                 Dim time As Integer = txtUrlMin.Text
                 time = time * 60000
                 MainForm.ServerUploadTimer.Enabled = True

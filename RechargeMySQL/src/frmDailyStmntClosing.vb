@@ -294,13 +294,13 @@ Public Class frmDailyStmntClosing
 
             DuQuery = "SELECT channel,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess" _
                           & ",SUM(IF(STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF(STATUS='Success',Amount ,0)) AS Success" _
-                          & ",SUM(IF(STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' GROUP BY Channel"
+                          & ",SUM(IF(STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') BETWEEN '" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' AND '" & Now.Date.ToString("yyyy-MM-dd") & "' GROUP BY Channel"
 
-            ' This always returns one row, like AmntQuery. It covers only the single From date,
-            ' while query and AmntQuery run from the From date through today.
+            ' This always returns one row, like AmntQuery. Like DuQuery, it covers the same dates as
+            ' query and AmntQuery, from the From date through today.
             DuQueryTally = "SELECT SUM(t.Pending),SUM(t.InProcess),SUM(t.Timeout),SUM(t.Success),SUM(t.Failed) FROM (SELECT channel,SUM(IF(STATUS='Pending',Amount ,0)) AS Pending,SUM(IF(STATUS='InProcess',Amount ,0)) AS InProcess" _
                           & ",SUM(IF (STATUS='Timeout',Amount ,0)) AS Timeout,SUM(IF (STATUS='Success',Amount ,0)) AS Success" _
-                          & ",SUM(IF (STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') ='" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' GROUP BY Channel)as t"
+                          & ",SUM(IF (STATUS='Failed',Amount ,0)) AS Failed FROM rechargetable WHERE DATE_FORMAT(CURTIME, '%Y-%m-%d') BETWEEN '" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' AND '" & Now.Date.ToString("yyyy-MM-dd") & "' GROUP BY Channel)as t"
 
             ' The order matters: Highlight reads the row fields that ReadFolder1 and
             ' ReadFolderDailyUsageTally leave behind.

@@ -8,21 +8,31 @@ Partial Public Class frmImportDatabase
     Private Sub btnImport_Click_1(sender As Object, e As EventArgs) Handles btnImport.Click
         ' The button stays disabled until both loops finish and the message box is closed.
         btnImport.Enabled = False
-        ' Made here rather than with the form: where no OleDb provider is installed, the form still opens.
-        If OledbCon Is Nothing Then OledbCon = New OleDbConnection
-        ' The connection string is set only while the connection is closed, because an open
-        ' connection's string cannot be changed. Connections stay open after a run, so a later
-        ' click reuses the same file even if txtsfile1 has changed.
-        If OledbCon.State = ConnectionState.Closed Then
-            ' The file name RechargeData.accdb is fixed, so txtsfile1 must hold only the folder.
-            ' Opening it needs the ACE OLE DB 12.0 provider installed.
-            OledbCon.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtsfile1.Text & "\RechargeData.accdb"
-            OledbCon.Open()
-        End If
-        If MySqlCon.State = ConnectionState.Closed Then
-            MySqlCon.ConnectionString = MainModule.ConStr
-            MySqlCon.Open()
-        End If
+        ' A connection that cannot open ends the run here, with its error shown and the button back.
+        Try
+            ' Made here rather than with the form: where no OleDb provider is installed, the form still opens.
+            If OledbCon Is Nothing Then OledbCon = New OleDbConnection
+            ' The connection string is set only while the connection is closed, because an open
+            ' connection's string cannot be changed. Connections stay open after a run, so a later
+            ' click reuses the same file even if txtsfile1 has changed.
+            If OledbCon.State = ConnectionState.Closed Then
+                ' The file name RechargeData.accdb is fixed, so txtsfile1 must hold only the folder.
+                ' Opening it needs the ACE OLE DB 12.0 provider installed.
+                OledbCon.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtsfile1.Text & "\RechargeData.accdb"
+                OledbCon.Open()
+            End If
+            If MySqlCon.State = ConnectionState.Closed Then
+                MySqlCon.ConnectionString = MainModule.ConStr
+                MySqlCon.Open()
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            btnImport.Enabled = True
+            Exit Sub
+        End Try
+        ' Each table logs its own failures as "Error while ..." lines at the top of the log, so the
+        ' log text above the earlier text tells whether this run had any.
+        Dim earlierLog As Integer = txt_log.Text.Length
         For I As Integer = 0 To chkTableList.CheckedItems.Count - 1
             ' Each table gets its own Try, so one table that fails does not stop the ones after
             ' it.
@@ -92,6 +102,7 @@ Partial Public Class frmImportDatabase
                     Case Else
                 End Select
             Catch ex As Exception
+                txt_log.Text = txt_log.Text.Insert(0, chkTableList.CheckedItems(I) & " Error while Importing " & ex.Message & vbNewLine)
             End Try
         Next
         ' The ticked transaction tables are imported only after every ticked settings table has
@@ -116,10 +127,15 @@ Partial Public Class frmImportDatabase
                     Case Else
                 End Select
             Catch ex As Exception
+                txt_log.Text = txt_log.Text.Insert(0, chkTableList1.CheckedItems(I) & " Error while Importing " & ex.Message & vbNewLine)
             End Try
         Next
 
-        MsgBox("Imported Successfully")
+        If txt_log.Text.Substring(0, txt_log.Text.Length - earlierLog).Contains(" Error while ") Then
+            MsgBox("Imported with errors; see the log.")
+        Else
+            MsgBox("Imported Successfully")
+        End If
         btnImport.Enabled = True
     End Sub
 

@@ -20,6 +20,8 @@ Public Class frmInboxRecharge
     Dim mobile, mes, strdttime, strdttime1 As String
     Dim ToDate As String
     Dim FromDate As String
+    ''' <summary>The mobile and text conditions of the last search, which its count and paging add to the date range.</summary>
+    Dim SrchFilter As String
     Dim f As System.IO.FileInfo
     Dim sr As StreamReader
     Dim i, j, k, l, count, no As Integer
@@ -557,6 +559,7 @@ Public Class frmInboxRecharge
             ToDate = txtdtto.Text
             FromDate = txtdtfrom.Text
         End If
+        Dim dateEnd As Integer = query.Length
         If txtmobile.Text <> "" Then
             If flag Then
                 query = query + " and "
@@ -575,12 +578,13 @@ Public Class frmInboxRecharge
             query = query + " lcase(message) like '%" & MySqlHelper.EscapeString(LCase(txtmes.Text)) & "%' "
             expquery = expquery + " lcase(message) like '%" & MySqlHelper.EscapeString(LCase(txtmes.Text)) & "%' "
         End If
+        SrchFilter = query.Substring(dateEnd)
         query = query + " order by autono desc limit " & LimitCount
         expquery = expquery + " order by autono desc"
 
-        ' This count filters on the date range only, so totrow, totpg and the later paging queries
-        ' ignore the mobile and text filters used for the first page.
-        Dim cmd1 As New MySqlCommand("select count(*) from " + Switch + " where DATE_FORMAT(createddttime, '%Y-%m-%d')  between '" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(txtdtto.Text).ToString("yyyy-MM-dd") & "' order by autono desc", frmcon)
+        ' The count and the later paging queries take the same mobile and text filters as the
+        ' first page.
+        Dim cmd1 As New MySqlCommand("select count(*) from " + Switch + " where DATE_FORMAT(createddttime, '%Y-%m-%d')  between '" & Convert.ToDateTime(txtdtfrom.Text).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(txtdtto.Text).ToString("yyyy-MM-dd") & "'" & SrchFilter & " order by autono desc", frmcon)
         totrow = cmd1.ExecuteScalar
         pgnum = 1
         If totrow Mod LimitCount > 0 Then
@@ -633,7 +637,7 @@ Public Class frmInboxRecharge
                 lblrec.Text = "1 To & " & count
             End If
             If SrchDate Then
-                query = "Select * from " + Switch + " where DATE_FORMAT(CreateddtTime, '%Y-%m-%d')  between '" & Convert.ToDateTime(FromDate).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(ToDate).ToString("yyyy-MM-dd") & "' order by autono desc" & " limit 0," & LimitCount
+                query = "Select * from " + Switch + " where DATE_FORMAT(CreateddtTime, '%Y-%m-%d')  between '" & Convert.ToDateTime(FromDate).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(ToDate).ToString("yyyy-MM-dd") & "'" & SrchFilter & " order by autono desc" & " limit 0," & LimitCount
             ElseIf AllClick Then
                 query = "Select * from " + Switch + " order by autono desc" & " limit 0," & LimitCount
             Else
@@ -652,7 +656,7 @@ Public Class frmInboxRecharge
                 lblrec.Text = ((pgnum - 1) * LimitCount) + 1 & " To & " & (pgnum * LimitCount)
             End If
             If SrchDate Then
-                query = "Select * from " + Switch + " where DATE_FORMAT(CreateddtTime, '%Y-%m-%d')  between '" & Convert.ToDateTime(FromDate).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(ToDate).ToString("yyyy-MM-dd") & "' order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
+                query = "Select * from " + Switch + " where DATE_FORMAT(CreateddtTime, '%Y-%m-%d')  between '" & Convert.ToDateTime(FromDate).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(ToDate).ToString("yyyy-MM-dd") & "'" & SrchFilter & " order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
             ElseIf AllClick Then
                 query = "Select * from " + Switch + " order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
             Else
@@ -684,7 +688,7 @@ Public Class frmInboxRecharge
             End If
         End If
         If SrchDate Then
-            query = "Select * from " + Switch + " where DATE_FORMAT(CreateddtTime, '%Y-%m-%d')  between '" & Convert.ToDateTime(FromDate).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(ToDate).ToString("yyyy-MM-dd") & "' order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
+            query = "Select * from " + Switch + " where DATE_FORMAT(CreateddtTime, '%Y-%m-%d')  between '" & Convert.ToDateTime(FromDate).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(ToDate).ToString("yyyy-MM-dd") & "'" & SrchFilter & " order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
         ElseIf AllClick Then
             query = "Select * from " + Switch + " order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
         Else
@@ -707,7 +711,7 @@ Public Class frmInboxRecharge
                 lblrec.Text = "1 To & " & count
             End If
             If SrchDate Then
-                query = "Select * from " + Switch + " where DATE_FORMAT(CreateddtTime, '%Y-%m-%d')  between '" & Convert.ToDateTime(FromDate).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(ToDate).ToString("yyyy-MM-dd") & "' order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
+                query = "Select * from " + Switch + " where DATE_FORMAT(CreateddtTime, '%Y-%m-%d')  between '" & Convert.ToDateTime(FromDate).ToString("yyyy-MM-dd") & "' and  '" & Convert.ToDateTime(ToDate).ToString("yyyy-MM-dd") & "'" & SrchFilter & " order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
             ElseIf AllClick Then
                 query = "select * from " + Switch + " order by autono desc" & " limit " & (pgnum - 1) * LimitCount & "," & LimitCount
             Else

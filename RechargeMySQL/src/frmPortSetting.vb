@@ -37,8 +37,7 @@ Public Class frmPortSetting
     End Sub
 
     Private Sub cmdsave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdsave.Click
-        ' Updates only an existing row for this channel. Nothing is inserted when the load fell
-        ' back to defaults.
+        ' Updates the row for this channel; when the load fell back to defaults, there is none yet.
         Dim cmd As New MySqlCommand("update comportsetting set baudrate=@baudrate,parity=@parity,databits=@databits,stopbits=@stopbits,hndshake=@hndshake where Comport=@comport", frmcon)
         cmd.Parameters.AddWithValue("@baudrate", cmbbaud.Text)
         cmd.Parameters.AddWithValue("@parity", cmbparity.Text)

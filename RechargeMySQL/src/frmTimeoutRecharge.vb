@@ -334,11 +334,13 @@ Public Class frmTimeoutRecharge
     Private Sub WriteText()
         Dim stm As StreamWriter = New StreamWriter(filename)
 
-        stm.WriteLine("SimOrSMS,SendSMS,SMSTo,Service,SerType,Amount,Channel,Status,RequestDuration,ResponseDuration,SimTransID,TransID,SMSText,SMSFrom,CurTime")
         Dim com As MySqlCommand
         com = New MySqlCommand(expquery, frmcon)
         Dim dr As MySqlDataReader
         dr = com.ExecuteReader()
+        ' The header names the query's own fields in their order, since the load query has one
+        ' more field (UserName) than the All and Cancel queries.
+        stm.WriteLine(String.Join(",", Enumerable.Range(0, dr.FieldCount).Select(AddressOf dr.GetName)))
         ' Sized to the query's field count, which differs between the load query and the All and
         ' Cancel queries.
         ReDim a(dr.FieldCount - 1)

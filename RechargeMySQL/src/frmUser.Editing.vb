@@ -362,7 +362,7 @@ Partial Public Class frmUser
             End If
 
             If context = "Add" Then
-                If Me.cmbTypeName.SelectedText = "User" Then
+                If Me.cmbTypeName.Text = "User" Then
                     ' A missing CreateDealersUser setting allows the insert. Only the exact value
                     ' "False" blocks it.
                     If GlobalSettingDict.ContainsKey("CreateDealersUser") Then

@@ -428,6 +428,9 @@ Partial Public Class frmUser
         Dim dr As MySqlDataReader
         Dim list As New List(Of String)
         cmbadvDis.Items.Clear()
+        ' Clearing this list, or resetting its text, raises this event with nothing selected;
+        ' the list below it then stays empty.
+        If cmbadvAdmin.SelectedItem Is Nothing Then Exit Sub
         list.Add("---")
         ' An admin is its own parent (see cmbTypeName), so it is excluded from its own distributor
         ' list.
@@ -445,6 +448,7 @@ Partial Public Class frmUser
         Dim dr As MySqlDataReader
         Dim list As New List(Of String)
         cmbadvDeal.Items.Clear()
+        If cmbadvDis.SelectedItem Is Nothing Then Exit Sub
         list.Add("---")
         cmd = New MySqlCommand("Select UName from userinfo where Parent=@parent", frmcon1)
         cmd.Parameters.AddWithValue("@parent", cmbadvDis.SelectedItem.ToString)
@@ -460,6 +464,7 @@ Partial Public Class frmUser
         Dim dr As MySqlDataReader
         Dim list As New List(Of String)
         cmbadvUser.Items.Clear()
+        If cmbadvDeal.SelectedItem Is Nothing Then Exit Sub
         list.Add("---")
         cmd = New MySqlCommand("Select UName from userinfo where Parent=@parent", frmcon1)
         cmd.Parameters.AddWithValue("@parent", cmbadvDeal.SelectedItem.ToString)

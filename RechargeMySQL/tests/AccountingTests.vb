@@ -56,6 +56,22 @@ Public Class AccountingTests
         Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where UId=@p0 and UName<>'newshop'", uid)))
         Assert.Equal("newshop", UserDetailDictionary("9101010101").UserNamee)
         Assert.Equal("admin", ModifyUserDictionary("newshop").Parentt)
+        ' With CreateDealersUser False, an account typed in as User is refused.
+        Dim createUsers As DictCommonSettings = GlobalSettingDict("CreateDealersUser")
+        createUsers.Vall = "False"
+        Try
+            screen.cmdadd.PerformClick()
+            Field(screen, "txtuser").Text = "newuser"
+            Field(screen, "txtmobile").Text = "9101010103"
+            screen.cmbTypeName.Text = "User"
+            screen.cmbTypeName.SelectionLength = 0
+            screen.cmbParent.Text = "newshop"
+            screen.cmdsave.PerformClick()
+        Finally
+            createUsers.Vall = "True"
+        End Try
+        Assert.Equal("Dealer cannot create User. ", Messages.Last())
+        Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where UName='newuser'")))
         screen.Close()
     End Sub
 
@@ -239,6 +255,10 @@ Public Class AccountingTests
         screen.btnAdvUpdatetoAll.PerformClick()
         Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where Limits<>77 and Parent<>'admin2'")))
         Assert.Equal(10, CInt(Scalar("select Limits from userinfo where UName='admin2user'")))
+        ' Clearing the admin choice, as reopening the panel does, empties the distributor list.
+        screen.cmbadvDis.SelectedItem = "advdist"
+        screen.cmbadvAdmin.SelectedIndex = -1
+        Assert.Equal(0, screen.cmbadvDis.Items.Count)
         screen.Close()
     End Sub
 

@@ -60,6 +60,12 @@ Public Class ChannelScreenTests
         Assert.Equal(1L, CLng(Scalar("select count(*) from notify where AutoNo=1503")))
         Recharge(1505, "Timeout")
         screen.alltool.PerformClick()
+        ' The exported header names each exported field.
+        FileToChoose = IO.Path.Combine(IO.Path.GetTempPath(), "timeout" & Guid.NewGuid().ToString("N") & ".csv")
+        screen.exporttool.PerformClick()
+        Dim lines As String() = IO.File.ReadAllLines(FileToChoose)
+        Assert.StartsWith("RechargeMobileno,Service,SerType,Amount,", lines(0))
+        Assert.Equal(lines(0).Split(","c).Length, lines(1).Split(","c).Length)
         CheckAll(screen.lsvinbox)
         screen.deletetool.PerformClick()
         Assert.Equal(0L, CLng(Scalar("select count(*) from rechargetable where AutoNo=1505")))

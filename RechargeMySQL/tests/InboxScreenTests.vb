@@ -64,6 +64,21 @@ Public Class InboxScreenTests
         screen.counttool.PerformClick()
         Dim counted = screen.lsvcount.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "SENDERA")
         Assert.Equal("2", counted.SubItems(1).Text)
+        ' At one row a page the count and the second page keep the mobile filter.
+        Dim limit As Integer = LimitCount
+        LimitCount = 1
+        Try
+            screen.serachtool.PerformClick()
+            screen.txtmobile.Text = "SENDERA"
+            screen.txtdtfrom.Text = Now.ToString("yyyy-MM-dd")
+            screen.txtdtto.Text = Now.ToString("yyyy-MM-dd")
+            screen.cmdsearch.PerformClick()
+            screen.cmdnext.PerformClick()
+            Assert.Equal({"1611"}, screen.dgvInbox.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells(1).Value IsNot Nothing).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
+            Assert.Equal("2 To & 2", screen.lblrec.Text)
+        Finally
+            LimitCount = limit
+        End Try
         screen.Close()
     End Sub
 End Class

@@ -320,10 +320,10 @@ Public Class ReportTests
         screen.Close()
     End Sub
     <Fact>
-    Public Sub DailyStatementClosingSetsTheStatementsRechargesAgainstTheChannelsSuccessesOfTheFromDay()
+    Public Sub DailyStatementClosingSetsTheStatementsRechargesAgainstTheChannelsSuccessesOfTheSameDays()
         Exec("insert into debitdetail (AutoNo, UserName, PaymentType, DebitType, Amount, CurrentBalance, RechargeId, CreatedDate) values (2011, 'cls7', 'Cash', 'Recharge', 80, 20, 2012, '2020-07-07 10:00:00')")
-        For Each row As Object() In {New Object() {2012, 80}, New Object() {2013, 20}}
-            Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime) values (@p0, 'bsnl', 'RR', @p1, 'ClsA', 'Success', 'cls7', '2020-07-07 10:00:00')", row)
+        For Each row As Object() In {New Object() {2012, 80, "2020-07-07"}, New Object() {2013, 20, "2020-07-07"}, New Object() {2014, 30, "2020-07-08"}}
+            Exec("insert into rechargetable (AutoNo, Service, SerType, Amount, Channel, Status, UserName, CurTime) values (@p0, 'bsnl', 'RR', @p1, 'ClsA', 'Success', 'cls7', @p2)", row)
         Next
         Dim screen As New frmDailyStmntClosing
         screen.Show()
@@ -333,9 +333,10 @@ Public Class ReportTests
         screen.txtdtfrom.Text = "2020-07-07"
         screen.cmdsearch.PerformClick()
         Assert.Contains("2020-07-07 100.00 80.00 0.00 0.00 0.00 0.00 0.00 0.00 20.00", Rows(screen.lsvinbox))
-        Assert.Equal({"ClsA 0 0 0 100 0"}, Rows(screen.lsvDU))
+        ' The channels' usage covers the same days as the statement, so the 2020-07-08 recharge counts.
+        Assert.Equal({"ClsA 0 0 0 130 0"}, Rows(screen.lsvDU).Where(Function(row) row.StartsWith("ClsA ")).ToArray())
         Dim tally As ListViewItem = screen.lsvtally.Items(0)
-        Dim difference As Integer = CDec(tally.SubItems(1).Text) - CDec(tally.SubItems(6).Text) - 100
+        Dim difference As Integer = CDec(tally.SubItems(1).Text) - CDec(tally.SubItems(6).Text) - CDec(Scalar("select sum(Amount) from rechargetable where Status='Success' and date(CurTime) between '2020-07-07' and curdate()"))
         Assert.Equal(difference.ToString(), screen.lbltalllybal.Text)
         Assert.Equal(If(difference = 0, Drawing.Color.Black, Drawing.Color.Firebrick), screen.lbltalllybal.ForeColor)
         screen.Close()

@@ -446,6 +446,11 @@ Public Class SettingsTests
         Assert.True(MainForm.CsvTimer.Enabled)
         Assert.Equal(300000, MainForm.CsvTimer.Interval)
         Assert.Equal(folder, CType(GlobalSettingDict("CsvPath"), DictCommonSettings).Vall)
+        ' Zero minutes is turned away before it is saved, and the timer keeps its interval.
+        screen.txtCsvMinute.Text = "0"
+        screen.btnCsv.PerformClick()
+        Assert.Equal("5 300000", CType(GlobalSettingDict("UserInfoTime"), DictCommonSettings).Vall & " " & MainForm.CsvTimer.Interval)
+        screen.txtCsvMinute.Text = "5"
         screen.cmdBackUp.PerformClick()
         Assert.Equal("BackUp Completed", Messages.Last())
         Assert.Single(IO.Directory.GetFiles(folder, "UserInfo *.csv", IO.SearchOption.AllDirectories))
