@@ -799,6 +799,21 @@ Public Delay = -1
     End Function
 
     ''' <summary>
+    ''' The status a recharge row holds in the database now, or "" when it is gone. A screen that
+    ''' changes a row it listed earlier checks this, so a row changed elsewhere meanwhile is skipped.
+    ''' </summary>
+    Function RechargeStatus(ByVal chnl As String, ByVal no As Integer) As String
+        Using con As New MySqlConnection(ConStr1)
+            Using cmd As New MySqlCommand("select status from rechargetable where channel=@chnl and autono=@no", con)
+                cmd.Parameters.AddWithValue("@chnl", chnl)
+                cmd.Parameters.AddWithValue("@no", no)
+                con.Open()
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
     ''' One field of a csv row: a field holding a comma, quote or line break is wrapped in quotes,
     ''' with its quotes doubled, so the columns of the row stay in place.
     ''' </summary>

@@ -512,9 +512,9 @@ Public Class frmTimeoutRecharge
                 chnl = li.SubItems(6).Text
                 amount = li.SubItems(5).Text
                 simbal = li.SubItems(19).Text
-                status = li.SubItems(7).Text
-                ' Only rows still shown as Timeout, in any case, are changed. Other checked rows
-                ' are skipped without a message.
+                status = RechargeStatus(chnl, no)
+                ' Only rows still Timeout in the database, in any case, are changed. Other checked
+                ' rows are skipped without a message.
                 If LCase(status) = "timeout" Then
                     com = New MySqlCommand("update  rechargetable  set smstext='Manually',status='Success' where channel=@chnl and autono=" & no, frmcon)
                     com.Parameters.AddWithValue("@chnl", chnl)
@@ -567,11 +567,11 @@ Public Class frmTimeoutRecharge
                 ' before any change to this row.
                 amount = li.SubItems(5).Text
                 simbal = li.SubItems(19).Text
-                status = li.SubItems(7).Text
+                status = RechargeStatus(chnl, no)
                 mobileNumber = li.SubItems(2).Text
                 serviceName = li.SubItems(3).Text
-                ' Status is the value loaded into the list, not re-read from the database. A row
-                ' changed elsewhere since the last refresh still passes this check.
+                ' Status is re-read from the database, so a row changed elsewhere since the last
+                ' refresh is skipped and not refunded twice.
                 If LCase(status) = LCase("Timeout") Then
                     ' These steps run with no transaction. If a later statement throws, earlier
                     ' ones stay applied and the remaining checked rows are skipped. The

@@ -11,8 +11,9 @@ Partial Public Class frmUpdateTran
             Dim reqNo, mesg, status, drNo, crNo As String
             For i As Integer = 0 To dgvRecharge.Rows.Count - 1
                 ' Grid columns are read by index: 0 is the tick box, 1 autono, 2 reqNo, 3 crNo, 5
-                ' amount, 6 channel, 7 status and 19 drNo. Reordering the grid columns breaks
-                ' this.
+                ' amount, 6 channel and 19 drNo. Reordering the grid columns breaks this. The
+                ' status is re-read from the database, so a row changed since the list was
+                ' loaded is not refunded twice.
                 If dgvRecharge.Item(0, i).Value = True Then
                     no = dgvRecharge.Item(1, i).Value
                     chnl = dgvRecharge.Item(6, i).Value
@@ -20,7 +21,7 @@ Partial Public Class frmUpdateTran
                     ' the channel balance and written into the narrative.
                     Value = dgvRecharge.Item(5, i).Value
                     drNo = dgvRecharge.Item(19, i).Value
-                    status = dgvRecharge.Item(7, i).Value
+                    status = RechargeStatus(chnl, no)
                     reqNo = dgvRecharge.Item(2, i).Value
                     crNo = dgvRecharge.Item(3, i).Value
 

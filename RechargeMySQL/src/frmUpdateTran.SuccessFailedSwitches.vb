@@ -133,7 +133,7 @@ Partial Public Class frmUpdateTran
                     chnl = dgvRecharge(6, ctr).Value
                     Dim Amount As Integer = dgvRecharge(5, ctr).Value
                     Dim chSrvc As String = dgvRecharge(19, ctr).Value
-                    Dim StatusName As String = dgvRecharge(7, ctr).Value
+                    Dim StatusName As String = RechargeStatus(chnl, no)
                     Dim ourno As String = dgvRecharge(2, ctr).Value
                     Dim oprnm As String = dgvRecharge(3, ctr).Value
 

@@ -499,11 +499,12 @@ Partial Public Class frmUser
             dr = cmd.ExecuteReader()
             While dr.Read()
                 UserName = dr.Item("uname").ToString()
-                ' Spaces become underscores and pipes separate names so the later replacements
-                ' yield a comma list; "A B" and "C" become "A_B|C|" and then "A B,C,", keeping the
+                ' Spaces become NUL characters, which no typed name holds, so Trim keeps them and
+                ' an underscore in a name is left alone. Pipes separate names so the later
+                ' replacements yield a comma list; "A B" and "C_D" become "A B,C_D,", keeping the
                 ' trailing comma because Trim removes only whitespace.
                 If UserName.Contains(" ") Then
-                    User += UserName.Replace(" ", "_") & "|"
+                    User += UserName.Replace(" ", vbNullChar) & "|"
                 Else
                     User += UserName & "|"
                 End If
@@ -511,7 +512,7 @@ Partial Public Class frmUser
             dr.Close()
             User = User.Trim()
             User = User.Replace("|", ",")
-            User = User.Replace("_", " ")
+            User = User.Replace(vbNullChar, " ")
             AdvanceUpdate(cmbadvAdmin.Text, User)
         ElseIf cmbadvAdmin.Text <> "---" And cmbadvAdmin.Text <> "" Then
             AdvanceUpdate(cmbadvAdmin.Text, cmbadvAdmin.Text)

@@ -247,6 +247,7 @@ Public Class AccountingTests
         AddUser("advdist", "9102020207", "admin")
         AddUser("advdealer", "9102020208", "advdist")
         AddUser("advuser", "9102020209", "advdealer")
+        AddUser("adv_user", "9102020212", "advdealer")
         AddUser("admin2", "9102020210", "admin2")
         AddUser("admin2user", "9102020211", "admin2")
         screen.btnAdvanceSetting.PerformClick()
@@ -255,8 +256,12 @@ Public Class AccountingTests
         screen.btnAdvUpdatetoAll.PerformClick()
         Assert.Equal(0L, CLng(Scalar("select count(*) from userinfo where Limits<>77 and Parent<>'admin2'")))
         Assert.Equal(10, CInt(Scalar("select Limits from userinfo where UName='admin2user'")))
-        ' Clearing the admin choice, as reopening the panel does, empties the distributor list.
+        ' A distributor's update reaches a user whose name holds an underscore.
         screen.cmbadvDis.SelectedItem = "advdist"
+        Field(screen, "txtAdvLimit").Text = "55"
+        screen.btnAdvUpdatetoAll.PerformClick()
+        Assert.Equal(55, CInt(Scalar("select Limits from userinfo where UName='adv_user'")))
+        ' Clearing the admin choice, as reopening the panel does, empties the distributor list.
         screen.cmbadvAdmin.SelectedIndex = -1
         Assert.Equal(0, screen.cmbadvDis.Items.Count)
         screen.Close()

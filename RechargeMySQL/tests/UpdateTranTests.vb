@@ -78,13 +78,15 @@ Public Class UpdateTranTests
 
     <Fact>
     Public Sub InProcessToPendingTimeoutToSuccessAndTimeoutToFailedWithItsRefund()
-        Dim numbers = Rows(("InProcess", 10, 0), ("Timeout", 20, 0), ("Timeout", 30, 0))
+        Dim numbers = Rows(("InProcess", 10, 0), ("Timeout", 20, 0), ("Timeout", 30, 0), ("Timeout", 50, 0))
         Dim screen = Open()
         Check(screen, Function(f) f.btnPending, numbers(0))
         Check(screen, Function(f) f.btnSuc, numbers(1))
-        Check(screen, Function(f) f.btnFail, numbers(2))
+        ' The last row is failed and refunded elsewhere after the list was loaded: no second refund.
+        Exec("update rechargetable set Status='Failed' where AutoNo=@p0", numbers(3))
+        Check(screen, Function(f) f.btnFail, numbers(2), numbers(3))
         screen.Close()
-        Assert.Equal({"Pending", "Success", "Failed"}, numbers.Select(AddressOf Status).ToArray())
+        Assert.Equal({"Pending", "Success", "Failed", "Failed"}, numbers.Select(AddressOf Status).ToArray())
         Assert.True(Notified(numbers(1)) AndAlso Notified(numbers(2)))
         Assert.Equal(1030D, Balance())
     End Sub
@@ -128,6 +130,13 @@ Public Class UpdateTranTests
         Assert.Equal("Failed", Status(no))
         Assert.Equal(1040D, Balance())
         Assert.False(CBool(Scalar("select ReadMsg from notify where AutoNo=@p0", no)))
+        ' A row failed elsewhere after the list was loaded is not refunded again.
+        Dim stale = Rows(("Success", 60, 0))(0)
+        Dim screen = Open()
+        Exec("update rechargetable set Status='Failed' where AutoNo=@p0", stale)
+        Check(screen, Function(f) f.btnStoFwithOutNotify)
+        screen.Close()
+        Assert.Equal(1040D, Balance())
     End Sub
 
     <Fact>
